@@ -1,0 +1,3 @@
+Partial Public Class desktop_properties
+
+End Class

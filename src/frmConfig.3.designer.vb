@@ -1,0 +1,63 @@
+Partial Class frmConfig
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents txtCustom2 As System.Windows.Forms.TextBox
+    Public WithEvents txtCustom9 As System.Windows.Forms.TextBox
+    Public WithEvents txtCustom5 As System.Windows.Forms.TextBox
+    Public WithEvents txtCustom1 As System.Windows.Forms.TextBox
+    Public WithEvents txtCustom8 As System.Windows.Forms.TextBox
+    Public WithEvents txtCustom4 As System.Windows.Forms.TextBox
+    Public WithEvents txtCustom0 As System.Windows.Forms.TextBox
+    Public WithEvents _Label_67 As System.Windows.Forms.Label
+    Public WithEvents _Label_66 As System.Windows.Forms.Label
+    Public WithEvents _Label_65 As System.Windows.Forms.Label
+    Public WithEvents _Label_64 As System.Windows.Forms.Label
+    Public WithEvents _Label_62 As System.Windows.Forms.Label
+    Public WithEvents _Label_63 As System.Windows.Forms.Label
+    Public WithEvents _Label_61 As System.Windows.Forms.Label
+    Public WithEvents _Label_60 As System.Windows.Forms.Label
+    Public WithEvents _Label_59 As System.Windows.Forms.Label
+    Public WithEvents _Label_58 As System.Windows.Forms.Label
+    Public WithEvents _Label_57 As System.Windows.Forms.Label
+    Public WithEvents _Label_56 As System.Windows.Forms.Label
+    Public WithEvents _Label_55 As System.Windows.Forms.Label
+    Public WithEvents _optNoAssEdit_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optNoAssEdit_0 As System.Windows.Forms.RadioButton
+    Public WithEvents txtComp As System.Windows.Forms.TextBox
+    Public WithEvents lstComp As System.Windows.Forms.ListBox
+    Public WithEvents txtSrcCode As System.Windows.Forms.TextBox
+    Public WithEvents lstSrcCode As System.Windows.Forms.ListBox
+    Public WithEvents txtStat As System.Windows.Forms.TextBox
+    Public WithEvents lstStat As System.Windows.Forms.ListBox
+    Public WithEvents cmdStatApply As System.Windows.Forms.Button
+    Public WithEvents _Label_10 As System.Windows.Forms.Label
+    Public WithEvents _Label_7 As System.Windows.Forms.Label
+    Public WithEvents _Label_5 As System.Windows.Forms.Label
+    Public WithEvents _Label_9 As System.Windows.Forms.Label
+    Public WithEvents _Label_6 As System.Windows.Forms.Label
+    Public WithEvents lblPNstat As System.Windows.Forms.Label
+    Public WithEvents _chkPN_5 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkPN_4 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkPN_3 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkPN_2 As System.Windows.Forms.CheckBox
+    Public WithEvents txtOptC As System.Windows.Forms.TextBox
+    Public WithEvents txtOptB As System.Windows.Forms.TextBox
+    Public WithEvents txtOptA As System.Windows.Forms.TextBox
+    Public WithEvents _chkPN_0 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkPN_1 As System.Windows.Forms.CheckBox
+    Public WithEvents txtPrfxSep As System.Windows.Forms.TextBox
+    Public WithEvents txtPrfxLen As System.Windows.Forms.TextBox
+    Public WithEvents txtRevSep As System.Windows.Forms.TextBox
+    Public WithEvents cmdPNApply As System.Windows.Forms.Button
+    Public WithEvents lblPNcfgB As System.Windows.Forms.Label
+    Public WithEvents lblPNcfg As System.Windows.Forms.Label
+    Public WithEvents _Label_29 As System.Windows.Forms.Label
+    Public WithEvents Label49 As System.Windows.Forms.Label
+    Public WithEvents Label48 As System.Windows.Forms.Label
+    Public WithEvents lblPrfx As System.Windows.Forms.Label
+    Public WithEvents _Label_28 As System.Windows.Forms.Label
+    Public WithEvents _Label_4 As System.Windows.Forms.Label
+    Public WithEvents Label44 As System.Windows.Forms.Label
+    Public WithEvents Line6 As Microsoft.VisualBasic.PowerPacks.LineShape
+#End Region 
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmConfig
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents chkECO12 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO11 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO10 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO9 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO8 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO7 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO6 As System.Windows.Forms.CheckBox
+    Public WithEvents cmdECOApply As System.Windows.Forms.Button
+    Public WithEvents chkECO5 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO4 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO3 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO2 As System.Windows.Forms.CheckBox
+    Public WithEvents chkECO1 As System.Windows.Forms.CheckBox
+    Public WithEvents txtECO5 As System.Windows.Forms.TextBox
+    Public WithEvents txtECO4 As System.Windows.Forms.TextBox
+    Public WithEvents txtECO3 As System.Windows.Forms.TextBox
+    Public WithEvents txtECO2 As System.Windows.Forms.TextBox
+    Public WithEvents txtECO1 As System.Windows.Forms.TextBox
+    Public WithEvents _Label_39 As System.Windows.Forms.Label
+    Public WithEvents _Label_42 As System.Windows.Forms.Label
+    Public WithEvents Shape4 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Public WithEvents Shape1 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Public WithEvents _Label_44 As System.Windows.Forms.Label
+    Public WithEvents _Label_43 As System.Windows.Forms.Label
+    Public WithEvents _Label_41 As System.Windows.Forms.Label
+    Public WithEvents _Label_40 As System.Windows.Forms.Label
+    Public WithEvents Label52 As System.Windows.Forms.Label
+    Public WithEvents _Label_38 As System.Windows.Forms.Label
+    Public WithEvents _Label_37 As System.Windows.Forms.Label
+    Public WithEvents cmdAuth As System.Windows.Forms.CheckBox
+    Public WithEvents cmdRegInfo As System.Windows.Forms.CheckBox
+    Public WithEvents cmdDelOld As System.Windows.Forms.CheckBox
+    Public WithEvents cmdDelCur As System.Windows.Forms.CheckBox
+    Public WithEvents cmdUpdtList As System.Windows.Forms.CheckBox
+    Public WithEvents cmdOldVersion As System.Windows.Forms.CheckBox
+    Public WithEvents cmdMove As System.Windows.Forms.CheckBox
+    Public WithEvents cmdNewVer As System.Windows.Forms.CheckBox
+    Public WithEvents txtReg As System.Windows.Forms.TextBox
+    Public WithEvents txtAuth As System.Windows.Forms.TextBox
+    Public WithEvents lstOldVer As System.Windows.Forms.ListBox
+    Public WithEvents lstCurVer As System.Windows.Forms.ListBox
+    Public WithEvents _Label_46 As System.Windows.Forms.Label
+    Public WithEvents _Label_45 As System.Windows.Forms.Label
+    Public WithEvents cmdUserDel As System.Windows.Forms.CheckBox
+    Public WithEvents cmdUserCopy As System.Windows.Forms.CheckBox
+    Public WithEvents cmdUserAdd As System.Windows.Forms.CheckBox
+    Public WithEvents _Check1_0 As System.Windows.Forms.CheckBox
+    Public WithEvents txtUserEmail As System.Windows.Forms.TextBox
+    Public WithEvents _Check1_16 As System.Windows.Forms.CheckBox
+    Public WithEvents lstUser As System.Windows.Forms.ListBox
+    Public WithEvents txtLoc As System.Windows.Forms.TextBox
+    Public WithEvents txtFullName As System.Windows.Forms.TextBox
+End Class
