@@ -15,12 +15,6 @@ Partial Module PDM1
     ''' Each right is a distinct power of two (16 = 2^4, 256 = 2^8 up to 4096 = 2^12), so they do
     ''' not overlap inside one rights mask.
     ''' </summary>
-    Public Const ADMINISTER As Int32 = 16
-    Public Const ECO1_SIGNOFF As Integer = 256
-    Public Const ECO2_SIGNOFF As Integer = 512
-    Public Const ECO3_SIGNOFF As Integer = 1024
-    Public Const ECO4_SIGNOFF As Integer = 2048
-    Public Const ENG_MGR As Int32 = 4096
 
 #End Region
 

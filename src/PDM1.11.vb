@@ -6,8 +6,6 @@ Imports System.IO
 Imports System.Security.AccessControl
 Partial Module PDM1
 
-    Public Const ADMINISTER As Integer = &H10
-    Public Const ENG_MGR As Integer = &H1000
 
 
 

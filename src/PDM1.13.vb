@@ -9,10 +9,6 @@ Imports System.IO
 
 Partial Module PDM1
 
-    Public Const ADMINISTER As Integer = 16
-    Public Const VIEW_BACKLOG As Integer = 32
-    Public Const ECO_NOTIFS As Integer = 64
-    Public Const RED As Integer = 255
 
     Public Sub CpyAllFilesOverwrite(ByRef srcfile As String, ByRef destfile As String, ByVal tindex As Integer, ByVal tapp As Integer, ByVal tkey As String, ByVal chkCIOs As Boolean)
         On Error GoTo ErrHandler

@@ -1,7 +1,6 @@
 Imports System.Management
 Imports System.IO
 Partial Module PDM1
-    Public Const ECO_NOTIFS As Integer = 64
     Public Function GetLatestRevPN(ByRef troot As String) As String
         On Error Resume Next
         Dim okay As Boolean

@@ -2,9 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Partial Module PDM1
-    Public Const VIEW_BACKLOG = 32
 
-    Public Const ECO_NOTIFS As Integer = 64
 
     ''' <summary>
     ''' Returns inroot plus the separator and the highest revision found for that root in the

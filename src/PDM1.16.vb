@@ -14,7 +14,6 @@ Partial Module PDM1
     ''' Also read as a character code by filenamechars and dirnamechars, where 32 lets the space
     ''' character through, so changing it changes which names pass.
     ''' </summary>
-    Public Const VIEW_BACKLOG As Integer = 32
 
 #Region "File Handling"
     'Gets the Date a File was created
@@ -425,16 +424,6 @@ Partial Module PDM1
 #End Region
 
 #Region "Part Attributes Decoder"
-    Structure PARTATTRIB
-        Dim pn As String
-        Dim desc As String
-        Dim note As String
-        Dim uom As String
-        Dim crit As Boolean
-        Dim status As String
-        Dim statby As String
-        Dim srccode As String
-    End Structure
 
     Function GetPartAttribs(ByRef inkey As String) As PARTATTRIB
         'This function decodes a part number into its attributes from the MPL

@@ -3,11 +3,6 @@ Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.Net.NetworkInformation
 Partial Module PDM1
-	Public Const ADMINISTER As Integer = &H10
-	Public Const VIEW_BACKLOG As Integer = &H20 'For $$ amounts in Sales order status and Print ECM
-	Public Const ECO_NOTIFS As Integer = &H40
-	Public Const ENG_MGR As Integer = &H1000
-	Public Const EDIT_ECOS As Integer = &H2000
 	
     Public Function LoadRevs(ByRef tkey As String, ByRef tctl As System.Windows.Forms.ComboBox, ByRef tnew As Boolean) As String
         On Error Resume Next

@@ -10,13 +10,7 @@ Partial Module PDM1
     ''' Each sign-off right is a separate bit, so rights combine in one mask; ALLENGSFILE uses the
     ''' value 2.
     ''' </summary>
-    Public Const ECO1_SIGNOFF As Integer = 256
-    Public Const ECO2_SIGNOFF As Integer = 512
-    Public Const ECO3_SIGNOFF As Integer = 1024
-    Public Const ECO4_SIGNOFF As Integer = 2048
-    Public Const ENG_MGR As Integer = 4096
 
-    Public Const RMA_INVOICES As Integer = 16384
 
     Function GetECORef() As String
         On Error Resume Next

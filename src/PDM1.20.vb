@@ -5,13 +5,6 @@ Partial Module PDM1
     ''' <summary>
     ''' Distinct single bits, each checked on its own by IsUserAllowed.
     ''' </summary>
-    Public Const ADMINISTER As Integer = &H10
-    Public Const ECO1_SIGNOFF As Integer = &H100
-    Public Const ECO2_SIGNOFF As Integer = &H200
-    Public Const ECO3_SIGNOFF As Integer = &H400
-    Public Const ECO4_SIGNOFF As Integer = &H800
-    Public Const ENG_MGR As Integer = &H1000
-    Public Const RMA_INVOICES As Integer = &H4000
 
     Public Sub LoadPrefixtoList(ByRef Prefix As String, ByRef inlist As ListBox, ByVal israwpn As Boolean)
         On Error Resume Next

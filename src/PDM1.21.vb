@@ -3,7 +3,6 @@ Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Partial Module PDM1
 
-    Public Const ADMINISTER As Integer = 16
 
     ''' <summary>
     ''' Every file is scanned from its last line upward, so the fields below the -WHOOPN- line are

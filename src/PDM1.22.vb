@@ -4,9 +4,6 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module PDM1
 
-    Public Const ADMINISTER = 16
-    Public Const BOMPath = "boms" & "\"
-    Public Const PNSupplyPath = "parts" & "\" & "Supply" & "\"
 
     Public Sub addtocondbom2(ByRef inlist As ListBox, ByRef Qty As String, ByVal includeboms As Boolean)
         ' adds the components to the temporary condensedBOM file

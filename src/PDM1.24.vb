@@ -6,7 +6,6 @@ Imports Microsoft.VisualBasic.Compatibility
 
 Partial Module PDM1
 
-    Public Const ECO_NOTIFS As Integer = Asc("@")
 
     Public Sub PNCreatedNotify(ByRef inkey As String)
         '-Verified0.9.44

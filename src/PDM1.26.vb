@@ -10,7 +10,6 @@ Imports System.Management
 Partial Module PDM1
 
 	'option flags
-	Public Const ADMINISTER As Integer = &H10 'admin flag
 	'user and computer info
 
 	'Structures

@@ -14,7 +14,6 @@ Module PDM1
     '----Constants----
     Public Const InitCode As String = "903592744315" 'flags to run code to init doc file and execute code to reset admin password 
     Public Const DocByRefFile As String = "byref.dat"
-    Public Const RED As Integer = &HFF&
     Public Const CategoryPath As String = "CONFIG\Categories\"
     Public Const LoginPath As String = "CONFIG\logins\"
     Public Const NotifPath As String = "CONFIG\notifs\"
@@ -28,9 +27,6 @@ Module PDM1
     Public DBPath As String                     'drive and path where data files are stored
     Public level As Integer                     'security level
     Public UserName As String                   'login name
-    Public doc(,,) As String                'document array
-    Public docbyref(,) As ArrayList         'list of drawings referenced in each assembly drawing
-    Public TB As String
     '-----------------------------------------------------------------
     Public Sub RemoveSelectedListboxItems(ByVal inlist As ListBox)
         On Error Resume Next

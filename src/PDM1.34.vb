@@ -23,7 +23,6 @@ Partial Module PDM1
     End Structure
 
 
-    Public Const ENG_MGR As Integer = 4096 'added for ECR usage
 
     Public Sub RefreshCategoryPN(ByVal tkey As String)
         'called after each update to make sure the treeview is the latest collapsed/expanded state for each document

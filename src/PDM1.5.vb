@@ -3,7 +3,6 @@ Option Explicit On
 Imports System.IO
 Imports Microsoft.VisualBasic.Compatibility
 Partial Module PDM1
-    Public Const ADMINISTER = 16
     ''' <summary>
     ''' Fills the combo box with the codes that SetUOM knows. The last entry, a single space, lets a
     ''' blank unit be chosen.

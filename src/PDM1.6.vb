@@ -1,7 +1,6 @@
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Partial Module PDM1
-    Public Const VIEW_BACKLOG As Integer = 32
 
 #Region "Where Used functions"
     Public Function WhereUsedAllBOMtrees(ByRef tpn As String, ByRef outlist As ListBox, ByRef withdesc As Boolean) As Boolean

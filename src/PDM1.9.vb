@@ -9,7 +9,6 @@ Partial Module PDM1
     ''' <summary>
     ''' Field index 16 in doc, which holds the "always view" setting.
     ''' </summary>
-    Public Const ADMINISTER As Integer = 16
 	
 	Function GetNextAlphaRev(ByRef inrev As String) As String 'returns next revision from inrev
 		

@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Imports Microsoft.Win32
 Partial Module PDM1
-    Public Const ECO_NOTIFS As Integer = 64
 
     Public Sub SetLastDocs(ByRef ind As Integer, ByRef appid As Integer, ByRef key As String, ByRef editor As Boolean)
         On Error Resume Next
