@@ -247,6 +247,12 @@ Partial Module PDM1
 	Public Const PNSUB As Short = ALLLEVEL Or ONELEVEL Or NOLEVEL
 	
 	Public Const TWOLEVEL As Short = 8
+	' The same ECO types under the names frmECO.12.vb uses
+	Public Const EFFECTONLY As Short = ALLLEVEL
+	Public Const SUBONLY As Short = ONELEVEL
+	Public Const AUTOSUB As Short = PNSUB
+	Public Const AUTOBOM As Short = TWOLEVEL
+	Public Const vbRed As Integer = RED
 	
 	' Constant for Workflow progress
 	Public Const WFLNEW As Boolean = False

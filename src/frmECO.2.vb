@@ -190,7 +190,7 @@ Partial Friend Class frmECO
                                 ' The new key is added at most once per file, however many lines
                                 ' hold the old key. Only changed files are listed in lstUpdtCat.
                                 frmNull.lstFileSorted.Items.Add(ConverToDocPN(newkey))
-                                Call WriteFileList(p, frmNull.lstFileSorted)
+                                Call WriteFileList(p, frmNull.lstFileSorted, False)
                                 lstUpdtCat.Items.Add(GetFileWithoutExtension(getfilefrompath(p)))
                                 Exit For
                             End If
@@ -199,7 +199,7 @@ Partial Friend Class frmECO
                 Else 'prefix file
                     s = frmNull.lstFileSorted.Items.Item(0).ToString
                     key = GetLineArg(s, 2)
-                    Call LoadPrefixtoList(key, frmNull.lstFileSorted)
+                    Call LoadPrefixtoList(key, frmNull.lstFileSorted, True)
                     For c = 0 To frmNull.lstFileSorted.Items.Count - 1
                         s = frmNull.lstFileSorted.Items.Item(c).ToString
                         key = GetLineArg(s, 1)

@@ -88,7 +88,7 @@ Partial Friend Class frmECO
             ' The file name comes from the root of lblOldPart's part number, so the path depends
             ' on the old part alone.
             dbfile = DBPath & "ECO\" & ConverRootToDocPN(TName) & ".ECO"
-            WriteFileList((dbfile), lstAllECO)
+            WriteFileList((dbfile), lstAllECO, False)
         End If
 
         ' If both reference and date changed, the list is built and the file written twice. The
@@ -103,7 +103,7 @@ Partial Friend Class frmECO
                 TName = GetPNRoot(.Text)
             End With
             dbfile = DBPath & "ECO\" & ConverRootToDocPN(TName) & ".ECO"
-            WriteFileList((dbfile), lstAllECO)
+            WriteFileList((dbfile), lstAllECO, False)
         End If
 
         ' The affected categories are refreshed only in BOM tree mode.
