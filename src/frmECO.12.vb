@@ -136,8 +136,8 @@ Partial Friend Class frmECO
         If ECOType = SUBONLY Or ECOType = EFFECTONLY Or ECOType = AUTOBOM Then
             ' The assignment file is copied only when one exists for the old revision. DBPath must
             ' end with a path separator for these paths to resolve.
-            If File.Exists(DBPath & "CONFIG\Assignments\" & oldrev & ".DAT") Then
-                FileCopy(DBPath & "CONFIG\Assignments\" & oldrev & ".DAT", DBPath & "CONFIG\Assignments\" & newrev & ".DAT")
+            If File.Exists(DBPath & "CONFIG\Assignments\" & ConverToDocPN(oldrev) & ".DAT") Then
+                FileCopy(DBPath & "CONFIG\Assignments\" & ConverToDocPN(oldrev) & ".DAT", DBPath & "CONFIG\Assignments\" & ConverToDocPN(newrev) & ".DAT")
             End If
             CurPart = GetPartAttribs(oldrev)
             CurPart.status = CmpnyECOname & " pending"

@@ -175,6 +175,7 @@ Partial Class frmECO
         'ImageList2
         '
         Me.ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList2.Images.AddStrip(CType(resources.GetObject("ImageList2.ImageStrip"), System.Drawing.Image))
         Me.ImageList2.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList2.Images.SetKeyName(0, "discuss-red6.jpg")
         Me.ImageList2.Images.SetKeyName(1, "discuss-grn6.jpg")
@@ -422,6 +423,7 @@ Partial Class frmECO
         'ImageList1
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.Images.AddStrip(CType(resources.GetObject("ImageList1.ImageStrip"), System.Drawing.Image))
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "save.ico")
         Me.ImageList1.Images.SetKeyName(1, "undo.ico")
@@ -1211,6 +1213,7 @@ Partial Class frmECO
         Me.lstChgAfctsB.Location = New System.Drawing.Point(416, 217)
         Me.lstChgAfctsB.Name = "lstChgAfctsB"
         Me.lstChgAfctsB.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.lstChgAfctsB.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
         Me.lstChgAfctsB.Size = New System.Drawing.Size(233, 144)
         Me.lstChgAfctsB.TabIndex = 37
         Me.lstChgAfctsB.Visible = False
@@ -1507,6 +1510,7 @@ Partial Class frmECO
         Me.lstChgAfcts.Location = New System.Drawing.Point(416, 202)
         Me.lstChgAfcts.Name = "lstChgAfcts"
         Me.lstChgAfcts.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.lstChgAfcts.SelectionMode = System.Windows.Forms.SelectionMode.MultiSimple
         Me.lstChgAfcts.Size = New System.Drawing.Size(233, 144)
         Me.lstChgAfcts.TabIndex = 9
         Me.lstChgAfcts.TabStop = False

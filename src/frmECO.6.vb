@@ -50,7 +50,7 @@ Partial Friend Class frmECO
 
 
     'UPGRADE_WARNING: Event Check1.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check1.MouseEnter
         ' Hovering a stock-disposition box sets HelpID. Keyboard focus does not change HelpID in
         ' these handlers, so the value kept is the one from the section the mouse last entered.
         On Error Resume Next
@@ -60,7 +60,7 @@ Partial Friend Class frmECO
     ''' Stock-disposition box. Outside edit mode it snaps back to its saved value. In edit mode it
     ''' marks the order changed, applies the exclusion rule and recolours Frame4.
     ''' </summary>
-    Private Sub Check1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check1.MouseUp
         ' Integer division maps the button to a small number: Left (&H100000) gives 1, Right gives
         ' 2 and Middle gives 4.
         Dim Button As Short = eventArgs.Button \ &H100000
@@ -103,7 +103,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check1.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         ' Integer division drops the key code held in the low 16 bits and leaves the modifier
         ' bits: Shift gives 1, Control 2 and Alt 4.
@@ -130,14 +130,14 @@ Partial Friend Class frmECO
         End If
     End Sub
     'UPGRADE_WARNING: Event Check3.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3.MouseEnter
         On Error Resume Next
         HelpID = "StockDisposition"
     End Sub
     ''' <summary>
     ''' Stock-disposition box kept in checkarray(18), handled the same way as Check1.
     ''' </summary>
-    Private Sub Check3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -165,7 +165,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -176,7 +176,7 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D1.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D1_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D1.MouseEnter
         On Error Resume Next
         ' Check3D1 to Check3D5 all set the action-required help topic.
         HelpID = "ActionRequiredBy"
@@ -185,7 +185,7 @@ Partial Friend Class frmECO
     ''' Action-required box. In edit mode it clears chkNoAction, marks a change and recolours
     ''' Frame2.
     ''' </summary>
-    Private Sub Check3D1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D1.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -209,7 +209,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D1.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -220,7 +220,7 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D10.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D10_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D10_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D10.MouseEnter
         On Error Resume Next
         ' Check3D6 to Check3D10, Check3D14 and Check3D15 all set the effect-of-change help topic.
         HelpID = "EffectOfChange"
@@ -229,7 +229,7 @@ Partial Friend Class frmECO
     ''' Effect-of-change box kept in checkarray(10). In edit mode it marks a change and recolours
     ''' Frame1.
     ''' </summary>
-    Private Sub Check3D10_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D10_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D10.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -251,7 +251,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D10_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D10_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D10.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -262,7 +262,7 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D11.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D11_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D11_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D11.MouseEnter
         On Error Resume Next
         ' Check3D11, Check3D12 and Check3D13 set the priority-class help topic.
         HelpID = "PriorityClass"
@@ -271,7 +271,7 @@ Partial Friend Class frmECO
     ''' Priority-class box kept in checkarray(11). In edit mode it enforces a single choice and
     ''' recolours Frame3.
     ''' </summary>
-    Private Sub Check3D11_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D11_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D11.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -302,7 +302,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D11_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D11_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D11.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -313,14 +313,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D12.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D12_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D12_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D12.MouseEnter
         On Error Resume Next
         HelpID = "PriorityClass"
     End Sub
     ''' <summary>
     ''' Priority-class box kept in checkarray(12), handled the same way as Check3D11.
     ''' </summary>
-    Private Sub Check3D12_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D12_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D12.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -348,7 +348,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D12_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D12_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D12.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -359,14 +359,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D13.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D13_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D13_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D13.MouseEnter
         On Error Resume Next
         HelpID = "PriorityClass"
     End Sub
     ''' <summary>
     ''' Priority-class box kept in checkarray(13), handled the same way as Check3D11.
     ''' </summary>
-    Private Sub Check3D13_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D13_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D13.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -394,7 +394,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D13_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D13_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D13.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -405,14 +405,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D14.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D14_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D14_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D14.MouseEnter
         On Error Resume Next
         HelpID = "EffectOfChange"
     End Sub
     ''' <summary>
     ''' Effect-of-change box kept in checkarray(14), handled the same way as Check3D10.
     ''' </summary>
-    Private Sub Check3D14_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D14_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D14.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -431,7 +431,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D14_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D14_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D14.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -442,14 +442,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D15.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D15_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D15_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D15.MouseEnter
         On Error Resume Next
         HelpID = "EffectOfChange"
     End Sub
     ''' <summary>
     ''' Effect-of-change box kept in checkarray(15), handled the same way as Check3D10.
     ''' </summary>
-    Private Sub Check3D15_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D15_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D15.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -468,7 +468,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D15_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D15_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D15.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -479,11 +479,11 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D2.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D2_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D2_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D2.MouseEnter
         On Error Resume Next
         HelpID = "ActionRequiredBy"
     End Sub
-    Private Sub Check3D2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D2.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -503,7 +503,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D2_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D2_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D2.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -514,14 +514,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D3.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D3_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D3_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D3.MouseEnter
         On Error Resume Next
         HelpID = "ActionRequiredBy"
     End Sub
     ''' <summary>
     ''' Action-required box kept in checkarray(3), handled the same way as Check3D1.
     ''' </summary>
-    Private Sub Check3D3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D3.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -542,7 +542,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D3_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D3_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D3.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -553,14 +553,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D4.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D4_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D4_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D4.MouseEnter
         On Error Resume Next
         HelpID = "ActionRequiredBy"
     End Sub
     ''' <summary>
     ''' Action-required box kept in checkarray(4), handled the same way as Check3D1.
     ''' </summary>
-    Private Sub Check3D4_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D4_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D4.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -581,7 +581,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D4_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D4_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D4.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -592,14 +592,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D5.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D5_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D5_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D5.MouseEnter
         On Error Resume Next
         HelpID = "ActionRequiredBy"
     End Sub
     ''' <summary>
     ''' Action-required box kept in checkarray(5), handled the same way as Check3D1.
     ''' </summary>
-    Private Sub Check3D5_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D5_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D5.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -620,7 +620,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D5_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D5_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D5.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -631,14 +631,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D6.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D6_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D6_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D6.MouseEnter
         On Error Resume Next
         HelpID = "EffectOfChange"
     End Sub
     ''' <summary>
     ''' Effect-of-change box kept in checkarray(6), handled the same way as Check3D10.
     ''' </summary>
-    Private Sub Check3D6_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D6_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D6.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -657,7 +657,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D6_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D6_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D6.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -667,14 +667,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D7.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D7_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D7_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D7.MouseEnter
         On Error Resume Next
         HelpID = "EffectOfChange"
     End Sub
     ''' <summary>
     ''' Effect-of-change box kept in checkarray(7), handled the same way as Check3D10.
     ''' </summary>
-    Private Sub Check3D7_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D7_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D7.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -693,7 +693,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D7_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D7_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D7.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -702,7 +702,7 @@ Partial Friend Class frmECO
         End If
 
     End Sub
-    Private Sub Check3D8_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D8_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D8.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -713,14 +713,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check3D8.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D8_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D8_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D8.MouseEnter
         On Error Resume Next
         HelpID = "EffectOfChange"
     End Sub
     ''' <summary>
     ''' Effect-of-change box kept in checkarray(8), handled the same way as Check3D10.
     ''' </summary>
-    Private Sub Check3D8_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D8_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D8.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -740,14 +740,14 @@ Partial Friend Class frmECO
         End If
     End Sub
     'UPGRADE_WARNING: Event Check3D9.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check3D9_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check3D9_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check3D9.MouseEnter
         On Error Resume Next
         HelpID = "EffectOfChange"
     End Sub
     ''' <summary>
     ''' Effect-of-change box kept in checkarray(9), handled the same way as Check3D10.
     ''' </summary>
-    Private Sub Check3D9_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3D9_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3D9.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -766,7 +766,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check3D9_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3D9_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3D9.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -777,7 +777,7 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check4.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check4_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check4_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check4.MouseEnter
         On Error Resume Next
         HelpID = "StockDisposition"
     End Sub
@@ -785,7 +785,7 @@ Partial Friend Class frmECO
     ''' Stock-disposition box kept in checkarray(19). Unlike the others in its section, it can stand
     ''' alongside Check1, Check3 or Check6.
     ''' </summary>
-    Private Sub Check4_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check4_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check4.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -821,7 +821,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check4_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check4_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check4.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -832,14 +832,14 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check5.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check5_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check5_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check5.MouseEnter
         On Error Resume Next
         HelpID = "StockDisposition"
     End Sub
     ''' <summary>
     ''' Stock-disposition box kept in checkarray(20), the strictest choice in its section.
     ''' </summary>
-    Private Sub Check5_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check5_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check5.MouseUp
         Dim Button As Short = eventArgs.Button \ &H100000
         Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift)
         Dim X As Single = eventArgs.X
@@ -868,7 +868,7 @@ Partial Friend Class frmECO
             End If
         End If
     End Sub
-    Private Sub Check5_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check5_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check5.KeyUp
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Shift As Short = eventArgs.KeyData \ &H10000
         On Error Resume Next
@@ -880,7 +880,7 @@ Partial Friend Class frmECO
 
     End Sub
     'UPGRADE_WARNING: Event Check6.MouseEnter may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub Check6_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Check6_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Check6.MouseEnter
         On Error Resume Next
         HelpID = "StockDisposition"
     End Sub

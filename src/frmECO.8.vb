@@ -389,8 +389,8 @@ Partial Friend Class frmECO
             If Frame3.Visible = False Then Frame3.ForeColor = System.Drawing.ColorTranslator.FromOle(&H8000&)
 
             If ECOType = 1 Then
-                ' The ECR approval is demanded only when ECOReqECR is -1.
-                If ECOReqECR = -1 Then
+                ' The ECR approval is demanded only when ECOReqECR is 1 ("Require ECR" ticked).
+                If ECOReqECR = 1 Then
                     If (ECRapprovalForECO(CurrentKey) = False) Then
                         response = MsgBox(CmpnyECOname & " requires an ECR with 'approved for " & CmpnyECOname & "' status before starting.", (vbOKOnly))
                         Me.Close()
@@ -902,7 +902,7 @@ Again1:
 
 
             ElseIf ECOType = 8 Then '2-level ECO
-                If ECOReqECR = -1 Then
+                If ECOReqECR = 1 Then
                     If (ECRapprovalForECO(CurrentKey) = False) Then
                         response = MsgBox(CmpnyECOname & " requires an ECR with 'approved for " & CmpnyECOname & "' status before starting.", MsgBoxStyle.OkOnly)
                         Me.Close()
@@ -1211,7 +1211,7 @@ Again1:
                     System.Windows.Forms.Application.DoEvents()
                 End If
             ElseIf ECOType = 7 Then  'PN SUBSTITUTION
-                If ECOReqECR = -1 Then
+                If ECOReqECR = 1 Then
                     If (ECRapprovalForECO(CurrentKey) = False) Then
                         response = MsgBox(CmpnyECOname & " requires an ECR with 'approved for " & CmpnyECOname & "' status before starting.", (vbOKOnly))
                         Me.Close()
