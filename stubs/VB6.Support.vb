@@ -83,8 +83,13 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
         End Function
 
         ''' <summary>list.Items(index) = s</summary>
+        ' As VB6's List(ListCount) = s, an index equal to the item count adds the item.
         Public Sub SetItemString(list As ListBox, index As Integer, s As String)
-            list.Items(index) = s
+            If index = list.Items.Count Then
+                list.Items.Add(s)
+            Else
+                list.Items(index) = s
+            End If
         End Sub
 
         ' 15 twips per pixel (96 dpi).
