@@ -147,7 +147,7 @@ Partial Friend Class frmConfig
 	End Sub
 	
 	
-	Private Sub lstCategory_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub lstCategory_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstCategory.SelectedIndexChanged
 		On Error Resume Next
 		If lstCategory.SelectedIndex = -1 Then Exit Sub
 		Command11.Enabled = False
@@ -191,7 +191,7 @@ Partial Friend Class frmConfig
 		Dim i As Integer = lstComps.SelectedIndex
 		lstvalue = frmNull.lstComp.Items(i).ToString
 		
-		If lstComps.Items(lstComps.SelectedIndex).ToString = Left(lstvalue, Len(lstComps.Items(lstComps.SelectedIndex))) Then
+		If lstComps.Items(lstComps.SelectedIndex).ToString = Strings.Left(lstvalue, Len(lstComps.Items(lstComps.SelectedIndex))) Then
 			If PDM1.GetLineArg(lstvalue, 3) = "V" Then chkVerify.CheckState = System.Windows.Forms.CheckState.Checked
 			txtLocation.Text = PDM1.GetLineArg(lstvalue, 4)
 			lblMac.Text = PDM1.GetLineArg(lstvalue, 2)
@@ -206,7 +206,7 @@ Partial Friend Class frmConfig
 		
 		If lstCurVer.Items(lstCurVer.SelectedIndex).ToString = "" Then Exit Sub
 		cmdDelCur.Enabled = True
-		If ((System.IO.File.Exists(PDM1.DBPath & "CONFIG\NVCURRENT\" & Left(lstCurVer.Items(lstCurVer.SelectedIndex).ToString, 5) & ".HST"))) Then ''added .hst extension.. file saved by cad  10/13/14
+		If ((System.IO.File.Exists(PDM1.DBPath & "CONFIG\NVCURRENT\" & Strings.Left(lstCurVer.Items(lstCurVer.SelectedIndex).ToString, 5) & ".HST"))) Then ''added .hst extension.. file saved by cad  10/13/14
 			cmdUpdtList.Enabled = True
 		Else
 			cmdUpdtList.Enabled = False
@@ -214,12 +214,12 @@ Partial Friend Class frmConfig
 		
 	End Sub
 	
-	Private Sub lstLog_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub lstLog_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstLog.SelectedIndexChanged
 		On Error Resume Next
 		cmdViewArchive.Enabled = True
 	End Sub
 	
-	Private Sub lstLog_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub lstLog_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstLog.DoubleClick
 		On Error Resume Next
 		cmdViewArchive_CheckStateChanged(cmdViewArchive, New System.EventArgs())
 	End Sub
@@ -325,7 +325,7 @@ Partial Friend Class frmConfig
 		lblPassword2.Visible = False
 
 		For userindex = 0 To frmNull.lstPass.Items.Count - 1
-			If lstUser.Items(lstUser.SelectedIndex).ToString & (TB) = Left(frmNull.lstPass.Items(userindex).ToString, Len(lstUser.Items(lstUser.SelectedIndex)) + 1) Then Exit For
+			If lstUser.Items(lstUser.SelectedIndex).ToString & (TB) = Strings.Left(frmNull.lstPass.Items(userindex).ToString, Len(lstUser.Items(lstUser.SelectedIndex)) + 1) Then Exit For
 		Next 
 		
 		If userindex = frmNull.lstPass.Items.Count Then Exit Sub 'nothing selected
@@ -361,12 +361,12 @@ Partial Friend Class frmConfig
 		cmdUserApply.Enabled = False
 	End Sub
 	
-	Public Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Public Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbout.Click
 		On Error Resume Next
 		frmAbout.Show()
 	End Sub
 	
-	Public Sub mnuConnect_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Public Sub mnuConnect_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuConnect.Click
 		On Error Resume Next
 		ControlLink()
 	End Sub
@@ -446,7 +446,7 @@ Partial Friend Class frmConfig
 		Dim IniFile1 As String
 
 		For k = 0 To frmNull.lstPass.Items.Count - 1 '10/21/14
-			If lblUsername.Text & (TB) = Left(frmNull.lstPass.Items(k).ToString, Len(lblUsername.Text) + 1) Then ''don't delete user who name inclues the user name you want to delete
+			If lblUsername.Text & (TB) = Strings.Left(frmNull.lstPass.Items(k).ToString, Len(lblUsername.Text) + 1) Then ''don't delete user who name inclues the user name you want to delete
 				frmNull.lstPass.Items.RemoveAt(k)
 				IniFile1 = (DBPath & "CONFIG\PCHECK2.PSW")
 				WritePassFileList(IniFile1, frmNull.lstPass, False)

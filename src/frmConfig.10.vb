@@ -130,7 +130,7 @@ Partial Friend Class frmConfig
         For x = 0 To frmNull.lstComp.Items.Count - 1
             ' Each entry keeps only the text before its first TB as the computer name. For
             ' example, "PC01" & TB & "x" gives "PC01".
-            lstComps.Items.Add(Left(frmNull.lstComp.Items.Item(x).ToString, InStr(frmNull.lstComp.Items.Item(x).ToString, TB) - 1))
+            lstComps.Items.Add(Strings.Left(frmNull.lstComp.Items.Item(x).ToString, InStr(frmNull.lstComp.Items.Item(x).ToString, TB) - 1))
         Next x
     End Sub
     Sub loadpnfile()
@@ -277,7 +277,7 @@ Partial Friend Class frmConfig
         For x = 0 To 19
             If doc(x, 0, 1) <> "" Then
                 numbuttons = numbuttons + 1
-                If doc(x, 0, 0) = Left(cmbDocType.Text, 1) Then
+                If doc(x, 0, 0) = Strings.Left(cmbDocType.Text, 1) Then
                     lstButtons.Items.Add(doc(x, 0, 1))
                 End If
             End If
@@ -372,11 +372,11 @@ Partial Friend Class frmConfig
 
         ' A and B both use full part numbers and C uses root part numbers. Any other first
         ' letter changes nothing.
-        If Left(cmbDocType.Text, 1) = "A" Then
+        If Strings.Left(cmbDocType.Text, 1) = "A" Then
             setforfullpns()
-        ElseIf Left(cmbDocType.Text, 1) = "B" Then
+        ElseIf Strings.Left(cmbDocType.Text, 1) = "B" Then
             setforfullpns()
-        ElseIf Left(cmbDocType.Text, 1) = "C" Then
+        ElseIf Strings.Left(cmbDocType.Text, 1) = "C" Then
             setforrootpns()
         End If
     End Sub
@@ -484,7 +484,7 @@ Partial Friend Class frmConfig
     End Sub
 
 
-    Private Sub frmConfig_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmConfig_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         On Error Resume Next
 

@@ -11,7 +11,7 @@ Partial Friend Class frmConfig
     ''' LocalDataPath, renamed or rewritten to the standard part-number scheme. The source files
     ''' under DBPath are only read, never written.
     ''' </summary>
-    Public Sub mnuSpecial_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub mnuSpecial_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecial.Click
         ' With On Error Resume Next, any failing step is skipped and the run carries on. A missing
         ' source folder, an unreadable file or a failed copy just leaves that output out, with no
         ' message.
@@ -179,7 +179,7 @@ Partial Friend Class frmConfig
         ' wait cursor showing.
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Public Sub mnuTOC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Public Sub mnuTOC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTOC.Click
         On Error Resume Next
         ' HelpID is cleared before the call, so no topic id set elsewhere is still in place when
         ' help opens.
@@ -192,7 +192,7 @@ Partial Friend Class frmConfig
     ''' once and returns. Unchecking raises this event again, and that second pass, with the box
     ''' unchecked, runs the exit logic below.
     ''' </summary>
-    Private Sub cmdExit_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdExit_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.CheckStateChanged
         On Error Resume Next
         Dim F As MsgBoxResult
 
@@ -383,14 +383,14 @@ Partial Friend Class frmConfig
             eventArgs.Handled = True
         End If
     End Sub
-    Private Sub txtCat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtCat_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCat.Click
         On Error Resume Next
 
         'UPGRADE_WARNING: Couldn't resolve default property of object cmdDelCat.Enabled. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
         cmdDelCat.Enabled = False
     End Sub
     'UPGRADE_WARNING: Event txtCat.KeyPress may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub txtCat_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtCat_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtCat.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         On Error Resume Next
 
@@ -404,7 +404,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
     'UPGRADE_WARNING: Event txtCat.KeyUp may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub txtCat_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtCat_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtCat.KeyUp
         Dim KeyCode As Integer = eventArgs.KeyCode
         On Error Resume Next
         ' In Add mode, Update does not depend on the text.
@@ -595,7 +595,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
     'UPGRADE_WARNING: Event txtFrom.KeyUp may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
-    Private Sub txtFrom_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtFrom_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtFrom.KeyUp
 
         On Error Resume Next
 

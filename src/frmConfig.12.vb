@@ -66,13 +66,13 @@ Partial Friend Class frmConfig
         ' The options are cut on every key, for example length 2 turns "ABC" into "AB", and
         ' raising the length later does not restore them.
         If Len(txtOptA.Text) > cfgprfxlen Then
-            txtOptA.Text = Left(txtOptA.Text, cfgprfxlen)
+            txtOptA.Text = Strings.Left(txtOptA.Text, cfgprfxlen)
         End If
         If Len(txtOptB.Text) > cfgprfxlen Then
-            txtOptB.Text = Left(txtOptB.Text, cfgprfxlen)
+            txtOptB.Text = Strings.Left(txtOptB.Text, cfgprfxlen)
         End If
         If Len(txtOptC.Text) > cfgprfxlen Then
-            txtOptC.Text = Left(txtOptC.Text, cfgprfxlen)
+            txtOptC.Text = Strings.Left(txtOptC.Text, cfgprfxlen)
         End If
 
         cmdPNApply.Enabled = True
@@ -160,7 +160,7 @@ Partial Friend Class frmConfig
         cmdPNApply.Enabled = True
     End Sub
 
-    Private Sub txtServer_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtServer_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtServer.KeyUp
         On Error Resume Next
         cmdEmailApply.Enabled = True
     End Sub
@@ -176,7 +176,7 @@ Partial Friend Class frmConfig
         cmdDelStat.Enabled = False
         cmdAddStat.Enabled = True
     End Sub
-    Private Sub txtUser_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtUser_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtUser.KeyUp
         On Error Resume Next
         cmdEmailApply.Enabled = True
     End Sub
@@ -223,12 +223,12 @@ Partial Friend Class frmConfig
             temps = frmNull.lstPass.Items(i).ToString
             ' Each record is expected as name, tab, field, tab, flags, tab and more, and the first
             ' field is shown as the user name.
-            lstUser.Items.Add(Left(temps, InStr(temps, TB) - 1))
+            lstUser.Items.Add(Strings.Left(temps, InStr(temps, TB) - 1))
             ' These two lines drop the name and the second field, leaving the flags at the front
             ' of temps.
-            temps = Right(temps, Len(temps) - InStr(temps, TB))
-            temps = Right(temps, Len(temps) - InStr(temps, TB))
-            temp2 = Left(temps, InStr(temps, TB) - 1)
+            temps = Strings.Right(temps, Len(temps) - InStr(temps, TB))
+            temps = Strings.Right(temps, Len(temps) - InStr(temps, TB))
+            temp2 = Strings.Left(temps, InStr(temps, TB) - 1)
             ' The third tab-separated field is a bit set, and bit 2 marks an editor, so "3" is
             ' counted and "1" is not.
             If (CInt(Val(temp2)) And 2) = 2 Then editorcount = editorcount + 1

@@ -160,11 +160,11 @@ Partial Friend Class frmConfig
         On Error Resume Next
         cmdECOApply1.Enabled = True
     End Sub
-    Private Sub cmdEmailTest_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdEmailTest_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdEmailTest.CheckedChanged
     End Sub
-    Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtUser.TextChanged
     End Sub
-    Private Sub txtPass_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPass_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPass.KeyUp
         On Error Resume Next
         cmdEmailApply.Enabled = True
     End Sub

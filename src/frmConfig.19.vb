@@ -31,7 +31,7 @@ Partial Friend Class frmConfig
         If Not IsUserAllowed(16) Then
             ' Removes pages from the highest index down, so each RemoveAt still hits the page it
             ' was meant for. Going upward would shift later pages left after every removal. Of
-            ' fifteen pages, only the original pages 0, 3 and 4 are left. With fewer than fifteen
+            ' fifteen pages, only the original pages 0, 1 and 2 are left. With fewer than fifteen
             ' pages a RemoveAt fails and On Error Resume Next skips it quietly.
             TabStrip1.TabPages.RemoveAt(14)
             TabStrip1.TabPages.RemoveAt(13)
@@ -43,8 +43,8 @@ Partial Friend Class frmConfig
             TabStrip1.TabPages.RemoveAt(7)
             TabStrip1.TabPages.RemoveAt(6)
             TabStrip1.TabPages.RemoveAt(5)
-            TabStrip1.TabPages.RemoveAt(2)
-            TabStrip1.TabPages.RemoveAt(1)
+            TabStrip1.TabPages.RemoveAt(4)
+            TabStrip1.TabPages.RemoveAt(3)
             LoadLogs()
             Call loadecofile()
             Call loadusers()
@@ -314,6 +314,7 @@ Partial Friend Class frmConfig
         If Not checkmincfgs() Then
             MsgBox(configmsg)
             TabStrip1.SelectedIndex = configID
+            TabStrip1_MouseClick(TabStrip1, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 0, 0, 0))
             System.Windows.Forms.Application.DoEvents()
         End If
 

@@ -369,7 +369,7 @@ Partial Friend Class frmConfig
     ''' disabled. The apply button is enabled either way, since the switch itself is a change to
     ''' save.
     ''' </summary>
-    Private Sub Check2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Check2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check2.CheckStateChanged
         On Error Resume Next
         ' If checked = yes for email permissions
         If Check2.CheckState = System.Windows.Forms.CheckState.Unchecked Then
@@ -473,7 +473,7 @@ Partial Friend Class frmConfig
     ''' <summary>
     ''' Any change to chkAutoNbr only marks the change-order settings as changed.
     ''' </summary>
-    Private Sub chkAutoNbr_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkAutoNbr_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAutoNbr.CheckStateChanged
         On Error Resume Next
         cmdECOApply.Enabled = True
     End Sub
@@ -564,7 +564,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO13_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO13_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO13.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO13.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -574,7 +574,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO14_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO14_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO14.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO14.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -584,7 +584,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO15_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO15_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO15.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO15.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -594,7 +594,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO16_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO16_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO16.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO16.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -604,7 +604,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO17_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO17_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO17.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO17.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -614,7 +614,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO18_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO18_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO18.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO18.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -624,7 +624,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO19_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO19_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO19.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO19.CheckState = System.Windows.Forms.CheckState.Checked Then
@@ -644,7 +644,7 @@ Partial Friend Class frmConfig
         End If
     End Sub
 
-    Private Sub chkECO20_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub chkECO20_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkECO20.MouseUp
         On Error Resume Next
         cmdECOApply.Enabled = True
         If chkECO20.CheckState = System.Windows.Forms.CheckState.Checked Then

@@ -99,10 +99,7 @@ Partial Friend Class frmConfig
 		cmdPNApply.Enabled = True
 	End Sub
 	
-	''' <summary>
-	''' This has no Handles clause, so it runs only if it is attached with AddHandler.
-	''' </summary>
-	Private Sub chkSecAuth_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub chkSecAuth_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkSecAuth.CheckStateChanged
 		On Error Resume Next
         cmdECOApply.Enabled = True
 	End Sub
@@ -300,19 +297,19 @@ Partial Friend Class frmConfig
         If lstButtons.Items.Count > 0 Then lstButtons.SelectedIndex = 0
         ' The first letter of the type name picks the color scheme. FromOle reads &HBBGGRR, so
         ' &HC0C0FF is a light red and &HFFC0C0 a light blue.
-        If Left(cmbDocType.Text, 1) = "A" Then
+        If Strings.Left(cmbDocType.Text, 1) = "A" Then
             cmbDocType.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
             lstButtons.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
             txtDefBut.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
             cmdBut.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
             cmdBut.ForeColor = System.Drawing.ColorTranslator.FromOle(&H80)
-        ElseIf Left(cmbDocType.Text, 1) = "B" Then
+        ElseIf Strings.Left(cmbDocType.Text, 1) = "B" Then
             cmbDocType.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFC0C0)
             lstButtons.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFC0C0)
             txtDefBut.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFC0C0)
             cmdBut.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFC0C0)
             cmdBut.ForeColor = System.Drawing.ColorTranslator.FromOle(&H800000)
-        ElseIf Left(cmbDocType.Text, 1) = "C" Then
+        ElseIf Strings.Left(cmbDocType.Text, 1) = "C" Then
             cmbDocType.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
             lstButtons.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
             txtDefBut.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0C0)
@@ -437,10 +434,10 @@ Public Function checkminfields() As Boolean
     ' path, which is used as is; otherwise the path is relative to DBPath. For example, "Docs"
     ' becomes DBPath & "Docs\", and "C:\Docs" becomes "C:\Docs\".
     If Len(txtAPath.Text) > 0 Then
-        If Left(txtAPath.Text, 1) = "\" Then
-            txtAPath.Text = Right(txtAPath.Text, Len(txtAPath.Text) - 1)
+        If Strings.Left(txtAPath.Text, 1) = "\" Then
+            txtAPath.Text = Strings.Right(txtAPath.Text, Len(txtAPath.Text) - 1)
         End If
-        If Right(txtAPath.Text, 1) <> "\" Then
+        If Strings.Right(txtAPath.Text, 1) <> "\" Then
             txtAPath.Text = txtAPath.Text & "\"
         End If
         If Mid(txtAPath.Text, 2, 1) = ":" Then
@@ -465,10 +462,10 @@ Public Function checkminfields() As Boolean
     ' This is always true here because of the appended "\". An empty secondary folder ends up
     ' checked as DBPath & "\".
     If Len(txtBPath.Text) > 0 Then
-        If Left(txtBPath.Text, 1) = "\" Then
-            txtBPath.Text = Right(txtBPath.Text, Len(txtBPath.Text) - 1)
+        If Strings.Left(txtBPath.Text, 1) = "\" Then
+            txtBPath.Text = Strings.Right(txtBPath.Text, Len(txtBPath.Text) - 1)
         End If
-        If Right(txtBPath.Text, 1) <> "\" Then
+        If Strings.Right(txtBPath.Text, 1) <> "\" Then
             txtBPath.Text = txtBPath.Text & "\"
         End If
         If Mid(txtBPath.Text, 2, 1) = ":" Then
@@ -490,12 +487,12 @@ Public Function checkminfields() As Boolean
     End If
 
     ' Extensions are stored with a leading dot, so "dwg" becomes ".dwg". Blank entries stay blank.
-    If Len(txtAExt1.Text) > 0 And Left(txtAExt1.Text, 1) <> "." Then txtAExt1.Text = "." & txtAExt1.Text
-    If Len(txtAExt2.Text) > 0 And Left(txtAExt2.Text, 1) <> "." Then txtAExt2.Text = "." & txtAExt2.Text
-    If Len(txtAExt3.Text) > 0 And Left(txtAExt3.Text, 1) <> "." Then txtAExt3.Text = "." & txtAExt3.Text
-    If Len(txtBExt1.Text) > 0 And Left(txtBExt1.Text, 1) <> "." Then txtBExt1.Text = "." & txtBExt1.Text
-    If Len(txtBExt2.Text) > 0 And Left(txtBExt2.Text, 1) <> "." Then txtBExt2.Text = "." & txtBExt2.Text
-    If Len(txtBExt3.Text) > 0 And Left(txtBExt3.Text, 1) <> "." Then txtBExt3.Text = "." & txtBExt3.Text
+    If Len(txtAExt1.Text) > 0 And Strings.Left(txtAExt1.Text, 1) <> "." Then txtAExt1.Text = "." & txtAExt1.Text
+    If Len(txtAExt2.Text) > 0 And Strings.Left(txtAExt2.Text, 1) <> "." Then txtAExt2.Text = "." & txtAExt2.Text
+    If Len(txtAExt3.Text) > 0 And Strings.Left(txtAExt3.Text, 1) <> "." Then txtAExt3.Text = "." & txtAExt3.Text
+    If Len(txtBExt1.Text) > 0 And Strings.Left(txtBExt1.Text, 1) <> "." Then txtBExt1.Text = "." & txtBExt1.Text
+    If Len(txtBExt2.Text) > 0 And Strings.Left(txtBExt2.Text, 1) <> "." Then txtBExt2.Text = "." & txtBExt2.Text
+    If Len(txtBExt3.Text) > 0 And Strings.Left(txtBExt3.Text, 1) <> "." Then txtBExt3.Text = "." & txtBExt3.Text
 
     checkminfields = True
 

@@ -17,7 +17,7 @@ Partial Friend Class frmConfig
 
         Dim i, j, k, l, ind, x As Integer
 
-        ' Bounds of 20 give 21 entries per dimension; only slots 0-19 and indexes 0-17 are copied
+        ' Bounds of 20 give 21 entries per dimension; only slots 0-19 and indexes 0-20 are copied
         ' back.
         Dim tempdoc(20, 2, 20) As String
 
@@ -45,7 +45,7 @@ Partial Friend Class frmConfig
                     ' one, because of Exit For. j counts matches across every document type, so
                     ' doc is rebuilt in combo order, then list order within each type.
                     If lstButtons.Items(x).ToString = doc(k, 0, 1) Then
-                        For ind = 0 To 17
+                        For ind = 0 To 20
                             tempdoc(j, 0, ind) = doc(k, 0, ind)
                             tempdoc(j, 1, ind) = doc(k, 1, ind)
                         Next ind
@@ -57,13 +57,13 @@ Partial Friend Class frmConfig
         Next i
         ' doc is fully cleared first, so slots with no matching button end up empty.
         For l = 0 To 19
-            For ind = 0 To 17
+            For ind = 0 To 20
                 doc(l, 0, ind) = ""
                 doc(l, 1, ind) = ""
             Next ind
         Next l
         For l = 0 To 19
-            For ind = 0 To 17
+            For ind = 0 To 20
                 doc(l, 0, ind) = tempdoc(l, 0, ind)
                 doc(l, 1, ind) = tempdoc(l, 1, ind)
             Next ind
@@ -86,7 +86,7 @@ Partial Friend Class frmConfig
 
     End Sub
 
-    Private Sub cmdCatApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdCatApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCatApply.Click
 
         On Error Resume Next
 
@@ -165,7 +165,7 @@ Partial Friend Class frmConfig
 
     End Sub
 
-    Private Sub cmdCatCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdCatCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCatCancel.Click
 
         On Error Resume Next
 
@@ -430,7 +430,7 @@ Partial Friend Class frmConfig
 
     End Sub
 
-    Private Sub cmdECOSample_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdECOSample_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdECOSample.CheckStateChanged
 
         On Error Resume Next
 
@@ -438,7 +438,7 @@ Partial Friend Class frmConfig
 
     End Sub
 
-    Private Sub cmdEmailApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdEmailApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEmailApply.Click
 
         On Error Resume Next
 
@@ -511,7 +511,7 @@ Partial Friend Class frmConfig
 
     End Sub
 
-    Private Sub cmdEmailTest_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdEmailTest_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEmailTest.CheckStateChanged
 
         On Error Resume Next
 

@@ -328,7 +328,7 @@ Partial Friend Class frmConfig
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 
-	Private Sub cmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUpdate.Click
 
 		On Error Resume Next
 
@@ -434,7 +434,7 @@ Partial Friend Class frmConfig
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 
-	Private Sub cmdViewArchive_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmdViewArchive_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdViewArchive.CheckStateChanged
 		Dim LogName As String
 		Dim filename As String
 		Dim n As Short

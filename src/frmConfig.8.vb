@@ -413,11 +413,11 @@ Partial Friend Class frmConfig
         ' This reads SelectedIndex after the move, and turns the button off once it is below 7.
         If lstSrcCode.SelectedIndex < 7 Then Command9.Enabled = False
 	End Sub
-	Private Sub frmConfig_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub frmConfig_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 		On Error Resume Next
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
-	Private Sub frmConfig_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub frmConfig_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		On Error Resume Next
 		Me.Height = 452
 		Me.Width = 523
@@ -451,11 +451,10 @@ Partial Friend Class frmConfig
         txtEngGuide2.Text = PDM1.LoadStrParam("Eng Guide2=", lstFile)
         txtRef1.Text = PDM1.LoadStrParam("Ref Title1=", lstFile)
         txtRef2.Text = PDM1.LoadStrParam("Ref Title2=", lstFile)
-        ' The account, password and database name are read with LoadStrPassParam, unlike the other
-        ' keys.
+        ' The account and password are read with LoadStrPassParam, unlike the other keys.
         txtDomain.Text = PDM1.LoadStrPassParam("AdmAct=", lstFile)
         txtDomPass.Text = PDM1.LoadStrPassParam("AdmPass=", lstFile)
-        txtDBName.Text = PDM1.LoadStrPassParam("DB Name=", lstFile)
+        txtDBName.Text = PDM1.LoadStrParam("DB Name=", lstFile)
         ' Domain access is on only when both the account and the password are non-empty.
         ' SetDomAccess runs after this, so it sees the final check state.
         If txtDomain.Text <> "" And txtDomPass.Text <> "" Then

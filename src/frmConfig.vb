@@ -68,11 +68,7 @@ Partial Friend Class frmConfig
 	''' compile error, and a value such as 40000 raises OverflowException at run time.
 	''' </summary>
 	Dim temprevlen As Short
-	''' <summary>
-	''' Declared without bounds, so the array is Nothing until it is ReDimmed; indexing it or
-	''' reading its Length first throws NullReferenceException.
-	''' </summary>
-	Dim doccolors() As System.Drawing.Color
+	Dim doccolors(2) As System.Drawing.Color
 	''' <summary>
 	''' Color equality compares the known-colour identity and name as well as the ARGB value, so
 	''' Color.Red is not equal to Color.FromArgb(255, 0, 0); compare ToArgb() results when only the
