@@ -315,9 +315,9 @@ ErrHandler:
         On Error Resume Next
         Dim tempstr As String
         Dim stpos As Integer
-        ' The result is upper-cased, so "C:\Data\a.txt" gives "A.TXT". Only "\" counts as a
-        ' separator.
-        tempstr = UCase(inpath)
+        ' The result is upper-cased, so "C:\Data\a.txt" gives "A.TXT". "/" (Mono's file lists)
+        ' counts as a separator as "\" does.
+        tempstr = Replace(UCase(inpath), "/", "\")
         stpos = InStrRev(tempstr, "\")
         If stpos = 0 Then
             getfilefrompath = tempstr

@@ -338,7 +338,7 @@ Partial Friend Class frmConfig
             ' 1 Mod 2 = 1, so chkECO1 is checked; Int(4 / 3) = 1, so chkECO11 is checked. Values 0
             ' to 5 keep both results at 0 or 1, the Unchecked and Checked values.
             chkECO1.CheckState = CInt(ECOVALUE Mod 3 Mod 2)
-            chkECO6.CheckState = CInt(ECOVALUE Mod 3 \ 2)
+            chkECO6.CheckState = CInt((ECOVALUE Mod 3) \ 2)
             chkECO11.CheckState = CInt(Int(ECOVALUE / 3))
             ' chkECO16 is set to the opposite of chkECO11, so a named approver always ends up with
             ' exactly one box of this pair checked.
@@ -352,7 +352,7 @@ Partial Friend Class frmConfig
         If txtECO2.Text <> "" Then
             ECOVALUE = PDM1.LoadIntParam("Approval 2 req=", lstFile)
             chkECO2.CheckState = CInt(ECOVALUE Mod 3 Mod 2)
-            chkECO7.CheckState = CInt(ECOVALUE Mod 3 \ 2)
+            chkECO7.CheckState = CInt((ECOVALUE Mod 3) \ 2)
             chkECO12.CheckState = CInt(Int(ECOVALUE / 3))
             chkECO17.CheckState = 1 - chkECO12.CheckState
         Else
@@ -364,7 +364,7 @@ Partial Friend Class frmConfig
         If txtECO3.Text <> "" Then
             ECOVALUE = PDM1.LoadIntParam("Approval 3 req=", lstFile)
             chkECO3.CheckState = CInt(ECOVALUE Mod 3 Mod 2)
-            chkECO8.CheckState = CInt(ECOVALUE Mod 3 \ 2)
+            chkECO8.CheckState = CInt((ECOVALUE Mod 3) \ 2)
             chkECO13.CheckState = CInt(Int(ECOVALUE / 3))
             chkECO18.CheckState = 1 - chkECO13.CheckState
         Else
@@ -376,7 +376,7 @@ Partial Friend Class frmConfig
         If txtECO4.Text <> "" Then
             ECOVALUE = PDM1.LoadIntParam("Approval 4 req=", lstFile)
             chkECO4.CheckState = CInt(ECOVALUE Mod 3 Mod 2)
-            chkECO9.CheckState = CInt(ECOVALUE Mod 3 \ 2)
+            chkECO9.CheckState = CInt((ECOVALUE Mod 3) \ 2)
             chkECO14.CheckState = CInt(Int(ECOVALUE / 3))
             chkECO19.CheckState = 1 - chkECO14.CheckState
         Else
@@ -388,7 +388,7 @@ Partial Friend Class frmConfig
         If txtECO5.Text <> "" Then
             ECOVALUE = PDM1.LoadIntParam("Approval 5 req=", lstFile)
             chkECO5.CheckState = CInt(ECOVALUE Mod 3 Mod 2)
-            chkECO10.CheckState = CInt(ECOVALUE Mod 3 \ 2)
+            chkECO10.CheckState = CInt((ECOVALUE Mod 3) \ 2)
             chkECO15.CheckState = CInt(Int(ECOVALUE / 3))
             chkECO20.CheckState = 1 - chkECO15.CheckState
         Else
