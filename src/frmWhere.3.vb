@@ -10,7 +10,7 @@ Imports Microsoft.VisualBasic.Compatibility
 
 Partial Friend Class frmWhere
     Inherits System.Windows.Forms.Form
-    Private Sub cmdSearch_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdSearch_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSearch.CheckStateChanged
         Dim arr(5) As Object
         ' With On Error Resume Next, a runtime error in any statement below is skipped and
         ' execution goes on with the next statement, so a failing file read or lookup does not
@@ -328,7 +328,7 @@ nextbom:
                                     Else
                                         sPn = ", Rev " & sPn
                                     End If
-                                    pnx = Space(n) & GetPNRoot(pnx) & sPn
+                                    pnx = Space(GetIndents(pnx)) & GetPNRoot(pnx) & sPn
                                 End If
                                 ' arr is reused for every row; a slot not written for a row, such
                                 ' as arr(0) with icons off, keeps the value of the previous row.
@@ -337,7 +337,7 @@ nextbom:
                                 arr(4) = ltdesc
                                 arr(5) = pn
                                 GridWhr.Rows.Add(arr)
-                                GridWhr.Item(1, GridWhr.Rows.Count - 1).Style.BackColor = GetStatColor(ReturnStatus(pnx))
+                                GridWhr.Item(1, GridWhr.Rows.Count - 1).Style.BackColor = GetStatColor(ReturnStatus(pn))
                                 ltint = ltint + 1
                                 pnx = GetLineArg(line, ltint)
                             End While
@@ -349,12 +349,12 @@ nextbom:
                 Next i
 
                 ' Bottom-up pass filling column 3 with the second field of a BOM line. The BOM
-                ' named by the text in cell 4 is searched for the line whose first field equals
-                ' pnx.
+                ' named in cell 5 (its depth is the indent of cell 1) is searched for the line
+                ' whose first field equals pnx.
                 For i = GridWhr.RowCount - 1 To 0 Step -1
-                    sPn = GridWhr.Rows(i).Cells(4).Value.ToString
+                    sPn = GridWhr.Rows(i).Cells(1).Value.ToString
                     BOMLeng = GetIndents(sPn)              'if the part number matches look over the list to see if it has a bustart symbol above it
-                    sPn = Trim(sPn)
+                    sPn = GridWhr.Rows(i).Cells(5).Value.ToString
                     LoadBOMfile(sPn, lstBOM)
                     ' The last row, and any row indented at least as deep as the row below it, is
                     ' looked up by WhereKey; a shallower row is looked up by the name of the row
@@ -391,8 +391,9 @@ nextbom:
             End If
         ElseIf TabStrip1.SelectedTab.Name = TabPage3.Name Then                          ' For Part name or description
 
-            ' IncludeRev is not restored before this handler returns, so later part-number and
-            ' list searches run with revisions shown.
+            ' Revisions are shown for the text search only; IncludeRev is restored at the end of
+            ' this branch.
+            Dim keeprev As Boolean = IncludeRev
             IncludeRev = True
             ' k False: every matching line adds a row, so a part matching on several lines, or in
             ' both description and notes, appears more than once.
@@ -695,6 +696,7 @@ nextj:
                     lblSearch.Text = "Search Complete.  '" & Text2.Text & "'" & " not found in any Part Number."
                 End If
             End If
+            IncludeRev = keeprev
 
         ElseIf TabStrip1.SelectedTab.Name = TabPage2.Name Then                         ' For compliance, assignments, uom, source code and status
 

@@ -4,7 +4,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6.Support
 Partial Friend Class frmWhere
 	Inherits System.Windows.Forms.Form
 	
-	Private Sub cmdSearch_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub cmdSearch_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles cmdSearch.KeyUp
 		Dim KeyCode As Integer = eventArgs.KeyCode
 		On Error Resume Next
 		' Key code 112 is F1.
@@ -13,13 +13,13 @@ Partial Friend Class frmWhere
 		End If
 	End Sub
 	
-	Private Sub cmdSearch_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub cmdSearch_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdSearch.MouseMove
 		On Error Resume Next
 		' Hovering chooses the help topic that F1 then opens.
 		PDM1.HelpID = "WhereUsedUtility"
 	End Sub
 	
-	Private Sub cmdCancel_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cmdCancel_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.CheckStateChanged
 		On Error Resume Next
 		' FormClosing calls this handler too. closeflag is set just before Me.Close, so the Close
 		' that this handler raises returns here and stops instead of calling Close again.
@@ -138,7 +138,7 @@ Partial Friend Class frmWhere
 
     End Sub
 	
-	Private Sub cmdCancel_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+	Private Sub cmdCancel_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles cmdCancel.KeyUp
 		Dim KeyCode As Integer = eventArgs.KeyCode
 		On Error Resume Next
 		If KeyCode = 112 Then
@@ -146,7 +146,7 @@ Partial Friend Class frmWhere
 		End If
 	End Sub
 	
-	Private Sub frmWhere_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+	Private Sub frmWhere_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		On Error Resume Next
 		' Reuses the Cancel logic. During a search this only asks the search loop to stop.
 		cmdCancel_CheckStateChanged(cmdCancel, New System.EventArgs())
@@ -157,7 +157,7 @@ Partial Friend Class frmWhere
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 	End Sub
 	
-	Private Sub frmWhere_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub frmWhere_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		On Error Resume Next
 		closeflag = False
         ' Puts the window against the right edge of the primary screen, centred vertically. The
@@ -240,7 +240,7 @@ Partial Friend Class frmWhere
 
     End Sub
 	
-	Private Sub frmWhere_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub frmWhere_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 		On Error Resume Next
 		
 		' The grid takes all the height except 315 pixels. The controls below are stacked in order
@@ -257,22 +257,22 @@ Partial Friend Class frmWhere
 
     End Sub
 	
-	Private Sub Label1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub Label1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Label1.MouseMove
 		On Error Resume Next
 		PDM1.HelpID = "WhereUsedUtility"
 	End Sub
 	
-	Private Sub Label2_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub Label2_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Label2.MouseMove
 		On Error Resume Next
 		PDM1.HelpID = "WhereUsedUtility"
 	End Sub
 	
-	Private Sub lblSearch_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub lblSearch_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lblSearch.MouseMove
 		On Error Resume Next
 		PDM1.HelpID = "WhereUsedUtility"
 	End Sub
 	
-	Public Sub mnuClip_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Public Sub mnuClip_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuClip.Click
 		Dim tmpstr As String
 		Dim i As Integer
 		On Error Resume Next
@@ -291,11 +291,11 @@ Partial Friend Class frmWhere
 			For i = 0 To GridWhr.Rows.Count - 1
 				' Tab-separated, with a 1-based row number. Trim removes the leading space that
 				' Str gives positive numbers, e.g. Str(3) is " 3".
-				tmpstr = tmpstr & Trim(Str(i + 1)) & PDM1.TB & GridWhr.Rows(i).Cells(1).Value.ToString() & PDM1.TB & GridWhr.Rows(i).Cells(2).Value.ToString() & PDM1.TB & GridWhr.Rows(i).Cells(3).Value.ToString() & PDM1.TB & GridWhr.Rows(i).Cells(4).Value.ToString() & PDM1.CRLF
+				tmpstr = tmpstr & Trim(Str(i + 1)) & PDM1.TB & GridWhr.Rows(i).Cells(1).Value.ToString() & PDM1.TB & GridWhr.Rows(i).Cells(2).Value & PDM1.TB & GridWhr.Rows(i).Cells(3).Value & PDM1.TB & GridWhr.Rows(i).Cells(4).Value & PDM1.CRLF
 			Next i
 		Else
 			For i = 0 To GridWhr.Rows.Count - 1
-				tmpstr = tmpstr & Trim(Str(i + 1)) & PDM1.TB & GridWhr.Rows(i).Cells(1).Value.ToString() & PDM1.TB & GridWhr.Rows(i).Cells(4).Value.ToString() & PDM1.CRLF
+				tmpstr = tmpstr & Trim(Str(i + 1)) & PDM1.TB & GridWhr.Rows(i).Cells(1).Value.ToString() & PDM1.TB & GridWhr.Rows(i).Cells(4).Value & PDM1.CRLF
 			Next i
 		End If
 		' Removes the final two characters, which are the CRLF ending the last line. With no rows,
@@ -305,7 +305,7 @@ Partial Friend Class frmWhere
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
 	
-	Public Sub mnuPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Public Sub mnuPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuPrint.Click
 		Dim i As Integer
 		Dim tmpstr As String
 		On Error Resume Next
@@ -330,13 +330,13 @@ Partial Friend Class frmWhere
 				frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 				frmNull.lstTemp.Items.Add("Part number: " & Text1.Text & ", " & PDM1.ReturnDescription(Text1.Text))
 			Else
-				If chkAllBOMs.CheckState = 3 Then
+				If Check3.CheckState = System.Windows.Forms.CheckState.Checked Then
 					frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 					frmNull.lstTemp.Items.Add("Report: Where used in all BOMS of all Product Categories")
 					frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 					frmNull.lstTemp.Items.Add("Part number: " & Text1.Text & ", " & PDM1.ReturnDescription(Text1.Text))
 				Else
-					If chkAllBOMs.CheckState = System.Windows.Forms.CheckState.Indeterminate Then
+					If Check2.CheckState = System.Windows.Forms.CheckState.Checked Then
 						frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 						frmNull.lstTemp.Items.Add("Report: Where used in all BOMs of Category: " & lblCat.Text)
 						frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
@@ -344,20 +344,20 @@ Partial Friend Class frmWhere
 					End If
 				End If
 			End If
-		ElseIf TabStrip1.SelectedTab.Name = TabPage2.Name Then 'More-Info Search
-			If chkAllBOMs.CheckState = 5 Then
+		ElseIf TabStrip1.SelectedTab.Name = TabPage3.Name Then 'More-Info Search
+			If Check5.CheckState = System.Windows.Forms.CheckState.Checked Then
 				frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 				frmNull.lstTemp.Items.Add("Report: Text used in Part Number More-Info Fields")
 				frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 				frmNull.lstTemp.Items.Add("Text: " & Text2.Text)
 			Else
-				If chkAllBOMs.CheckState = 6 Then
+				If Check6.CheckState = System.Windows.Forms.CheckState.Checked Then
 					frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 					frmNull.lstTemp.Items.Add("Report: Text used in Part Number Supplier Info Fields")
 					frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 					frmNull.lstTemp.Items.Add("Text: " & Text2.Text)
 				Else
-					If chkAllBOMs.CheckState = 7 Then
+					If Check7.CheckState = System.Windows.Forms.CheckState.Checked Then
 						frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 						frmNull.lstTemp.Items.Add("Report: Text used in Supplier Data Fields")
 						frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
@@ -365,26 +365,26 @@ Partial Friend Class frmWhere
 					End If
 				End If
 			End If
-		ElseIf TabStrip1.SelectedTab.Name = TabPage3.Name Then 
-			If chkAllBOMs.CheckState = 8 Then
+		ElseIf TabStrip1.SelectedTab.Name = TabPage2.Name Then 
+			If Check8.CheckState = System.Windows.Forms.CheckState.Checked Then
 				frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 				frmNull.lstTemp.Items.Add("Report: Search all Part Number Statuses")
 				frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 				frmNull.lstTemp.Items.Add("Status: " & cmbList.Text)
 			Else
-				If chkAllBOMs.CheckState = 9 Then
+				If Check9.CheckState = System.Windows.Forms.CheckState.Checked Then
 					frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 					frmNull.lstTemp.Items.Add("Report: Search all Part Number Source Codes")
 					frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 					frmNull.lstTemp.Items.Add("Source Code: " & cmbList.Text)
 				Else
-					If chkAllBOMs.CheckState = 10 Then
+					If Check10.CheckState = System.Windows.Forms.CheckState.Checked Then
 						frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 						frmNull.lstTemp.Items.Add("Report: Search all Part Number Compliences")
 						frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
 						frmNull.lstTemp.Items.Add("Compliance: " & cmbList.Text)
 					Else
-						If chkAllBOMs.CheckState = 11 Then
+						If Check11.CheckState = System.Windows.Forms.CheckState.Checked Then
 							frmNull.lstTemp.Items.Add(PDM1.CmpnyNm & ", " & Today & ", " & TimeOfDay)
 							frmNull.lstTemp.Items.Add("Report: Search all Part Number Assignees")
 							frmNull.lstTemp.Items.Add("-------------------------------------------------------------")
@@ -401,12 +401,12 @@ Partial Friend Class frmWhere
 		' columns are included only when ColQty is shown.
 		If ColQty.Visible Then
 			For i = 0 To GridWhr.Rows.Count - 1
-				tmpstr = Trim(Str(i + 1)) & ", " & GridWhr.Rows(i).Cells(1).Value.ToString() & ", " & GridWhr.Rows(i).Cells(2).Value.ToString() & ", " & GridWhr.Rows(i).Cells(3).Value.ToString() & ", " & GridWhr.Rows(i).Cells(4).Value.ToString()
+				tmpstr = Trim(Str(i + 1)) & ", " & GridWhr.Rows(i).Cells(1).Value.ToString() & ", " & GridWhr.Rows(i).Cells(2).Value & ", " & GridWhr.Rows(i).Cells(3).Value & ", " & GridWhr.Rows(i).Cells(4).Value
 				frmNull.lstTemp.Items.Add(tmpstr)
 			Next i
 		Else
 			For i = 0 To GridWhr.Rows.Count - 1
-				tmpstr = Trim(Str(i + 1)) & ", " & GridWhr.Rows(i).Cells(1).Value.ToString() & ", " & GridWhr.Rows(i).Cells(4).Value.ToString()
+				tmpstr = Trim(Str(i + 1)) & ", " & GridWhr.Rows(i).Cells(1).Value.ToString() & ", " & GridWhr.Rows(i).Cells(4).Value
 				frmNull.lstTemp.Items.Add(tmpstr)
 			Next i
 		End If
@@ -417,7 +417,7 @@ Partial Friend Class frmWhere
 		
 	End Sub
 	
-	Private Sub cmdCancel_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+	Private Sub cmdCancel_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdCancel.MouseMove
 		' MouseButtons.Left is &H100000, so this gives 1 for left, 2 for right and 4 for middle.
 		Dim Button As Integer = eventArgs.Button \ &H100000
 		Dim X As Single = eventArgs.X

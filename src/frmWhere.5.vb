@@ -84,13 +84,13 @@ Partial Friend Class frmWhere
         End If
     End Sub
 
-    Private Sub Text1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Text1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1.DoubleClick
         On Error Resume Next
         Text1.SelectionStart = 0
         Text1.SelectionLength = Len(Text1.Text)
     End Sub
 
-    Private Sub Text1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Text1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles Text1.KeyPress
         ' Each character is upper-cased while no search runs, so part numbers are always entered
         ' in capitals. A KeyAscii of 0 marks the key as handled so it is dropped.
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
@@ -102,7 +102,7 @@ Partial Friend Class frmWhere
         End If
     End Sub
 
-    Private Sub Text1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Text1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Text1.KeyUp
         Dim KeyCode As Integer = CInt(eventArgs.KeyCode)
         On Error Resume Next
         ' 112 is the F1 key code, the same key GridWhr_KeyUp tests as Keys.F1.
@@ -139,11 +139,11 @@ Partial Friend Class frmWhere
         lblSearch.Text = ""
     End Sub
 
-    Private Sub Text1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Text1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Text1.MouseMove
         On Error Resume Next
         HelpID = "WhereUsedUtility"
     End Sub
-    Private Sub Text2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Text2_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Text2.TextChanged
         On Error Resume Next
         If Text2.Text <> "" And (Check5.CheckState + Check6.CheckState + Check7.CheckState + Check12.CheckState + Check13.CheckState > 0) Then
             Me.cmdSearch.Enabled = True
@@ -152,7 +152,7 @@ Partial Friend Class frmWhere
         lblSearch.Text = ""
     End Sub
 
-    Private Sub txtRev_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtRev_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRev.KeyPress
         Dim KeyAscii As Integer = Asc(e.KeyChar)
         On Error Resume Next
         If searchinprogress = False Then KeyAscii = Asc(UCase(Chr(KeyAscii)))
@@ -162,7 +162,7 @@ Partial Friend Class frmWhere
         End If
     End Sub
 
-    Private Sub txtRev_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtRev_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtRev.KeyUp
         Dim KeyCode As Integer = CInt(eventArgs.KeyCode)
         On Error Resume Next
         If KeyCode = 112 Then
@@ -204,7 +204,7 @@ Partial Friend Class frmWhere
             End If
             If IsListedPN(text) And (chkAllBOMs.CheckState + Check2.CheckState + Check3.CheckState + Check4.CheckState > 0) Then
                 Me.cmdSearch.Enabled = True
-                WhereKey = Text1.Text
+                WhereKey = text
             Else : Me.cmdSearch.Enabled = False
             End If
             ' The quantity and status columns apply only to part searches. The other two tabs hide
@@ -390,7 +390,7 @@ Partial Friend Class frmWhere
         End If
     End Sub
 
-    Private Sub Text1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Text1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1.TextChanged
 
     End Sub
 
@@ -517,18 +517,18 @@ Partial Friend Class frmWhere
         End If
     End Sub
 
-    Private Sub cmbList_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbList_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbList.DropDown
         On Error Resume Next
         ' The status colour is saved while the list is open and restored by DropDownClosed. This
         ' relies on DropDown always firing before DropDownClosed.
         currentstatcolor = cmbList.BackColor
         cmbList.BackColor = White
     End Sub
-    Private Sub cmbList_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbList_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbList.DropDownClosed
         On Error Resume Next
         cmbList.BackColor = currentstatcolor
     End Sub
-    Private Sub cmdSearch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSearch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.CheckedChanged
 
     End Sub
 End Class

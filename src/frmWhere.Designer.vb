@@ -1,7 +1,52 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmWhere
     Inherits System.Windows.Forms.Form
 
 #Region "Windows Form Designer generated code "
+    <System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
+        MyBase.New()
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+        'Blank placeholder images: job and supplier rows show image 2.
+        ImageList1.Images.AddRange(New Image() {New Bitmap(16, 16), New Bitmap(16, 16), New Bitmap(16, 16)})
+    End Sub
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)
+        If Disposing Then
+            If Not components Is Nothing Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(Disposing)
+    End Sub
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Public ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
+    Public WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents mnuClip As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents cmdCancel As System.Windows.Forms.CheckBox
+    Public WithEvents lstSearch As System.Windows.Forms.ListBox
+    Public WithEvents lstParts As System.Windows.Forms.ListBox
+    Public WithEvents chkLatest As System.Windows.Forms.CheckBox
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents File1 As Microsoft.VisualBasic.Compatibility.VB6.FileListBox
+    Public WithEvents lstBOM As System.Windows.Forms.ListBox
+    Public WithEvents lstSorted As System.Windows.Forms.ListBox
+    Public WithEvents lstFile As System.Windows.Forms.ListBox
+    Public WithEvents lstFileSorted As System.Windows.Forms.ListBox
+    Public WithEvents lstTemp As System.Windows.Forms.ListBox
+    Public WithEvents ProgBar As System.Windows.Forms.ProgressBar
+    Public WithEvents List2 As System.Windows.Forms.ListBox
+    Public WithEvents Frame As Microsoft.VisualBasic.Compatibility.VB6.GroupBoxArray
+    Friend WithEvents colIcon As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents GWpn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents GWdesc As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PNwhole As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmWhere))

@@ -2,6 +2,8 @@ Imports VB = Microsoft.VisualBasic
 Imports System.IO
 Partial Friend Class frmWhere
     Inherits System.Windows.Forms.Form
+    Private cancelflag As Boolean
+    Private closeflag As Boolean
     ''' <summary>
     ''' Searches every *.BOM file in the boms folder and adds the matches to grdout, which is not
     ''' cleared here. With chkqty checked, lines are matched on quantity against WhereQty. Otherwise
@@ -412,7 +414,7 @@ Partial Friend Class frmWhere
     ''' chkAllBOMs, Check2, Check3 and Check4 act as one exclusive scope choice. chkLatest is shown
     ''' only for the all-BOMs scope.
     ''' </summary>
-    Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Check1_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkAllBOMs.CheckStateChanged
         On Error Resume Next
 
         If chkAllBOMs.CheckState = 1 Then
@@ -427,7 +429,7 @@ Partial Friend Class frmWhere
     ''' <summary>
     ''' F1 opens help for the topic last set in HelpID by the MouseMove handlers.
     ''' </summary>
-    Private Sub Check1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check1_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles chkAllBOMs.KeyUp
         Dim KeyCode As Integer = eventArgs.KeyCode
         On Error Resume Next
 
@@ -435,7 +437,7 @@ Partial Friend Class frmWhere
             LaunchUserHelp()
         End If
     End Sub
-    Private Sub Check1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check1_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAllBOMs.MouseMove
         On Error Resume Next
 
         ' Hovering sets the help topic used when F1 is pressed.
@@ -445,7 +447,7 @@ Partial Friend Class frmWhere
     ''' If the click left no scope box checked, chkAllBOMs is checked again so that a scope stays
     ''' selected.
     ''' </summary>
-    Private Sub Check1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check1_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkAllBOMs.MouseUp
         On Error Resume Next
 
         ' The CheckState values are added as integers (0 unchecked, 1 checked), so the sum is 0
@@ -458,7 +460,7 @@ Partial Friend Class frmWhere
     ''' Check8 to Check11, ChkUOM and chkECO each pick a list filter. Selecting one clears the
     ''' others and reloads cmbList.
     ''' </summary>
-    Private Sub Check10_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check10_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check10.MouseUp
         On Error Resume Next
 
         ' Returns cmbList to plain drawing and a white background before it is refilled.
@@ -490,7 +492,7 @@ Partial Friend Class frmWhere
     ''' <summary>
     ''' Fills cmbList with assignee groups taken from frmNull.lstPass.
     ''' </summary>
-    Private Sub Check11_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check11_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check11.MouseUp
         On Error Resume Next
 
         Dim i As Integer
@@ -534,7 +536,7 @@ Partial Friend Class frmWhere
         End If
         lblSearch.Text = ""
     End Sub
-    Private Sub Check12_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check12_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check12.MouseUp
         On Error Resume Next
 
         ' Search needs text in Text2 and at least one of Check5, Check6, Check7, Check12 or
@@ -552,7 +554,7 @@ Partial Friend Class frmWhere
             chkLatText.Visible = True
         End If
     End Sub
-    Private Sub Check13_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check13_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check13.MouseUp
         On Error Resume Next
 
         If Text2.Text <> "" And (Check5.CheckState + Check6.CheckState + Check7.CheckState + Check12.CheckState + Check13.CheckState) > 0 Then
@@ -569,7 +571,7 @@ Partial Friend Class frmWhere
     ''' <summary>
     ''' Follows the same exclusive scope rule as chkAllBOMs, but this scope hides chkLatest.
     ''' </summary>
-    Private Sub Check2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Check2_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check2.CheckStateChanged
         On Error Resume Next
 
         If Check2.CheckState = 1 Then
@@ -580,7 +582,7 @@ Partial Friend Class frmWhere
         End If
         lblSearch.Text = ""
     End Sub
-    Private Sub Check2_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check2_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check2.KeyUp
         Dim KeyCode As Integer = eventArgs.KeyCode
         On Error Resume Next
 
@@ -588,12 +590,12 @@ Partial Friend Class frmWhere
             LaunchUserHelp()
         End If
     End Sub
-    Private Sub Check2_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check2_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check2.MouseMove
         On Error Resume Next
 
         HelpID = "WhereUsedUtility"
     End Sub
-    Private Sub Check2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check2_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check2.MouseUp
         On Error Resume Next
 
         ' If the click left no scope box checked, Check2 is checked again so that a scope stays
@@ -602,7 +604,7 @@ Partial Friend Class frmWhere
             Check2.CheckState = 1
         End If
     End Sub
-    Private Sub Check3_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Check3_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check3.CheckStateChanged
         On Error Resume Next
 
         If Check3.CheckState = 1 Then
@@ -613,7 +615,7 @@ Partial Friend Class frmWhere
         End If
         lblSearch.Text = ""
     End Sub
-    Private Sub Check3_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub Check3_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Check3.KeyUp
         Dim KeyCode As Integer = eventArgs.KeyCode
         On Error Resume Next
 
@@ -621,19 +623,19 @@ Partial Friend Class frmWhere
             LaunchUserHelp()
         End If
     End Sub
-    Private Sub Check3_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3.MouseMove
         On Error Resume Next
 
         HelpID = "WhereUsedUtility"
     End Sub
-    Private Sub Check3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+    Private Sub Check3_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles Check3.MouseUp
         On Error Resume Next
 
         If chkAllBOMs.CheckState + Check2.CheckState + Check3.CheckState + Check4.CheckState = 0 Then
             Check3.CheckState = 1
         End If
     End Sub
-    Private Sub Check4_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Check4_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Check4.CheckStateChanged
         On Error Resume Next
 
         If Check4.CheckState = 1 Then
