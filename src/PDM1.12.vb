@@ -22,9 +22,9 @@ Partial Module PDM1
         Try
 
             'Handle the path aspect for Vista and go separatly if missing quotes from a hole
-            If systype > 4 And InStr(targetfile, " ") <> 0 Then
+            If systype > 4 And (InStr(targetfile, " ") <> 0 Or InStr(targetfile, "\") <> 0) Then
                 ' targetfile is ByRef, so the caller's variable also gets the added quotes. This
-                ' happens only when systype is above 4 and the path holds a space.
+                ' happens only when systype is above 4 and the path holds a space or a backslash.
                 targetfile = QT + targetfile + QT
             End If
 
@@ -51,7 +51,7 @@ Partial Module PDM1
             ' would not open through its associated application.
             procinfo.UseShellExecute = False
 
-            Process.Start(procinfo)
+            curprocid = Process.Start(procinfo).Id
 
         Catch detail
             Exit Function

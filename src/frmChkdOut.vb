@@ -51,6 +51,7 @@ Public Class frmChkdOut
                     If Not Directory.Exists(DirBrowsePath) Then
                         MsgBox("Folder does not exist.")
                     End If
+                    localFile = DirBrowsePath & Mid(localFile, InStrRev(localFile, "\") + 1)
                 End If
             ElseIf Response = MsgBoxResult.No Then
                 ' 'No' clears the record without copying, so the database keeps its old copy.

@@ -252,7 +252,7 @@ Partial Module PDM1
         End If
 
         tfileextname = GetFileWithoutExtension(filetodel)
-        tfileextname = getfilefrompath(tfileextname)
+        tfileextname = Mid(tfileextname, InStrRev(tfileextname, "\") + 1)
 
         'pathtofile not file
         tfilepath = getpathfromfile(filetodel)
