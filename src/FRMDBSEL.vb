@@ -167,7 +167,7 @@ Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As S
         Exit Sub
     End If
     ' DirBrowsePath is joined without a separator, so it must end with a backslash.
-    If Not Directory.Exists(DirBrowsePath & "config") Then
+    If Not Directory.Exists(DirBrowsePath & "CONFIG") Then
         Exit Sub
     End If
     If Not File.Exists(DirBrowsePath & "CONFIG\WRKSTN2.PSW") Then

@@ -25,9 +25,9 @@ Partial Module PDM1
         ' datapath is joined to subfolder names with no separator, so it must end in a backslash;
         ' for example "X:\PDM\" plus "CONFIG\" gives "X:\PDM\CONFIG\". DBPath, the current
         ' database, is joined the same way.
-        If Dir$(datapath, FileAttribute.Directory) = "" Then
+        If Not Directory.Exists(datapath) Then
             My.Computer.FileSystem.CreateDirectory(datapath)
-            If (Dir$(datapath, FileAttribute.Directory) = "") Then
+            If Not Directory.Exists(datapath) Then
                 ' Without admin rights the user is offered a restart as administrator. If the
                 ' process is already elevated and creation still fails, the routine stops.
                 If Not (isElevated) Then
@@ -39,9 +39,9 @@ Partial Module PDM1
             End If
         Else
             ' The folder already exists, so write rights are probed by creating and removing a
-            ' throwaway subfolder. Dir$ returns an empty string when the subfolder did not appear.
+            ' throwaway subfolder.
             My.Computer.FileSystem.CreateDirectory(datapath & "testfolder\")
-            If (Dir$(datapath & "testfolder\", FileAttribute.Directory) = "") Then
+            If Not Directory.Exists(datapath & "testfolder\") Then
                 If Not (isElevated) Then
                     elevateprocess("PDMLynx needs to restart 'as administrator' to create new database.  Try again to create new database after the restart.")
                 Else

@@ -41,12 +41,12 @@ Partial Module PDM1
 
         VersionText = "V" & GetRightOf(Application.ProductVersion, ".")
 
-        LocalAppPath = UCase(My.Application.Info.DirectoryPath)
+        LocalAppPath = My.Application.Info.DirectoryPath
 
         If systype < 6 Then
             LocalDataPath = LocalAppPath
         Else
-            LocalDataPath = UCase(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & "PDMLynx")
+            LocalDataPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\" & "PDMLynx"
         End If
 
         If Right(LocalDataPath, 1) <> "\" Then LocalDataPath = LocalDataPath & "\"
