@@ -5,4 +5,5 @@ cd "$(dirname "$0")/.."
 dotnet build tests/RENNENIA.Tests.vbproj -c Release -nologo -v q
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 cd tests/bin/Release/net48
-MONO_IOMAP=all HOME="$(mktemp -d)" xvfb-run -a mono "$runner" RENNENIA.Tests.dll -noappdomain -parallel none "$@"
+home="$(mktemp -d)"
+MONO_IOMAP=all HOME="$home" MONO_REGISTRY_PATH="$home/machine" xvfb-run -a mono "$runner" RENNENIA.Tests.exe -noappdomain -parallel none "$@"
