@@ -51,6 +51,8 @@ Partial Module PDM1
 
         If Right(LocalDataPath, 1) <> "\" Then LocalDataPath = LocalDataPath & "\"
         If Right(LocalAppPath, 1) <> "\" Then LocalAppPath = LocalAppPath & "\"
+        ' The installer makes the local data folder on Windows; here the program makes it.
+        My.Computer.FileSystem.CreateDirectory(LocalDataPath)
 
         If Left(LocalDataPath, 2) = "\\" Then
             MsgBox("Can't run PDMLynx from network.  Install program on Workstation.")
