@@ -383,7 +383,7 @@ Partial Module PDM1
         Cursor.Current = Cursors.WaitCursor
         ' MPLdate holds, as text, the GetFileDateUpdated stamp of the shared tmpl.dat at the last
         ' refresh. A mismatch means the shared file changed and the local copies are stale.
-        CurMPLdate = Trim(RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia", "MPLdate"))
+        CurMPLdate = Trim(RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "MPLdate"))
         O1 = fdir(DBPath & "parts\tmpl.dat")
         I1 = GetFileDateUpdated(DBPath & "parts\tmpl.dat")
         If (O1 = "" Or Not CurMPLdate = CStr(I1)) Then
@@ -403,7 +403,7 @@ Partial Module PDM1
             ' Read again rather than reusing I1, because the write above may have created the
             ' file. Storing I1 would make the next call refresh again.
             CurMPLdate = CStr(GetFileDateUpdated(DBPath & "parts\tmpl.dat"))
-            RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia", "MPLdate", CurMPLdate)
+            RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "MPLdate", CurMPLdate)
             Cursor.Current = Cursors.Default
         Else
             If File.Exists(LocalDataPath & TMPLFILE) = True Then

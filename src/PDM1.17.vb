@@ -234,14 +234,14 @@ Partial Module PDM1
             Return True
         End If
         Dim tknum As String
-        tknum = ADVAPI32.RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia", "MACid")
+        tknum = ADVAPI32.RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "MACid")
         If tknum <> "" Then
             txtLine = GetAuth(computername, tknum, False)
             If txtLine <> "" AndAlso InStr(tln, txtLine) > 0 Then
                 Return True
             End If
         End If
-        tknum = ADVAPI32.RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia", "MACid2")
+        tknum = ADVAPI32.RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "MACid2")
         If tknum <> "" Then
             txtLine = GetAuth(computername, tknum, False)
             If txtLine <> "" AndAlso InStr(tln, txtLine) > 0 Then

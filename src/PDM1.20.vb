@@ -230,7 +230,7 @@ Partial Module PDM1
         If Trim(pn) = "" Then Exit Function
         ' The date check runs once per session; MPLOK stays True afterwards.
         If MPLOK = False Then
-            pstr = "HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia"
+            pstr = "HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia"
             fstr = "MPLdate"
             CurMPLdate = Trim(ADVAPI32.RegGetValue(pstr, fstr))
             fstr = DBPath & "parts\tmpl.dat"
@@ -246,7 +246,7 @@ Partial Module PDM1
                 frmNull.lstMPL.Items.Clear()
                 frmNull.lstPRF.Items.Clear()
                 CurMPLdate = filedate
-                pstr = "HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia"
+                pstr = "HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia"
                 fstr = "MPLdate"
                 ADVAPI32.RegSetValue(pstr, fstr, CurMPLdate)
             End If

@@ -399,14 +399,14 @@ Partial Module PDM1
         Dim cmdstring As String
         srch = Trim(UCase(insrch))
 
-        tstring = "HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia"
+        tstring = "HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia"
         temp = "Viewer"
         'see is null... then set
         retval = ADVAPI32.RegGetValue(tstring, temp)
         ' An empty registry value is replaced by the default viewer and written back, so later
         ' calls read it directly.
         If retval = "" Then
-            temp = "HKEY_CURRENT_USER\SOFTWARE\Softricity\rennenia"
+            temp = "HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia"
             tstring = "Viewer"
             Call ADVAPI32.RegSetValue(temp, tstring, DEFAULTVIEWER)
             retval = DEFAULTVIEWER
