@@ -89,10 +89,6 @@ Module MailMod
                     SmtpMail.Credentials = New System.Net.NetworkCredential(PDM1.EmailUser, PDM1.EmailPass, PDM1.EmailDomain)
                 End If
             End If
-            ' Allows only one connection, which is dropped after 100 ms idle.
-            SmtpMail.ServicePoint.MaxIdleTime = 100
-            SmtpMail.ServicePoint.ConnectionLimit = 1
-        SmtpMail.ServicePoint.UseNagleAlgorithm = True
 
 
             SmtpMail.Send(mail)

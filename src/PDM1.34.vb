@@ -372,7 +372,7 @@ Partial Module PDM1
         'see if this is a part number >A000 or >Y000 then check permissions
         TRoot = GetPNRoot(inkey)
         ' The ECR file is named from the root of the key, but each line inside is matched against
-        ' the full inkey.
+        ' the full inkey (field 1 is stored as shown, e.g. "P/N, rev A", so it is turned back first).
         If Not File.Exists(DBPath & ECRPath & ConverRootToDocPN(TRoot) & ".DAT") Then
             Exit Function
         End If
@@ -380,7 +380,7 @@ Partial Module PDM1
         LoadfiletoList(DBPath & ECRPath & ConverRootToDocPN(TRoot) & ".DAT", frmNull.lstECR)
         For I = 0 To frmNull.lstECR.Items.Count - 1
             CLine = frmNull.lstECR.Items(I)
-            If inkey = GetLineArg(CLine, 1) Then
+            If inkey = GetFullPN(GetLineArg(CLine, 1)) Then
                 ' Field 14 must be exactly "Y" for approval.
                 If GetLineArg(CLine, 14) = "Y" Then
                     ECRapprovalForECO = True
