@@ -16,6 +16,7 @@ Partial Module PDM1
         Dim tPN As String
         Dim tEndPN As String
 
+        outlist.Items.Clear()
         ' Only the first field of each prefix-file line is kept, so the later searches match on
         ' the prefix alone.
         LoadfiletoList(DBPath & "parts\rennenia.PRF", frmNull.lstPRF)
@@ -50,7 +51,6 @@ Partial Module PDM1
             Exit Sub
         End If
 
-        outlist.Items.Clear()
         frmNull.lstTemp4.Items.Clear()
         For i = StringInList(frmNull.lstPRF, startcom, True, 0) To StringInList(frmNull.lstPRF, endcom, True, 0)
             frmNull.lstTemp4.Items.Add(frmNull.lstPRF.Items(i))

@@ -85,10 +85,11 @@ Partial Friend Class frmWhere
                 ' If the range box is checked then load the list with all the parts within the range
                 If chkRange.CheckState = System.Windows.Forms.CheckState.Checked Then
                     GetPNRangeList(WhereKey, WhereKey2, lstRange, True)
-                    ' An empty range ends the handler before any BOM is read.
+                    ' An empty range ends the search before any BOM is read; the controls are
+                    ' restored at nosub.
                     If lstRange.Items.Count = 0 Then
                         searchinprogress = False
-                        Exit Sub
+                        GoTo nosub
                     End If
                 Else
                     ' If chk quantities are not being run
@@ -124,7 +125,7 @@ Partial Friend Class frmWhere
                     GetPNRangeList(WhereKey, WhereKey2, lstRange, False)
                     If lstRange.Items.Count = 0 Then
                         searchinprogress = False
-                        Exit Sub
+                        GoTo nosub
                     End If
                 Else
                     lstRange.Items.Clear()

@@ -164,6 +164,14 @@ Partial Friend Class frmWhere
         ' width and height of 0 are ignored because only X and Y are specified.
         Me.SetBounds(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width - Me.Width, (System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, System.Windows.Forms.BoundsSpecified.X Or System.Windows.Forms.BoundsSpecified.Y)
         Me.Height = 379
+        ' The boxes are emptied before Search is enabled: their Changed handlers disable Search.
+        Text2.Text = ""
+        cmbList.Items.Clear()
+        cmbList.Text = ""
+        lblList.Text = ""
+        Text2.Text = ""
+        txtPNrange.Text = ""
+        txtRevrange.Text = ""
         cmdSearch.Enabled = True
 		
 		chkRange.CheckState = System.Windows.Forms.CheckState.Unchecked
@@ -222,13 +230,6 @@ Partial Friend Class frmWhere
             Check7.Visible = False
         End If
  
-        Text2.Text = ""
-        cmbList.Items.Clear()
-        cmbList.Text = ""
-        lblList.Text = ""
-        Text2.Text = ""
-        txtPNrange.Text = ""
-        txtRevrange.Text = ""
 
         Me.Width = 418
         Me.Height = 471

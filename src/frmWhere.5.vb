@@ -357,9 +357,9 @@ Partial Friend Class frmWhere
             lblRev.Visible = True
         End If
         Label1.Text = "Part#"
-        ' Range and quantity modes exclude each other. Each handler unchecks the other box.
-        ' CheckedChanged fires only on a real change, so the pair does not loop.
-        chkqty.CheckState = System.Windows.Forms.CheckState.Unchecked
+        ' Range and quantity modes exclude each other. Each handler unchecks the other box only
+        ' when its own box is checked, so that unchecking one box does not undo the other.
+        If chkRange.CheckState = CheckState.Checked Then chkqty.CheckState = System.Windows.Forms.CheckState.Unchecked
 
         If chkRange.CheckState = CheckState.Unchecked Then
             txtPNrange.Visible = False
@@ -481,7 +481,6 @@ Partial Friend Class frmWhere
                 txtRevrange.Visible = True
             End If
             Label1.Text = "Part#"
-            chkRange.CheckState = CheckState.Unchecked
             txtPNrange.Visible = False
             txtRevrange.Visible = False
 
@@ -495,13 +494,13 @@ Partial Friend Class frmWhere
             lblCat.Visible = True
             Text1.Select()
         Else
+            chkRange.CheckState = CheckState.Unchecked
             Text1.Visible = True
             txtRev.Visible = False
             lblRev.Visible = False
             ' The same text box now takes a quantity rather than a part number, and the revision
             ' inputs are hidden.
             Label1.Text = "Qty"
-            chkRange.CheckState = CheckState.Unchecked
             txtPNrange.Visible = False
             txtRevrange.Visible = False
             If Text1.Text <> "" And (chkAllBOMs.CheckState + Check2.CheckState + Check3.CheckState + Check4.CheckState > 0) Then

@@ -53,10 +53,6 @@ Partial Friend Class frmWhere
         If chkqty.CheckState = 1 Then
             For Each foundfile As String In My.Computer.FileSystem.GetFiles(
                DBPath & "boms\", FileIO.SearchOption.SearchTopLevelOnly, "*.BOM")
-                ' This changes only the loop's copy of the path, and docnum is derived from it
-                ' below. In this mode document numbers therefore come from the upper-cased file
-                ' name.
-                foundfile = UCase(foundfile)
                 If cancelflag = True Then
                     stopsearch = True
                     Exit For
@@ -78,7 +74,9 @@ Partial Friend Class frmWhere
                         qty = GetLineArg(Lines(i), 2)
                         ' The BOM's own document number comes from its file name, not from its
                         ' content.
-                        docnum = ConverDocToPN(getfilefrompath(GetFileWithoutExtension(foundfile)))
+                        ' In this mode document numbers come from the upper-cased file name (the
+                        ' path itself is read as it is: file names are case-sensitive on Mono).
+                        docnum = ConverDocToPN(getfilefrompath(GetFileWithoutExtension(UCase(foundfile))))
                         parfrdoc = ConverDocToPN(mystr)
                         revlev = GetPnInfo(parfrdoc)
                         ' Field 6 of the part info fills the level column for both rows. revlev is
