@@ -33,6 +33,7 @@ Public Class Dialogs
         handled.RemoveWhere(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
+                AddHandler f.VisibleChanged, Sub() If Not f.Visible Then handled.Remove(f)
                 Try
                     Answer(f)
                 Catch ex As Exception
