@@ -249,9 +249,10 @@ Friend Class frmLogin
             level = 98303
             txtUser.Text = " "
             debugmode = True
-            trialmode = False
-            frmPDM.Show()
+            ' A debug login passes the workstation's licence and trial checks as any login does.
+            CheckComputer()
             Me.Hide()
+            If trialmode Then frmTrial.ShowDialog() Else frmPDM.Show()
             Exit Sub
         End If
 
