@@ -171,6 +171,7 @@ Partial Class frmECO
         Me.optAprvl5.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.ToolTip1.SetToolTip(Me.optAprvl5, "Left-click to approve.  Right-click to respond")
         Me.optAprvl5.UseVisualStyleBackColor = False
+        Me.optAprvl5.Visible = False
         '
         'ImageList2
         '
@@ -201,6 +202,7 @@ Partial Class frmECO
         Me.optAprvl4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.ToolTip1.SetToolTip(Me.optAprvl4, "Left-click to approve.  Right-click to respond")
         Me.optAprvl4.UseVisualStyleBackColor = False
+        Me.optAprvl4.Visible = False
         '
         'optAprvl3
         '
@@ -224,6 +226,7 @@ Partial Class frmECO
         Me.optAprvl3.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.ToolTip1.SetToolTip(Me.optAprvl3, "Left-click to approve.  Right-click to respond")
         Me.optAprvl3.UseVisualStyleBackColor = False
+        Me.optAprvl3.Visible = False
         '
         'optAprvl2
         '
@@ -245,6 +248,7 @@ Partial Class frmECO
         Me.optAprvl2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.ToolTip1.SetToolTip(Me.optAprvl2, "Left-click to approve.  Right-click to respond")
         Me.optAprvl2.UseVisualStyleBackColor = False
+        Me.optAprvl2.Visible = False
         '
         'optAprvl1
         '
@@ -267,6 +271,7 @@ Partial Class frmECO
         Me.optAprvl1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.ToolTip1.SetToolTip(Me.optAprvl1, "Left-click to approve.  Right-click to respond")
         Me.optAprvl1.UseVisualStyleBackColor = False
+        Me.optAprvl1.Visible = False
         '
         'MainMenu1
         '

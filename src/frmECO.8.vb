@@ -378,6 +378,10 @@ Partial Friend Class frmECO
             Frame3.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF&)
             Frame4.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF&)
 
+            ' Nothing else sets the old part's status: it is read from the part master.
+            CurPart = GetPartAttribs(IIf(IncludeRev, CurrentKey, GetLatestRevPN(GetPNRoot(CurrentKey))))
+            currentstatus = CurPart.status
+            currentstatby = CurPart.statby
             lblOldStatus.Text = currentstatus
             lblOldStatus.BackColor = GetStatColor(currentstatus)
             lblOldStatBy.Text = currentstatby
