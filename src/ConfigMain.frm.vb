@@ -382,6 +382,7 @@ Partial Friend Class frmConfig
 		For k = 0 To 16
 			Check1(k).CheckState = System.Windows.Forms.CheckState.Unchecked
 		Next k
+		chkECRs.CheckState = System.Windows.Forms.CheckState.Unchecked
 		cmdUserAdd.Enabled = False
 		cmdUserDel.Enabled = False
 		cmdUserCopy.Enabled = False

@@ -109,9 +109,11 @@ Partial Module PDM1
 
 
         'copy psw files from existing to new
-        For Each filename In My.Computer.FileSystem.GetFiles(DBPath & "CONFIG\", FileIO.SearchOption.SearchTopLevelOnly, "*.psw")
-            ' The whole path is upper-cased, so the copied file gets an upper-case name. The
-            ' source is still found because Windows paths ignore case.
+        ' The pass files are written with upper-case names (PCHECK2.PSW, WRKSTN2.PSW), which is how
+        ' a case-sensitive file system matches them.
+        For Each filename In My.Computer.FileSystem.GetFiles(DBPath & "CONFIG\", FileIO.SearchOption.SearchTopLevelOnly, "*.PSW")
+            ' The whole path is upper-cased, so the copied file gets an upper-case name; the
+            ' database path is kept in upper case, so the source is still found.
             filename = UCase(filename)
             'copy file if not exist
             fname = getfilefrompath(filename)

@@ -126,7 +126,7 @@ Cleanup:
         Dim pline As String
         Dim linedone As String
 
-        If IO.File.Exists(infile) Then SetAttr(infile, vbNormal) Else Exit Sub
+        If IO.File.Exists(infile) Then SetAttr(infile, vbNormal)
         Using wstream As New IO.StreamWriter(infile, wfltype, System.Text.Encoding.Unicode)
             For j = 0 To inlist.Items.Count - 1
                 linedone = inlist.Items(j).ToString
@@ -265,13 +265,15 @@ Cleanup:
         On Error Resume Next
         If IO.Directory.Exists(inpath) = False Then Exit Sub
         inctl.Items.Clear()
+        ' Both cases are asked for: the program stores the names it copies in upper case, and a
+        ' case-sensitive file system matches the pattern's case.
         For Each foundFile As String In My.Computer.FileSystem.GetFiles( _
-        inpath, FileIO.SearchOption.SearchTopLevelOnly, "*.exe")
+        inpath, FileIO.SearchOption.SearchTopLevelOnly, "*.exe", "*.EXE")
             inctl.Items.Add(getfilefrompath(foundFile))
         Next
 
         For Each foundFile As String In My.Computer.FileSystem.GetFiles( _
-        inpath, FileIO.SearchOption.SearchTopLevelOnly, "*.htm")
+        inpath, FileIO.SearchOption.SearchTopLevelOnly, "*.htm", "*.HTM")
             inctl.Items.Add(getfilefrompath(foundFile))
         Next
 

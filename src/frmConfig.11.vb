@@ -102,8 +102,9 @@ Partial Friend Class frmConfig
         DBPath & "boms\", _
         FileIO.SearchOption.SearchTopLevelOnly, "*.BOM")
             ' The BOM is not copied. Each line is rewritten and a new file is written, so only the
-            ' first field of each line changes.
-            P = UCase(foundFile)
+            ' first field of each line changes. The path is read as it is (the boms folder name is
+            ' lower case and file names are case-sensitive on Mono); getfilefrompath upper-cases.
+            P = foundFile
             Pdump = getfilefrompath(P)
             Pdumpgraph = GetFileWithoutExtension(Pdump)
             ' frmNull.lstFile serves as the working buffer for one BOM at a time. Its lines are
@@ -265,8 +266,7 @@ Partial Friend Class frmConfig
 
             If Not (file = UCase("log.DAT")) And Not (file = UCase("xfr.DAT")) And Not (file = UCase("usr.DAT")) Then
                 ' The list entry is the uppercased name, TB, then the date. The file is looked up
-                ' again by that uppercased name, which matches because Windows file names are not
-                ' case-sensitive.
+                ' again by that uppercased name, so archives are made with upper-case names.
                 lstLog.Items.Add(file & TB & GetFileDateModified(DBPath & "CONFIG\logs\" & file))
             End If
 

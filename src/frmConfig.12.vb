@@ -434,7 +434,7 @@ Partial Friend Class frmConfig
     Public Sub UpdateDBGrid()
 
         Dim index As Integer
-        Dim row(2) As String
+        Dim row(1) As String
 
         On Error Resume Next
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor

@@ -121,9 +121,10 @@ Partial Friend Class frmConfig
 				cmdPN2Apply.Enabled = False
 			Case 9 'orgs
 				loadorgfile()
-				If Loginpic <> "" And File.Exists(Loginpic) Then Picture1.Image = System.Drawing.Image.FromFile(Loginpic)
-				If PDMpic <> "" And File.Exists(PDMpic) Then Picture2.Image = System.Drawing.Image.FromFile(PDMpic)
-				If PDMpic2 <> "" And File.Exists(PDMpic2) Then Picture3.Image = System.Drawing.Image.FromFile(PDMpic2)
+				' Mono's image loader reads only "/" between folders, so the paths are handed over with "/".
+				If Loginpic <> "" And File.Exists(Loginpic) Then Picture1.Image = System.Drawing.Image.FromFile(Replace(Loginpic, "\", "/"))
+				If PDMpic <> "" And File.Exists(PDMpic) Then Picture2.Image = System.Drawing.Image.FromFile(Replace(PDMpic, "\", "/"))
+				If PDMpic2 <> "" And File.Exists(PDMpic2) Then Picture3.Image = System.Drawing.Image.FromFile(Replace(PDMpic2, "\", "/"))
 			Case 10
 				loadcomputers()
 			Case 1

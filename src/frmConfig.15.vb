@@ -383,7 +383,8 @@ Partial Friend Class frmConfig
 		CpyFileOverwrite(fname, DBPath & "CONFIG\" & newlogodb, True)
 		txtPDMImg2.Text = DBPath & "CONFIG\" & newlogodb
 		' Image.FromFile keeps the file open for as long as the image is in use.
-		If txtPDMImg2.Text <> "" Then Picture3.Image = System.Drawing.Image.FromFile(txtPDMImg2.Text)
+		' Mono's image loader reads only "/" between folders, so the path is handed over with "/".
+		If txtPDMImg2.Text <> "" Then Picture3.Image = System.Drawing.Image.FromFile(Replace(txtPDMImg2.Text, "\", "/"))
 		cmdOrgApply.Enabled = True
 	End Sub
 	

@@ -50,8 +50,10 @@ Partial Class frmConfig
                 End If
             End If
         Next
+        ' Below, each found path is used as it is for reading, writing and deleting (several folder
+        ' names are lower case and file names are case-sensitive on Mono); tn holds it upper-cased
+        ' for the name comparisons.
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "CONFIG\notifs\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            filen = UCase(filen)
             tn = UCase(filen)
             eco = getfilefrompath(tn)
             listname = GetFileWithoutExtension(eco)
@@ -101,7 +103,6 @@ Partial Class frmConfig
         ' Every .DAT under parts\, subfolders included, is matched by file name against the prefix
         ' list.
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            filen = UCase(filen)
             tn = UCase(filen)
             eco = getfilefrompath(tn)
             listname = GetFileWithoutExtension(eco)
@@ -121,9 +122,8 @@ Partial Class frmConfig
         ' Each .DAT under parts\ is read as a parts list whose lines start with a part number in
         ' document form.
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            filen = UCase(filen)
             tn = UCase(filen)
-            LoadfiletoList(tn, lstFile)
+            LoadfiletoList(filen, lstFile)
 3:          For filestr = 0 To lstFile.Items.Count - 1
                 eco = lstFile.Items(filestr).ToString
                 tenth = 1
@@ -141,7 +141,6 @@ Partial Class frmConfig
             Next
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Custom\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            filen = UCase(filen)
             tn = UCase(filen)
             custfile = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(custfile))
@@ -153,7 +152,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Datasheets\", FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-            filen = UCase(filen)
             tn = UCase(filen)
             datasheet = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(datasheet))
@@ -165,7 +163,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Supply\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            filen = UCase(filen)
             tn = UCase(filen)
             suppfiles = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(suppfiles))
@@ -177,7 +174,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Supply\Docs\", FileIO.SearchOption.SearchAllSubDirectories, "*.*")
-            filen = UCase(filen)
             tn = UCase(filen)
             suppdoc = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(suppdoc))
@@ -194,7 +190,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "boms\", FileIO.SearchOption.SearchAllSubDirectories, "*.BOM")
-            filen = UCase(filen)
             tn = UCase(filen)
             bomfile = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(bomfile))
@@ -206,9 +201,8 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "boms\", FileIO.SearchOption.SearchAllSubDirectories, "*.BOM")
-            filen = UCase(filen)
             tn = UCase(filen)
-            LoadfiletoList(tn, lstFile)
+            LoadfiletoList(filen, lstFile)
 4:          For filestr = 0 To lstFile.Items.Count - 1
                 eco = lstFile.Items(filestr).ToString
                 tenth = 1
@@ -226,7 +220,6 @@ Partial Class frmConfig
             Next
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "ECO\", FileIO.SearchOption.SearchAllSubDirectories, "*.ECO")
-            filen = UCase(filen)
             tn = UCase(filen)
             eco = getfilefrompath(tn)
             suppfiles = GetFileWithoutExtension(eco)
@@ -245,7 +238,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "ECO\", FileIO.SearchOption.SearchAllSubDirectories, "*.ECO")
-            filen = UCase(filen)
             tn = UCase(filen)
             partpath = getfilefrompath(tn)
             suppfiles = Trim(GetFileWithoutExtension(partpath))
@@ -312,7 +304,6 @@ Partial Class frmConfig
 
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "ECO\", FileIO.SearchOption.SearchAllSubDirectories, "*.ECO")
-            filen = UCase(filen)
             tn = UCase(filen)
             partpath = getfilefrompath(tn)
             suppfiles = Trim(GetFileWithoutExtension(partpath))
@@ -454,7 +445,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "ECO\APRVLS\", FileIO.SearchOption.SearchAllSubDirectories, "*.APR")
-            filen = UCase(filen)
             tn = UCase(filen)
             ecoapr = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(ecoapr))
@@ -472,7 +462,6 @@ Partial Class frmConfig
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "ECR\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            filen = UCase(filen)
             tn = UCase(filen)
             ecr = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(ecr))
@@ -493,7 +482,6 @@ Partial Class frmConfig
         Next
         ' partpath holds an assignment file path here, not a part path.
         For Each partpath In My.Computer.FileSystem.GetFiles(DBPath + "CONFIG\Assignments\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            partpath = UCase(partpath)
             tn = UCase(partpath)
             assifile = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(assifile))
@@ -505,7 +493,6 @@ Partial Class frmConfig
             End If
         Next
         For Each coafile In My.Computer.FileSystem.GetFiles(DBPath + "parts\Compliances\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
-            coafile = UCase(coafile)
             tn = UCase(coafile)
             complifile = getfilefrompath(tn)
             listname = Trim(GetFileWithoutExtension(complifile))

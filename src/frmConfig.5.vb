@@ -440,8 +440,9 @@ Partial Friend Class frmConfig
 
         ' Image.FromFile raises for a missing or unreadable file. Under On Error Resume Next the
         ' button then keeps its previous image.
-        If PDM1.PDMpic <> "" Then frmPDM.cmdOrg.Image = System.Drawing.Image.FromFile(PDM1.PDMpic)
-        If PDM1.PDMpic2 <> "" Then frmPDM.cmdOrg2.Image = System.Drawing.Image.FromFile(PDM1.PDMpic2)
+        ' Mono's image loader reads only "/" between folders, so the paths are handed over with "/".
+        If PDM1.PDMpic <> "" Then frmPDM.cmdOrg.Image = System.Drawing.Image.FromFile(Replace(PDM1.PDMpic, "\", "/"))
+        If PDM1.PDMpic2 <> "" Then frmPDM.cmdOrg2.Image = System.Drawing.Image.FromFile(Replace(PDM1.PDMpic2, "\", "/"))
 
         cmdOrgApply.Enabled = False
 

@@ -57,7 +57,7 @@ Partial Friend Class frmConfig
 			titem = 0
 			If Index = 4 Then
 				' Finds the highest archive number among lstLog entries, ignoring case. For
-				' entries log.DAT, log3.DAT and LOG7.dat, the next archive is log8.DAT. The live
+				' entries log.DAT, log3.DAT and LOG7.dat, the next archive is LOG8.DAT. The live
 				' log.DAT is skipped because its name is no longer than the prefix.
 				For i As Integer = 0 To lstLog.Items.Count - 1
 					sitem = lstLog.Items(i).ToString
@@ -70,7 +70,7 @@ Partial Friend Class frmConfig
 					End If
 				Next i
 				titem = titem + 1
-				sfolder = DBPath & "CONFIG\logs\log" & Trim(Str(titem)) & ".DAT"
+				sfolder = DBPath & "CONFIG\logs\LOG" & Trim(Str(titem)) & ".DAT"
 				' An existing archive is never overwritten. The live log stays in place and an
 				' error is shown instead.
 				If Not File.Exists(sfolder) Then
@@ -100,7 +100,7 @@ Partial Friend Class frmConfig
 					End If
 				Next i
 				titem = titem + 1
-				sfolder = DBPath & "CONFIG\logs\xfr" & Trim(Str(titem)) & ".DAT"
+				sfolder = DBPath & "CONFIG\logs\XFR" & Trim(Str(titem)) & ".DAT"
 				If Not File.Exists(sfolder) Then
 					FileCopy((DBPath & "CONFIG\logs\xfr.DAT"), sfolder)
 					System.Windows.Forms.Application.DoEvents()
@@ -125,7 +125,7 @@ Partial Friend Class frmConfig
 					End If
 				Next i
 				titem = titem + 1
-				sfolder = DBPath & "CONFIG\logs\usr" & Trim(Str(titem)) & ".DAT"
+				sfolder = DBPath & "CONFIG\logs\USR" & Trim(Str(titem)) & ".DAT"
 				If Not File.Exists(sfolder) Then
 					FileCopy((DBPath & "CONFIG\logs\usr.DAT"), sfolder)
 					System.Windows.Forms.Application.DoEvents()

@@ -159,7 +159,8 @@ Partial Friend Class frmConfig
         txtPDMImg.Text = PDM1.DBPath & "CONFIG\" & testbuf
         ' Image.FromFile keeps the file open while the picture is shown, so the copy in CONFIG
         ' stays locked.
-        If txtPDMImg.Text <> "" Then Picture2.Image = Image.FromFile(txtPDMImg.Text)
+        ' Mono's image loader reads only "/" between folders, so the path is handed over with "/".
+        If txtPDMImg.Text <> "" Then Picture2.Image = Image.FromFile(Replace(txtPDMImg.Text, "\", "/"))
         cmdOrgApply.Enabled = True
     End Sub
     Private Sub Command6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command6.Click
@@ -212,7 +213,7 @@ Partial Friend Class frmConfig
             Call PDM1.CpyFileOverwrite(tstbuf, PDM1.DBPath & "CONFIG\" & testbuf, True)
         End If
         txtLoginImg.Text = PDM1.DBPath & "CONFIG\" & testbuf
-        If txtLoginImg.Text <> "" Then Picture1.Image = Image.FromFile(txtLoginImg.Text)
+        If txtLoginImg.Text <> "" Then Picture1.Image = Image.FromFile(Replace(txtLoginImg.Text, "\", "/"))
         cmdOrgApply.Enabled = True
     End Sub
     Private Sub Command8_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command8.Click
