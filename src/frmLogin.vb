@@ -468,7 +468,7 @@ Friend Class frmLogin
 
         If LoginpicDefault Is Nothing Then LoginpicDefault = Picture1.Image
         If Loginpic <> "" And File.Exists(Loginpic) Then
-            Picture1.Image = Drawing.Image.FromFile(Loginpic)
+            Picture1.Image = Drawing.Image.FromFile(Replace(Loginpic, "\", "/"))
         Else
             Picture1.Image = LoginpicDefault
         End If

@@ -20,8 +20,8 @@ Friend Class frmPDM
 		If PDMNcol4 > 0 Then GridNotif.Columns(4).Width = VB6.TwipsToPixelsX(PDMNcol4)
 		If Ref1ButtonTitle <> "" Then cmdOrg.Text = Ref1ButtonTitle
 		If Ref2ButtonTitle <> "" Then cmdOrg2.Text = Ref2ButtonTitle
-		If PDMpic <> "" Then cmdOrg.Image = System.Drawing.Image.FromFile(PDMpic)
-		If PDMpic2 <> "" Then cmdOrg2.Image = System.Drawing.Image.FromFile(PDMpic2)
+		If PDMpic <> "" Then cmdOrg.Image = System.Drawing.Image.FromFile(Replace(PDMpic, "\", "/"))
+		If PDMpic2 <> "" Then cmdOrg2.Image = System.Drawing.Image.FromFile(Replace(PDMpic2, "\", "/"))
 		checkmincfgfiles()
 		LogUser(True)
 		TimerNotifs.Interval = NOTIFTIMEINTERVAL
