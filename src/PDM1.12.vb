@@ -187,7 +187,7 @@ Partial Module PDM1
         Dim execdir As String
         Dim dq As String
 
-        Dim transname As String = GetCIOname(tkey, Index, appid, "")
+        Dim transname As String = GetCIOname(tkey, Index, appid, True)
 
         If transname <> "" Then
             MsgBox("Document to be transferred is currently checked out.  Check document back in before it can be transferred.", vbOKOnly)
