@@ -11,10 +11,6 @@ Partial Module PDM1
 
     'Important path constants used by all programs
 
-    ''' <summary>
-    ''' Each right is a distinct power of two (16 = 2^4, 256 = 2^8 up to 4096 = 2^12), so they do
-    ''' not overlap inside one rights mask.
-    ''' </summary>
 
 #End Region
 

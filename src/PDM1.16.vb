@@ -10,10 +10,6 @@ Imports System.Management
 Imports System.DirectoryServices
 Partial Module PDM1
 
-    ''' <summary>
-    ''' Also read as a character code by filenamechars and dirnamechars, where 32 lets the space
-    ''' character through, so changing it changes which names pass.
-    ''' </summary>
 
 #Region "File Handling"
     'Gets the Date a File was created

@@ -6,10 +6,6 @@ Partial Module PDM1
 
     'ECO file path
 
-    ''' <summary>
-    ''' Each sign-off right is a separate bit, so rights combine in one mask; ALLENGSFILE uses the
-    ''' value 2.
-    ''' </summary>
 
 
     Function GetECORef() As String

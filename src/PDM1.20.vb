@@ -2,9 +2,6 @@ Option Strict Off
 Option Explicit On
 Imports Microsoft.VisualBasic.Compatibility
 Partial Module PDM1
-    ''' <summary>
-    ''' Distinct single bits, each checked on its own by IsUserAllowed.
-    ''' </summary>
 
     Public Sub LoadPrefixtoList(ByRef Prefix As String, ByRef inlist As ListBox, ByVal israwpn As Boolean)
         On Error Resume Next

@@ -6,9 +6,6 @@ Imports Microsoft.VisualBasic.Compatibility
 Imports System.Management
 Imports System.IO
 Partial Module PDM1
-    ''' <summary>
-    ''' Field index 16 in doc, which holds the "always view" setting.
-    ''' </summary>
 	
 	Function GetNextAlphaRev(ByRef inrev As String) As String 'returns next revision from inrev
 		
