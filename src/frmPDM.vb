@@ -23,6 +23,8 @@ Friend Class frmPDM
 		If PDMpic <> "" Then cmdOrg.Image = System.Drawing.Image.FromFile(Replace(PDMpic, "\", "/"))
 		If PDMpic2 <> "" Then cmdOrg2.Image = System.Drawing.Image.FromFile(Replace(PDMpic2, "\", "/"))
 		checkmincfgfiles()
+		' The master-parts cache that frmNull.MPLtimer kept in the local files, when still current.
+		LoadtMPL()
 		LogUser(True)
 		TimerNotifs.Interval = NOTIFTIMEINTERVAL
 		TimerNotifs_Tick(Nothing, New System.EventArgs())
