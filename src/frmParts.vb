@@ -1,5 +1,3 @@
-Option Strict Off
-Option Explicit On
 Imports System.IO
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 

@@ -1,5 +1,3 @@
-Option Strict Off
-Option Explicit On
 ''' <summary>
 ''' Progress list of an ECO undo: UndoPNECO calls clearall for each entry and ticks each step as it
 ''' finishes it; mnuUndo_Click enables Command1 when every entry is done.
