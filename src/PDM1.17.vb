@@ -271,6 +271,23 @@ Partial Module PDM1
             End If
         Next
     End Function
+    ''' <summary>The registration text for this workstation, with the phone and e-mail of REG.CFG.</summary>
+    Public Function RegistrationInfo() As String
+        On Error Resume Next
+        Dim reque As String
+        Call LoadfiletoList((DBPath & "CONFIG\REG.CFG"), frmNull.lstFile)
+        reque = "Version=" & VersionText & CRLF
+        reque = reque & "Serial=" & "903592744315" & CRLF
+        reque = reque & "Org=" & CmpnyNm & CRLF
+        reque = reque & "Name=" & CompAdmin & CRLF
+        reque = reque & "Phone=" & LoadStrParam("Phone=", frmNull.lstFile) & CRLF
+        reque = reque & "Email=" & LoadStrParam("Email=", frmNull.lstFile) & CRLF
+        reque = reque & "Comp=" & computername & CRLF
+        reque = reque & "MACid=" & macident & CRLF
+        reque = reque & "Editors=" & Trim(Str(max_editors)) & CRLF
+        reque = reque & "FeatureSet= " & Trim(Str(FeatureSet))
+        RegistrationInfo = reque
+    End Function
     Public Sub SetPDMoptions(ByRef tauth As String)
         On Error Resume Next
         Dim tok As Boolean
@@ -313,17 +330,7 @@ Partial Module PDM1
         If Right(Trim(Str(fsn)), 2) <> cs1 Or CheckCompAuth(getrootauth(auth)) = False Then
             MsgBox("Authorization Code error.  There is a listing for this workstation's name, '" & _
                 computername & "', in the database but the listed MACid might be different.  Contact administrator.")
-            Call LoadfiletoList((DBPath & "CONFIG\REG.CFG"), frmNull.lstFile)
-            reque = "Version=" & VersionText & CRLF
-            reque = reque & "Serial=" & "903592744315" & CRLF
-            reque = reque & "Org=" & CmpnyNm & CRLF
-            reque = reque & "Name=" & CompAdmin & CRLF
-            reque = reque & "Phone=" & LoadStrParam("Phone=", frmNull.lstFile) & CRLF
-            reque = reque & "Email=" & LoadStrParam("Email=", frmNull.lstFile) & CRLF
-            reque = reque & "Comp=" & computername & CRLF
-            reque = reque & "MACid=" & macident & CRLF
-            reque = reque & "Editors=" & Trim(Str(max_editors)) & CRLF
-            reque = reque & "FeatureSet= " & Trim(Str(FeatureSet))
+            reque = RegistrationInfo()
 
             My.Computer.Clipboard.Clear()
             My.Computer.Clipboard.SetText(reque)

@@ -53,15 +53,10 @@ nodate:
 	Private Sub frmTrial_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 		If Not opened Then End
 	End Sub
-	' The same registration text the authorization-code check (SetPDMoptions) puts on the clipboard.
+	' The registration text that the authorization-code check (SetPDMoptions) also puts on the clipboard.
 	Private Sub cmdRegInfo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRegInfo.Click
 		On Error Resume Next
-		Dim reque As String
-		LoadfiletoList(DBPath & "CONFIG\REG.CFG", frmNull.lstFile)
-		reque = "Version=" & VersionText & CRLF & "Serial=" & InitCode & CRLF & "Org=" & CmpnyNm & CRLF & _
-			"Name=" & CompAdmin & CRLF & "Phone=" & LoadStrParam("Phone=", frmNull.lstFile) & CRLF & _
-			"Email=" & LoadStrParam("Email=", frmNull.lstFile) & CRLF & "Comp=" & computername & CRLF & _
-			"MACid=" & macident & CRLF & "Editors=" & Trim(Str(max_editors)) & CRLF & "FeatureSet= " & Trim(Str(FeatureSet))
+		Dim reque As String = RegistrationInfo()
 		My.Computer.Clipboard.Clear()
 		My.Computer.Clipboard.SetText(reque)
 		MsgBox("Registration info for this workstation has been copied to the clipboard:" & CRLF & CRLF & reque)
