@@ -210,18 +210,13 @@ Public Class ConfigScenarios
 
     Private Shared Sub Tab(f As frmConfig, n As Integer)
         f.TabStrip1.SelectedIndex = n - 1
-        Raise(f.TabStrip1, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-    End Sub
-
-    ''' <summary>Raises a control's event as the user's action would (its protected On... method).</summary>
-    Private Shared Sub Raise(c As Control, evt As String, e As EventArgs)
-        c.GetType().GetMethod("On" & evt, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
+        Raise(f.TabStrip1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
     End Sub
 
     ''' <summary>A click on a check box: it toggles, then MouseUp.</summary>
     Private Shared Sub Tick(c As CheckBox)
         c.CheckState = If(c.CheckState = CheckState.Checked, CheckState.Unchecked, CheckState.Checked)
-        Raise(c, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Raise(c, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
     End Sub
 
     Private Shared Sub Check(c As CheckBox)
@@ -241,9 +236,9 @@ Public Class ConfigScenarios
 
     ''' <summary>Typing into a text box: its key handlers see the last key.</summary>
     Private Shared Sub Type(t As TextBox, text As String)
-        Raise(t, "KeyPress", New KeyPressEventArgs(text.Last()))
+        Raise(t, "OnKeyPress", New KeyPressEventArgs(text.Last()))
         t.Text = text
-        Raise(t, "KeyUp", New KeyEventArgs(Keys.A))
+        Raise(t, "OnKeyUp", New KeyEventArgs(Keys.A))
     End Sub
 
     Private Shared Sub Pick(l As ListBox, item As String)
@@ -303,7 +298,7 @@ Public Class ConfigScenarios
             Act(Sub() Press(f.cmdHelp))
             Dim help1 = HelpID
             Tab(f, 3)
-            Act(Sub() Raise(f.TabStrip1, "KeyUp", New KeyEventArgs(Keys.F1)))
+            Act(Sub() Raise(f.TabStrip1, "OnKeyUp", New KeyEventArgs(Keys.F1)))
             Say("help:", help1, HelpID)
             Act(Sub() f.mnuAbout.PerformClick())
             Say("about:", Forms.frmAbout.Visible)
@@ -355,7 +350,7 @@ Public Class ConfigScenarios
             Say("listed:", String.Join(",", f.gridDB.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "=" & r.Cells(1).Value)))
             Say("remove:", Act(Sub()
                 f.gridDB.Rows(1).Selected = True
-                Raise(f.gridDB, "CellContentClick", New DataGridViewCellEventArgs(0, 1))
+                Raise(f.gridDB, "OnCellContentClick", New DataGridViewCellEventArgs(0, 1))
                 Press(f.cmdRemoveDB)
             End Sub, "Yes"), f.gridDB.Rows.Count, File.Exists(db2 & "CONFIG\PCHECK2.PSW"))
             InputText = "wrong"
@@ -364,7 +359,7 @@ Public Class ConfigScenarios
             Say("find, admin password:", Act(Sub() Press(f.cmdFindDB)), String.Join(",", f.gridDB.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value)))
             Say("reroute:", Act(Sub()
                 f.gridDB.Rows(1).Selected = True
-                Raise(f.gridDB, "CellContentClick", New DataGridViewCellEventArgs(0, 1))
+                Raise(f.gridDB, "OnCellContentClick", New DataGridViewCellEventArgs(0, 1))
                 Press(f.cmdMoveOrg)
             End Sub), Lines("CONFIG\REROUTE.INI") = db2)
         End Sub)
@@ -381,7 +376,7 @@ Public Class ConfigScenarios
             End Sub, "Yes"), Directory.Exists(DBPath & "SPEC"), Docs())
             Say("doc type edit:", Act(Sub()
                 Pick(f.lstButtons, "Spec")
-                Raise(f.lstButtons, "DoubleClick", EventArgs.Empty)
+                Raise(f.lstButtons, "OnDoubleClick", EventArgs.Empty)
                 f.txtAExt2.Text = ".DOC"
                 Press(f.Command4)
             End Sub), Docs())
@@ -489,9 +484,9 @@ Public Class ConfigScenarios
             Say("relocated:", GetLineArg(PassLine("WRKSTN2.PSW", computername).Replace(",", TB), 4), code <> "XX")
             Say("code accepted:", Act(Sub() SetPDMoptions(code)), max_editors, trialmode)
             f.txtAuth.Text = code
-            Say("auth code:", Act(Sub() Raise(f.cmdAuth, "Click", EventArgs.Empty)))
+            Say("auth code:", Act(Sub() Raise(f.cmdAuth, "OnClick", EventArgs.Empty)))
             f.txtAuth.Text = "12ABCDEF0102"
-            Say("wrong code:", Act(Sub() Raise(f.cmdAuth, "Click", EventArgs.Empty)))
+            Say("wrong code:", Act(Sub() Raise(f.cmdAuth, "OnClick", EventArgs.Empty)))
             Say("reg info:", Act(Sub() Push(f.cmdRegInfo)), f.txtReg.Text.Contains("Comp=" & computername), f.txtReg.Text.Contains("Phone=555-0100"))
             Say("delete:", Act(Sub()
                 Pick(f.lstComps, "OTHERPC")
@@ -573,7 +568,7 @@ Public Class ConfigScenarios
             Say("mail reopened:", f.txtServer.Text, f.txtPort.Text, f.Check2.Checked)
             Tab(f, 15)
             Say("bom:", Act(Sub()
-                Raise(f.chkAllBOMs, "Click", EventArgs.Empty)
+                Raise(f.chkAllBOMs, "OnClick", EventArgs.Empty)
                 f.cmbQtyFmt.SelectedItem = "1.00"
                 Press(f.cmdBOMApply)
             End Sub), Lines("CONFIG\BOM.CFG"))

@@ -137,9 +137,6 @@ Public Class DocsTests
 End Class
 
 Public Class DocsScenarios
-    Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
-        c.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
-    End Sub
 
     ''' <summary>Clicks a tree node as the mouse does: NodeMouseClick, then MouseUp.</summary>
     Private Shared Sub ClickNode(f As frmDocs, n As TreeNode)

@@ -175,16 +175,6 @@ End Class
 
 ''' <summary>Scenarios of the ECO tests, each run in a process of its own (TestDb.Run).</summary>
 Public Class EcoScenarios
-    ''' <summary>Raises an event of a control through its protected On... method, as the user's action does.</summary>
-    Private Shared Sub Raise(c As Object, onName As String, e As EventArgs)
-        Dim t = c.GetType()
-        Dim m As MethodInfo = Nothing
-        Do While m Is Nothing
-            m = t.GetMethod(onName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly, Nothing, {e.GetType()}, Nothing)
-            t = t.BaseType
-        Loop
-        m.Invoke(c, {e})
-    End Sub
     Private Shared Sub Click(c As Control)
         Raise(c, "OnClick", EventArgs.Empty)
     End Sub

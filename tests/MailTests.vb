@@ -68,10 +68,6 @@ Public Class MailTests
 End Class
 
 Public Class MailScenarios
-    ''' <summary>Does what a user's click does: the control's protected On... method raises the event.</summary>
-    Friend Shared Sub Raise(c As Control, name As String, e As EventArgs)
-        c.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
 
     Friend Shared Sub ClickRow(f As frmECreq)
         Raise(f.GridECR, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))

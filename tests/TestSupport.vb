@@ -187,6 +187,17 @@ Public Module Child
         Return Global.RENNENIA.My.MyProject.Forms
     End Function
 
+    ''' <summary>Raises a control's event as the user's action does, through its protected On... method.</summary>
+    Public Sub Raise(c As Object, onName As String, e As EventArgs)
+        Dim t = c.GetType()
+        Dim m As MethodInfo = Nothing
+        Do While m Is Nothing
+            m = t.GetMethod(onName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.DeclaredOnly, Nothing, {e.GetType()}, Nothing)
+            t = t.BaseType
+        Loop
+        m.Invoke(c, {e})
+    End Sub
+
     ''' <summary>Prints a line of the scenario's findings for the test to read.</summary>
     Public Sub Say(ParamArray parts() As Object)
         Console.WriteLine(String.Join(" ", parts))

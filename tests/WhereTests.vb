@@ -198,11 +198,6 @@ Public Class WhereScenarios
         If f.cmdSearch.Enabled Then f.cmdSearch.CheckState = CheckState.Checked
     End Sub
 
-    ''' <summary>Raises an event of a control as the user's action does (its protected On... method).</summary>
-    Private Shared Sub Raise(c As Control, name As String, e As EventArgs)
-        c.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
-
     ''' <summary>The grid's P/N, Status, Qty and Description cells, row by row.</summary>
     Private Shared Function Rows(f As frmWhere) As String
         Return String.Join(" / ", f.GridWhr.Rows.Cast(Of DataGridViewRow).Select(Function(x) String.Join(";", Enumerable.Range(1, 4).Select(Function(i) CStr(x.Cells(i).Value)))))
