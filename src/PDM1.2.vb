@@ -541,6 +541,9 @@ Partial Module PDM1
                 Exit While
             End If
         End While
+        ' Mono's text boxes end lines with LF alone: each line end is made the CR LF pair that
+        ' AntiBufferText restores.
+        If InStr(intext, vbLf) > 0 Then intext = Replace(Replace(intext, vbCrLf, vbLf), vbLf, vbCrLf)
 
         For i = 1 To Len(intext)
             If Mid(intext, i, 1) = vbCr Then

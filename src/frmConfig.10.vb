@@ -312,7 +312,8 @@ Partial Friend Class frmConfig
 
 
         cmdBut.Text = ""
-        cmdBut.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        ' The Control system colour by name: Mono's FromOle turns &H8000000F near-black.
+        cmdBut.BackColor = System.Drawing.SystemColors.Control
         txtDefBut.Text = ""
         setcombos()
 

@@ -286,8 +286,9 @@ Partial Friend Class frmECO
                         cmdNextECO.Visible = False
                         SetUndoMenu()
 
-                        txtNewDesc.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-                        Text1.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+                        ' The Window system colour by name: Mono's FromOle turns &H80000005 near-black.
+                        txtNewDesc.BackColor = System.Drawing.SystemColors.Window
+                        Text1.BackColor = System.Drawing.SystemColors.Window
                         Label2.ForeColor = System.Drawing.Color.Navy
                         cmdSaveECO.Visible = False
 
@@ -370,8 +371,9 @@ Partial Friend Class frmECO
             Dim multiplepossrev As Boolean
             multiplepossrev = False
 
-            txtNewDesc.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
-            Text1.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            ' The Window system colour by name: Mono's FromOle turns &H80000005 near-black.
+            txtNewDesc.BackColor = System.Drawing.SystemColors.Window
+            Text1.BackColor = System.Drawing.SystemColors.Window
 
             Frame1.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF&)
             Frame2.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF&)

@@ -41,10 +41,11 @@ Partial Friend Class frmECO
 
         ' Focus moves off the text boxes first so none of them keeps a caret.
         Me.cmdPrevECO.Focus()
-        ' A system colour value, so the grey follows the Windows theme.
-        txtNewDesc.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-        Text1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-        lstChgAfcts.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        ' The Control system colour, so the grey follows the theme; named, as Mono's FromOle turns
+        ' &H8000000F near-black.
+        txtNewDesc.BackColor = System.Drawing.SystemColors.Control
+        Text1.BackColor = System.Drawing.SystemColors.Control
+        lstChgAfcts.BackColor = System.Drawing.SystemColors.Control
         cmbStat.Enabled = False
         cmbDispStat.Enabled = False
         ' From here on the menu item only closes the form.

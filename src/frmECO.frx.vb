@@ -305,6 +305,12 @@ Partial Friend Class frmECO
         LoadApprovalFile(Me.lblNewPart.Text)
         DisableAllControls()
         CheckBOMDifferences()
+        ' As cmdPrevECO_Click: open only when both the closer and the close date are blank.
+        If Trim(Me.lblClose.Text) = "" And Trim(Me.lblCloseDate.Text) = "" Then
+            ECOOpen = True
+        Else
+            ECOOpen = False
+        End If
 
     End Sub
     Private Sub cmdNextECO_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles cmdNextECO.KeyUp

@@ -756,7 +756,8 @@ Partial Class frmECreq
         Me.GridECR.RowsDefaultCellStyle = DataGridViewCellStyle4
         Me.GridECR.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridECR.RowTemplate.DefaultCellStyle.ForeColor = System.Drawing.Color.Navy
-        Me.GridECR.RowTemplate.Height = 16
+        ' 18: Mono draws no cell text in a row shorter than that.
+        Me.GridECR.RowTemplate.Height = 18
         Me.GridECR.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.GridECR.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.GridECR.Size = New System.Drawing.Size(345, 82)

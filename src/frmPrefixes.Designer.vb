@@ -221,7 +221,8 @@ Partial Class frmPrefixes
         Me.Gridprfx.RowsDefaultCellStyle = DataGridViewCellStyle5
         Me.Gridprfx.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Gridprfx.RowTemplate.DefaultCellStyle.ForeColor = System.Drawing.Color.Navy
-        Me.Gridprfx.RowTemplate.Height = 16
+        ' 18: Mono draws no cell text in a row shorter than that.
+        Me.Gridprfx.RowTemplate.Height = 18
         Me.Gridprfx.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.Gridprfx.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.Gridprfx.Size = New System.Drawing.Size(389, 201)

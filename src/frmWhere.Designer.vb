@@ -890,7 +890,8 @@ Partial Class frmWhere
         Me.GridWhr.RowsDefaultCellStyle = DataGridViewCellStyle2
         Me.GridWhr.RowTemplate.DefaultCellStyle.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridWhr.RowTemplate.DefaultCellStyle.ForeColor = System.Drawing.Color.Navy
-        Me.GridWhr.RowTemplate.Height = 16
+        ' 18: Mono draws no cell text in a row shorter than that.
+        Me.GridWhr.RowTemplate.Height = 18
         Me.GridWhr.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.GridWhr.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.GridWhr.Size = New System.Drawing.Size(720, 144)

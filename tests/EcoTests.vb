@@ -47,7 +47,7 @@ Public Class EcoTests
             Assert.Equal("AB_3000_A|6|R2", Txt(db, "boms\AB_2000_B.BOM").Trim(CChar(NL)))
             Assert.Contains("S-1", Txt(db, "parts\Supply\AB_2000_B.DAT"))
             Assert.Contains("zinc", Txt(db, "parts\Custom\AB_2000_B.DAT"))
-            ' 4 work done marked by the author
+            ' 4 work done marked by the author's first click
             Assert.StartsWith("W ADMIN" & NL & "*****" & NL & "ADMIN, WORK DONE", Txt(db, "ECO\APRVLS\AB_2000_B.APR"))
 
             Dim b = db.Run("EcoApproverSignsOff", "USER=DES", "PASS=pw")
@@ -69,6 +69,8 @@ Public Class EcoTests
             Assert.Contains("latest: AB-2000-B|AB-2000-C|prev True", c.Output)
             Assert.Contains("previous: AB-2000-A|AB-2000-B|open False|next True", c.Output)
             Assert.Contains("next: AB-2000-B|AB-2000-C", c.Output)
+            Assert.Contains("work done on next:", c.Output)
+            Assert.DoesNotContain("No signoffs", c.Output)
             ' 8 report to printer and to screen, BOM difference of the closed ECO
             Dim printed = IO.Directory.GetFiles(db.Root & "print")
             Assert.Single(printed)
@@ -185,6 +187,14 @@ Public Class EcoScenarios
         Raise(c, "OnMouseUp", New MouseEventArgs(b, 1, 1, 1, 0))
     End Sub
 
+    ''' <summary>A left click as the window system delivers it: button down and up through WndProc.</summary>
+    Private Shared Sub SystemClick(c As Control)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each msg In {&H201, &H202}
+            wndProc.Invoke(c, {Message.Create(c.Handle, msg, New IntPtr(If(msg = &H201, 1, 0)), New IntPtr(5 + (5 << 16)))})
+        Next
+    End Sub
+
     ''' <summary>Ticks a box: its CheckState, then the mouse release its handlers answer.</summary>
     Private Shared Sub Tick(c As CheckBox)
         c.CheckState = CheckState.Checked
@@ -251,7 +261,7 @@ Public Class EcoScenarios
             Say("seen:", String.Join(" | ", d.Seen))
         End Using
         Using d As New Dialogs()
-            Mouse(f.chkDone)
+            SystemClick(f.chkDone)
             f.mnuSave.PerformClick()
             Say("seen:", String.Join(" | ", d.Seen))
         End Using
@@ -313,6 +323,10 @@ Public Class EcoScenarios
         Keys13(f.txtImpRef)
         Click(f.cmdNextECO)
         Say("next:", J(f.lblOldPart.Text, f.lblNewPart.Text))
+        Using d As New Dialogs()
+            SystemClick(f.chkDone)
+            Say("work done on next:", String.Join(" | ", d.Seen))
+        End Using
         End
     End Sub
 

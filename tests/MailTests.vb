@@ -65,6 +65,16 @@ Public Class MailTests
             Assert.Matches("(?s)\nb5\n.*Notification originator: Ann Admin, at: admin@example.com\n.*DO NOT REPLY\n-+ END", m(2))
         End Using
     End Sub
+
+    ' Rule: text typed on two lines (ended by LF alone, as Mono's text boxes end them) is kept on
+    ' one line of a file and comes back on two.
+    <Fact>
+    Public Sub MultiLineTextComesBackOnItsLines()
+        Dim typed = "Line one: seat" & vbLf & "Line two: spring"
+        Dim kept = BufferText(typed)
+        Assert.DoesNotContain(vbLf, kept)
+        Assert.Equal("Line one: seat" & vbCrLf & "Line two: spring", AntiBufferText(kept))
+    End Sub
 End Class
 
 Public Class MailScenarios
