@@ -206,7 +206,9 @@ Partial Friend Class frmConfig
 		
 		If lstCurVer.Items(lstCurVer.SelectedIndex).ToString = "" Then Exit Sub
 		cmdDelCur.Enabled = True
-		If ((System.IO.File.Exists(PDM1.DBPath & "CONFIG\NVCURRENT\" & Strings.Left(lstCurVer.Items(lstCurVer.SelectedIndex).ToString, 5) & ".HST"))) Then ''added .hst extension.. file saved by cad  10/13/14
+		' The history is named by the program's name in lower case, as NVPDMHISTORYFILE (file names
+		' are case-sensitive on Mono).
+		If ((System.IO.File.Exists(PDM1.DBPath & "CONFIG\NVCURRENT\" & LCase(Strings.Left(lstCurVer.Items(lstCurVer.SelectedIndex).ToString, Len(PROGRAMROOTNAME))) & ".hst"))) Then ''added .hst extension.. file saved by cad  10/13/14
 			cmdUpdtList.Enabled = True
 		Else
 			cmdUpdtList.Enabled = False

@@ -114,7 +114,8 @@ End Sub
 Private Sub gridDB_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridDB.CellClick
     On Error Resume Next
     
-    If gridDB.SelectedRows(0).Cells(0).Value.ToString = "No DB access" Then
+    ' The clicked row is read from e: Mono raises CellClick before it selects that row.
+    If gridDB.Rows(e.RowIndex).Cells(0).Value.ToString = "No DB access" Then
         cmdGo.Enabled = False
     Else
         cmdGo.Enabled = True

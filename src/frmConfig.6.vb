@@ -354,9 +354,10 @@ Partial Friend Class frmConfig
 			Exit Sub
 		End If
 
-		histfile = DBPath & "CONFIG\NVCURRENT\" & Microsoft.VisualBasic.Left(lstCurVer.Items.Item(lstCurVer.SelectedIndex).ToString, 5) & ".HST"
+		' Named as lstCurVer_SelectedIndexChanged finds it (lower case: file names are case-sensitive on Mono).
+		histfile = DBPath & "CONFIG\NVCURRENT\" & LCase(Microsoft.VisualBasic.Left(lstCurVer.Items.Item(lstCurVer.SelectedIndex).ToString, Len(PROGRAMROOTNAME))) & ".hst"
 
-		FiletoTextViewer(histfile, ProductName & " - " & CmpnyNm & " - Revision History " & Microsoft.VisualBasic.Left(lstCurVer.Items.Item(lstCurVer.SelectedIndex).ToString, 5))
+		FiletoTextViewer(histfile, ProductName & " - " & CmpnyNm & " - Revision History " & Microsoft.VisualBasic.Left(lstCurVer.Items.Item(lstCurVer.SelectedIndex).ToString, Len(PROGRAMROOTNAME)))
 
 	End Sub
 

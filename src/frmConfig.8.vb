@@ -286,11 +286,11 @@ Partial Friend Class frmConfig
         Dim tfile2 As String
         With diaImportOpen
             flpath = PDM1.getpathfromfile(.FileName)
-            tfile2 = UCase(VB.Left(finame, 5))
-            If Len(finame) > 7 Then
-                ' The version is the three characters after the five-character prefix, so
-                ' "RENNENIA812.EXE" gives 812, while "RENNENIA.EXE" gives Val(".EX") = 0.
-                flver = Val(Mid(finame, 6, 3))
+            tfile2 = UCase(VB.Left(finame, Len(PROGRAMROOTNAME)))
+            If Len(finame) > Len(PROGRAMROOTNAME) + 2 Then
+                ' The version is the three characters after the prefix as long as the program's
+                ' name, so "RENNENIA812.EXE" gives 812, while "RENNENIA.EXE" gives Val(".EX") = 0.
+                flver = Val(Mid(finame, Len(PROGRAMROOTNAME) + 1, 3))
             Else
                 flver = 0
             End If
@@ -329,15 +329,15 @@ Partial Friend Class frmConfig
                         ' RENNENIA files numbered 799 or lower do not take this path, and every other
                         ' prefix always does.
                         If tfile2 <> "RENNENIA" Or flver > 799 Then
-                            ' The pattern matches every current file with the same five-character
-                            ' prefix, including a matching .HST file, so all of them move to
-                            ' history before the new file is copied in.
+                            ' The pattern matches every current file with the same prefix,
+                            ' including a matching .HST file, so all of them move to history
+                            ' before the new file is copied in.
                             For Each fltodel In My.Computer.FileSystem.GetFiles(tnet & "CONFIG\NVCURRENT\", FileIO.SearchOption.SearchTopLevelOnly, tfile2 & "*.*")
                                 eval = PDM1.getfilefrompath(fltodel)
-                                If Len(eval) > 7 Then
+                                If Len(eval) > Len(PROGRAMROOTNAME) + 2 Then
                                     ' flver is reused here for each existing file, so RENNENIA files
                                     ' numbered 799 or lower stay in NVCURRENT.
-                                    flver = Val(Mid(eval, 6, 3))
+                                    flver = Val(Mid(eval, Len(PROGRAMROOTNAME) + 1, 3))
                                 Else
                                     flver = 0
                                 End If
@@ -354,8 +354,10 @@ Partial Friend Class frmConfig
                             Call PDM1.CpyFileOverwrite(.FileName, tnet & "CONFIG\NVCURRENT\" & finame, True)
                             ' The .HST file is taken from the folder the import came from, not
                             ' from NVCURRENT.
-                            If File.Exists(flpath & VB.Left(finame, 5) & ".HST") Then
-                                Call PDM1.CpyFileOverwrite(flpath & tfile2 & ".HST", tnet & "CONFIG\NVCURRENT\" & tfile2 & ".HST", False)
+                            ' It is kept in lower case, the name the version page looks for (file
+                            ' names are case-sensitive on Mono).
+                            If File.Exists(flpath & VB.Left(finame, Len(PROGRAMROOTNAME)) & ".HST") Then
+                                Call PDM1.CpyFileOverwrite(flpath & tfile2 & ".HST", tnet & "CONFIG\NVCURRENT\" & LCase(tfile2) & ".hst", False)
                             End If
                         Else
                             ' Only .EXE files with a nonzero version are rejected. Other RENNENIA

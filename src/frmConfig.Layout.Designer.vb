@@ -1924,11 +1924,11 @@ Partial Friend Class frmConfig
 		Me._Label_39.AutoSize = True
 		Me._Label_39.Location = New System.Drawing.Point(220, 32)
 		Me._Label_39.Name = "_Label_39"
-		Me._Label_39.Text = "Required"
+		Me._Label_39.Text = "Optional"
 		Me._Label_40.AutoSize = True
 		Me._Label_40.Location = New System.Drawing.Point(312, 32)
 		Me._Label_40.Name = "_Label_40"
-		Me._Label_40.Text = "Optional"
+		Me._Label_40.Text = "Required"
 		Me._Label_41.AutoSize = True
 		Me._Label_41.Location = New System.Drawing.Point(418, 32)
 		Me._Label_41.Name = "_Label_41"

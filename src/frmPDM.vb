@@ -180,8 +180,14 @@ Friend Class frmPDM
 	End Sub
 	Private Sub mnuAllECRs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAllECRs.Click
 		On Error Resume Next
-		currentECR = "ALL"
-		frmECreq.Show()
+		' frmECreq lists the requests of CurrentKey, so a part is asked for first, as for a new ECR.
+		If CurrentKey = "" Then
+			MsgBox("Choose a part number in the Documents window first.")
+			mnuDocs_Click(mnuDocs, New System.EventArgs())
+		Else
+			currentECR = "ALL"
+			frmECreq.Show()
+		End If
 	End Sub
 	Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
 		On Error Resume Next

@@ -83,6 +83,9 @@ Friend Class frmStartup
 		WriteFileLine(DBPath & "CONFIG\ORG.CFG", "Organization=" & Trim(txtOrg.Text), False)
 		WriteFileLine(DBPath & "CONFIG\ORG.CFG", "Administrator=" & Trim(txtAdmin.Text), True)
 		WriteFileLine(DBPath & "CONFIG\ORG.CFG", "DB Name=" & Trim(txtDBName.Text), True)
+		' The registration contact that Registration info, RegistrationInfo and the configuration read.
+		WriteFileLine(DBPath & "CONFIG\REG.CFG", "Phone=", False)
+		WriteFileLine(DBPath & "CONFIG\REG.CFG", "Email=", True)
 		RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "NetworkDrive", DBPath)
 		AddDBpathToReg(DBPath)
 		NewDatabase = True

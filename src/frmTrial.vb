@@ -61,16 +61,17 @@ nodate:
 		My.Computer.Clipboard.SetText(reque)
 		MsgBox("Registration info for this workstation has been copied to the clipboard:" & CRLF & CRLF & reque)
 	End Sub
-	' A code is taken as SetPDMoptions takes one: it must hold this workstation's root; it goes
-	' into this workstation's line and its license is applied. An "X" seed is no code: it would
-	' start a new trial.
+	' A code's root must be this workstation's own root (CompAuth): CheckCompAuth only looks for
+	' the root inside it, which the stored trial code without its "T" (root and end date) passes.
+	' It goes into this workstation's line and its license is applied. An "X" seed is no code: it
+	' would start a new trial.
 	Private Sub cmdCode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCode.Click
 		On Error Resume Next
 		Dim reque, trstr As String
 		Dim i As Integer
 		reque = Trim(InputBox("Enter Authorization Code:", "Authorization", ""))
 		If reque = "" Then Exit Sub
-		If Strings.Left(reque, 1) = "X" Or Not CheckCompAuth(getrootauth(reque)) Then
+		If Strings.Left(reque, 1) = "X" Or getrootauth(reque) <> CompAuth Then
 			MsgBox("Incorrect Authorization Code for this workstation.")
 			Exit Sub
 		End If

@@ -92,19 +92,24 @@ Public Class ConfigTests
             "Continue with removal of this verified workstation? True ", "delete last: ERROR:  A minimum of one verified workstation must remain")
     End Sub
 
+    ' Rule: a numbered update is named by the program's whole name: one numbered 799 or lower is
+    ' refused and the running RENNENIA.EXE stays; the history is found for the program's files.
     <Fact>
     Public Sub ProgramVersionsAreDistributedRestoredMovedAndDeleted()
-        Has("ConfigWorkstationsVersions", "Look in: ABCDE801.EXE /  ; ABCDE.HST,ABCDE801.EXE / " & vbLf,
-            "Look in: ABCDE802.EXE / ABCDE801.EXE ; ABCDE.HST,ABCDE802.EXE / ABCDE.HST,ABCDE801.EXE" & vbLf,
-            "restore:  ABCDE801.EXE / ABCDE801.EXE,ABCDE802.EXE ; ABCDE801.EXE / ABCDE.HST,ABCDE801.EXE,ABCDE802.EXE",
-            "? ABCDE801.EXE / ABCDE801.EXE ; ABCDE801.EXE / ABCDE.HST,ABCDE801.EXE" & vbLf,
-            "move to previous:   / ABCDE801.EXE ;  / ABCDE.HST,ABCDE801.EXE")
+        Has("ConfigWorkstationsVersions", "Look in: RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE /  ; RENNENIA.EXE,RENNENIA.Tests.EXE,RENNENIA801.EXE,rennenia.hst / " & vbLf,
+            "history: True",
+            "Look in: RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA802.EXE / RENNENIA801.EXE ; RENNENIA.EXE,RENNENIA.Tests.EXE,RENNENIA802.EXE,rennenia.hst / RENNENIA801.EXE" & vbLf,
+            "must be installed from within that program. RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA802.EXE / RENNENIA801.EXE ;",
+            "restore:  RENNENIA801.EXE / RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE,RENNENIA802.EXE ; RENNENIA801.EXE,rennenia.hst / RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE,RENNENIA802.EXE",
+            "? RENNENIA801.EXE / RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE ; RENNENIA801.EXE,rennenia.hst / RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE" & vbLf,
+            "move to previous:   / RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE ; rennenia.hst / RENNENIA.EXE,RENNENIA.TESTS.EXE,RENNENIA801.EXE")
     End Sub
 
     <Fact>
     Public Sub ApprovalLevelsAreEncodedAndReadBack()
         Has("ConfigEcoMailBom", "Approval 1 req=1,Approval 2 req=5,Approval 3 req=3,Approval 4 req=4,Approval 5 req=2",
-            "approvals read: 1 5 3 4 2 Purchasing Production", "approvals reopened: 1001,0110,0010,1010,0101")
+            "approvals read: 1 5 3 4 2 Purchasing Production", "approvals reopened: 1001,0110,0010,1010,0101",
+            "columns: Optional=1 Required=2 Sub-assy only=3")
     End Sub
 
     <Fact>
@@ -499,30 +504,40 @@ Public Class ConfigScenarios
             Tab(f, 11)
             Dim dist = Strings.Left(DBPath, Len(DBPath) - 3) & "DIST" & Chr(92)
             Directory.CreateDirectory(dist)
-            File.WriteAllText(dist & "ABCDE801.EXE", "801") : File.WriteAllText(dist & "ABCDE802.EXE", "802") : File.WriteAllText(dist & "ABCDE.HST", "history")
-            OpenFile = dist & "ABCDE801.EXE"
+            File.WriteAllText(DBPath & "CONFIG\NVCURRENT\RENNENIA.EXE", "running")
+            For Each n In {"RENNENIA801.EXE", "RENNENIA802.EXE", "RENNENIA500.EXE", "RENNENIA.HST"}
+                File.WriteAllText(dist & n, n)
+            Next
+            f.loadversions()
+            OpenFile = dist & "RENNENIA801.EXE"
             Say("distribute:", Act(Sub() Push(f.cmdNewVer)), Versions(f))
-            OpenFile = dist & "ABCDE802.EXE"
+            Pick(f.lstCurVer, "RENNENIA801.EXE")
+            Say("history:", f.cmdUpdtList.Enabled)
+            OpenFile = dist & "RENNENIA802.EXE"
             Say("distribute newer:", Act(Sub() Push(f.cmdNewVer)), Versions(f))
+            OpenFile = dist & "RENNENIA500.EXE"
+            Say("distribute old-numbered:", Act(Sub() Push(f.cmdNewVer)), Versions(f))
             Say("restore:", Act(Sub()
-                Pick(f.lstOldVer, "ABCDE801.EXE")
+                Pick(f.lstOldVer, "RENNENIA801.EXE")
                 Push(f.cmdOldVersion)
             End Sub), Versions(f))
             Say("delete previous:", Act(Sub()
-                Pick(f.lstOldVer, "ABCDE802.EXE")
+                Pick(f.lstOldVer, "RENNENIA802.EXE")
                 Push(f.cmdDelOld)
             End Sub, "Yes"), Versions(f))
             Say("move to previous:", Act(Sub()
-                Pick(f.lstCurVer, "ABCDE801.EXE")
+                Pick(f.lstCurVer, "RENNENIA801.EXE")
                 Push(f.cmdMove)
             End Sub), Versions(f))
         End Sub)
     End Sub
 
-    ''' <summary>The distributed program files: the window's two lists, then the two folders.</summary>
+    ''' <summary>The distributed program files (the program's own copy, RENNENIA.Tests.EXE here, among them):
+    ''' the window's two lists, then the two folders, each in name order.</summary>
     Private Shared Function Versions(f As frmConfig) As String
-        Dim names = Function(d As String) String.Join(",", Directory.GetFiles(DBPath & "CONFIG\" & d).Select(Function(x) Path.GetFileName(x)).Where(Function(x) x.StartsWith("ABCDE")).OrderBy(Function(x) x))
-        Return String.Join(",", f.lstCurVer.Items.Cast(Of Object).Where(Function(x) x.ToString().StartsWith("ABCDE"))) & " / " & String.Join(",", f.lstOldVer.Items.Cast(Of Object)) & " ; " & names("NVCURRENT") & " / " & names("NVHISTORY")
+        Dim names = Function(d As String) String.Join(",", Directory.GetFiles(DBPath & "CONFIG\" & d).Select(Function(x) Path.GetFileName(x)).Where(Function(x) UCase(x).StartsWith("RENNENIA")).OrderBy(Function(x) x, StringComparer.Ordinal))
+        Dim items = Function(l As ListBox) String.Join(",", l.Items.Cast(Of Object).Select(Function(x) x.ToString()).OrderBy(Function(x) x, StringComparer.Ordinal))
+        Return items(f.lstCurVer) & " / " & items(f.lstOldVer) & " ; " & names("NVCURRENT") & " / " & names("NVHISTORY")
     End Function
 
     Public Shared Sub ConfigEcoMailBom()
@@ -542,6 +557,9 @@ Public Class ConfigScenarios
             Tab(f, 13) : Tab(f, 12)
             Dim boxes = Function(n As Integer) String.Join("", {n, n + 5, n + 10, n + 15}.Select(Function(k) CInt(CType(f.GetType().GetField("_chkECO" & k, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), CheckBox).CheckState)))
             Say("approvals reopened:", String.Join(",", Enumerable.Range(1, 5).Select(boxes)))
+            ' The label over each column of approval 1, and the value its box alone gives.
+            Dim over = Function(c As Control) f.TabPage10.Controls.OfType(Of Label).First(Function(l) l.Top < c.Top And l.Left <= c.Left + c.Width \ 2 And l.Right >= c.Left + c.Width \ 2).Text
+            Say("columns:", String.Join(" ", {f.chkECO1, f.chkECO6, f.chkECO11}.Select(Function(c, i) over(c) & "=" & (i + 1))))
             Tab(f, 13)
             Say("eco attributes:", Act(Sub()
                 Press(f.PriorityAdd) : f.txtPriority.Text = "Urgent" : Press(f.PriorityAdd)

@@ -24,6 +24,10 @@ Public Class StartTests
             Assert.Contains("Is this a first-time installation", r.Output)
             Assert.Contains("database: " & newdb & "\ New Org", r.Output)
             Assert.Contains("trial: Limited-time license: 30 day(s) left", r.Output)
+            Using l As New ListBox
+                LoadfiletoList(newdb & "\CONFIG\REG.CFG", l)
+                Assert.Equal({"Phone=", "Email="}, l.Items.Cast(Of String)())
+            End Using
             r = other.Run("Start", "RENNENIA_TEST_DB=", "ANSWERS=Yes", "BROWSE=" & newdb, "USER=BOSS", "PASS=pw1", "TRIAL=Exit")
             Assert.Contains("data folder", r.Output)
             Assert.Contains("database: " & newdb & "\ New Org", r.Output)
@@ -38,6 +42,7 @@ Public Class StartTests
             other.Write("CONFIG\ORG.CFG", "Organization=Other Org", "DB Name=Other DB")
             Dim r = db.Run("Start", "RENNENIA_TEST_DB=" & other.Path, "REG=ShowDBChoices=YES;DBPath1=" & other.Path & ";DBPath2=" & db.Path, "CHOOSE=" & db.Path, Login, Pass)
             Assert.Contains("listed: Other DB " & other.Path, r.Output)
+            Assert.Contains("open enabled: True", r.Output)
             Assert.Contains("database: " & db.Path & " Test Org", r.Output)
             Assert.Contains("main window open: True", r.Output)
         End Using
@@ -65,7 +70,8 @@ Public Class StartTests
     End Sub
 
     ' Job 4: within the trial period Continue opens the main window; 40 days later the trial has
-    ' ended and the program ends without it.
+    ' ended and the program ends without it, also when the stored trial code without its "T" is
+    ' entered as an authorization code.
     <Fact>
     Public Sub TrialLoginReachesTheMainWindow()
         Using db As New TestDb
@@ -73,6 +79,14 @@ Public Class StartTests
             Assert.Contains("main window open: True", r.ToString())
             r = db.Run("Start", Login, Pass, "LD_PRELOAD=/usr/lib/x86_64-linux-gnu/faketime/libfaketime.so.1", "FAKETIME=+40d")
             Assert.Contains("trial: The limited-time license of this workstation has ended.", r.Output)
+            Assert.DoesNotContain("main window open", r.Output)
+            Dim forged As String
+            Using l As New ListBox
+                LoadPassfile(db.Path & "CONFIG\WRKSTN2.PSW", l)
+                forged = GetLineArg(l.Items(0).ToString(), 5).Substring(1)
+            End Using
+            r = db.Run("Start", Login, Pass, "TRIAL=Code", "ANSWERS==" & forged, "LD_PRELOAD=/usr/lib/x86_64-linux-gnu/faketime/libfaketime.so.1", "FAKETIME=+40d")
+            Assert.Contains("Incorrect Authorization Code for this workstation.", r.Output)
             Assert.DoesNotContain("main window open", r.Output)
             r = db.Run("Start", "THEN=DebugLogIn", "CHOOSE=" & db.Path, "LD_PRELOAD=/usr/lib/x86_64-linux-gnu/faketime/libfaketime.so.1", "FAKETIME=+40d")
             Assert.Contains("trial: The limited-time license of this workstation has ended.", r.Output)
@@ -100,7 +114,7 @@ Public Class StartTests
     End Sub
 
     ' Job 6: the main window lists the user's notifications, again on its timer after a new one
-    ' is sent, and opens the program's windows.
+    ' is sent, and opens the program's windows (All ECRs asks for a part first).
     <Fact>
     Public Sub MainWindowShowsNotificationsAndOpensWindows()
         Using db As New TestDb
@@ -108,6 +122,8 @@ Public Class StartTests
             Dim r = db.Run("Start", Login, Pass, "THEN=MainWindow")
             Assert.Contains("grid: ECR" & TB & "AB-1000-A" & TB & "Check the top", r.Output)
             Assert.Contains(" / ECR" & TB & "AB-3000-A" & TB & "Screw is due", r.Output)
+            Assert.Contains("all ECRs without a part: False", r.Output)
+            Assert.Contains("Choose a part number in the Documents window first.", r.Output)
             Assert.Contains("opened: frmDocs frmParts frmWhere frmPrefixes frmChkdOut frmECreq frmAbout", r.Output)
             Assert.Contains("about: Test Org", r.Output)
         End Using
@@ -193,7 +209,7 @@ Public Class StartScenarios
     ''' admin;password;database name for the setup window), BROWSE (folder chosen in the folder
     ''' window), CHOOSE (path picked in the database chooser), the login with USER/PASS, THEN (a
     ''' scenario step run after it). The trial window is left by Continue when it is enabled and
-    ''' TRIAL is not set, else by Exit. The prompts seen are printed when the process ends.
+    ''' TRIAL is not Exit, else by Exit; with TRIAL=Code a code is entered first. The prompts seen are printed when the process ends.
     ''' </summary>
     Public Shared Sub Start()
         Const key = "HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia"
@@ -218,14 +234,22 @@ Public Class StartScenarios
             Sub(f)
                 For Each row As DataGridViewRow In f.gridDB.Rows
                     Say("listed:", row.Cells(0).Value, row.Cells(1).Value)
-                    row.Selected = (row.Cells(1).Value.ToString = Env("CHOOSE"))
+                    row.Selected = False
                 Next
+                ' One click on the chosen row: Mono raises CellClick before it selects the row.
+                Dim chosen = f.gridDB.Rows.Cast(Of DataGridViewRow).First(Function(row) row.Cells(1).Value.ToString = Env("CHOOSE"))
+                Raise(f.gridDB, "OnCellClick", New DataGridViewCellEventArgs(0, chosen.Index))
+                Say("open enabled:", f.cmdGo.Enabled)
+                chosen.Selected = True
                 Later(f, AddressOf f.cmdGo.PerformClick)
             End Sub)
         d.Handle(Of frmTrial)(
             Sub(f)
                 Say("trial:", f.lblInfo.Text, "seen:", String.Join(" | ", d.Seen))
-                Later(f, AddressOf If(f.cmdContinue.Enabled And Env("TRIAL") = "", f.cmdContinue, f.cmdExit).PerformClick)
+                Later(f, Sub()
+                             If Env("TRIAL") = "Code" Then f.cmdCode.PerformClick()
+                             Call If(f.cmdContinue.Enabled And Env("TRIAL") <> "Exit", f.cmdContinue, f.cmdExit).PerformClick()
+                         End Sub)
             End Sub)
         Forms.frmLogin.Show()
         Say("database:", DBPath, CmpnyNm)
@@ -291,6 +315,9 @@ Public Class StartScenarios
                 Threading.Thread.Sleep(50)
             End While
             Say("timer:", rows())
+            .mnuAllECRs.PerformClick()
+            Say("all ECRs without a part:", Forms.frmECreq.Visible)
+            CurrentKey = "AB-1000-A"
             For Each m In {.mnuDocs, .mnuParts, .mnuWhere, .mnuPrefixes, .mnuChkdOut, .mnuAllECRs, .mnuAbout}
                 m.PerformClick()
             Next

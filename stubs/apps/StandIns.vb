@@ -2,7 +2,10 @@
 ' - the document editor and viewer of a document type in CONFIG\DOCS.CFG (CAD system, word
 '   processor, viewer): "StandIns.exe edit FILE" and "StandIns.exe view FILE". DOCS.CFG takes one
 '   program path, so the wrappers docedit and docview beside this file start these. A window shows
-'   the file's text (edit mode can save it) or a folder's file names. Each call is logged as a line
+'   the file's text (edit mode can save it; a file that does not exist yet starts empty and is
+'   created by Save) or a folder's file names. The wrappers notepad.exe, xdg-open (the program
+'   that opens a file by its type; the program also hands it "file:///PATH#ANCHOR" URLs) and
+'   explorer ("explorer /e,FOLDER\") start the viewer. Each call is logged as a line
 '   "time<TAB>edit|view<TAB>path" to the file named by RENNENIA_DOCAPP_LOG, if set; with
 '   RENNENIA_DOCAPP_NOWINDOW=1 it only logs.
 ' - the external ERP/inventory program behind the import/export link: "StandIns.exe answer DBPATH
@@ -21,13 +24,15 @@ Module StandIns
     End Function
 
     ''' <summary>
-    ''' The program hands over Windows paths (backslashes, quotes, any case): each part of the path
-    ''' is matched to an existing name without regard to case.
+    ''' The program hands over Windows paths (backslashes, quotes, any case) or file: URLs: each
+    ''' part of the path is matched to an existing name without regard to case.
     ''' </summary>
     Function Resolve(ByVal path As String) As String
         Dim cur As String
         Dim found As String
-        path = path.Trim().Trim(""""c).Replace("\", "/")
+        path = path.Trim().Trim(""""c)
+        If path.StartsWith("file:", StringComparison.OrdinalIgnoreCase) Then path = "/" & path.Substring(5).Split("#"c)(0).TrimStart("/"c)
+        path = path.Replace("\", "/")
         If File.Exists(path) Or Directory.Exists(path) Then Return path
         cur = If(path.StartsWith("/"), "/", ".")
         For Each part As String In path.Split("/"c).Where(Function(p) p <> "" And p <> ".")
@@ -63,6 +68,8 @@ Module StandIns
                 text.Text = "(" & New FileInfo(path).Length & " bytes)"
                 enc = Nothing
             End If
+        ElseIf mode = "edit" Then
+            enc = New Text.UTF8Encoding(False)
         Else
             text.Text = "File not found."
         End If
