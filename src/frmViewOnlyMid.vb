@@ -14,6 +14,7 @@ Friend Class frmViewOnlyMid
 	End Sub
 	Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
 		Timer1.Enabled = False
-		Me.Close()
+		' Mono's Close does nothing while a message box has the banner disabled; Dispose always works.
+		If Modal Then Me.Close() Else Me.Dispose()
 	End Sub
 End Class
