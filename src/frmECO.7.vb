@@ -264,7 +264,8 @@ reload_open_ECO:
             frmTextInput.Show()
             frmTextInput.Text = ""
             frmTextInput.Text1.Text = "SAVING ECO..."
-            Application.DoEvents()
+            ' Not DoEvents: Mono disposes the form without FormClosed on a second close click here.
+            frmTextInput.Refresh()
             e.Cancel = True
         ElseIf chgmade = True Then
             reply = MsgBox("Changes have been made to current " & PDM1.CmpnyECOname & ".  Save changes before exit?", MsgBoxStyle.YesNoCancel)

@@ -606,6 +606,8 @@ Friend Class frmECOChoice
         ' Pending messages are processed around Close so frmECO is shown and focused before this
         ' dialog goes away.
         System.Windows.Forms.Application.DoEvents()
+        ' Mono's Close does nothing on a disabled form, as types 1 and 8 left it.
+        Me.Enabled = True
         Me.Close()
         System.Windows.Forms.Application.DoEvents()
     End Sub

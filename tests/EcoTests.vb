@@ -111,6 +111,8 @@ Public Class EcoTests
             ' 2 frmApldTo offers the where-used tree; frmNewDesc asks for each parent's new revision
             Assert.Contains("apply to: AB-1000-A,  AB-2000-A,    AB-3000-A", r.Output)
             Assert.Contains("new desc: AB-1000, rev B|AB-2000, rev B", r.Output)
+            ' the choice window, disabled while the ECO window opens, is gone; closing the ECO enables the main window
+            Assert.Contains("closed: choice open False main enabled True", r.Output)
             Dim open = Txt(db, "ECO\OPEN.ECO")
             For Each line In {" AB-3000-A~-B|Screw v2|D", " AB-2000-A~-B|Sub assembly v2|D", " AB-1000-A~-B|Top assembly v2|D"}
                 Assert.Contains(line, open)
@@ -395,6 +397,10 @@ Public Class EcoScenarios
             Say("seen:", String.Join(" | ", d.Seen))
         End Using
         Say("new desc:", String.Join("|", asked))
+        Using d As New Dialogs("No")
+            f.Close()
+        End Using
+        Say("closed:", "choice open " & Application.OpenForms.OfType(Of frmECOChoice).Any(), "main enabled " & Forms.frmPDM.Enabled)
         End
     End Sub
 
