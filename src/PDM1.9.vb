@@ -213,6 +213,7 @@ Partial Module PDM1
 		' Reset before the loop; it ends True only if some primary or secondary type has check
 		' inout set to "1".
 		CIOisused = False
+		NumberOfDocuments = 0
 		
 		'load the global array "doc"
 		For i = 0 To 20
@@ -223,6 +224,7 @@ Partial Module PDM1
 			doc(i, 0, 1) = LoadStrParam(docl & "default label=", frmNull.lstFile)
 			'stores button type
 			doc(i, 0, 0) = LoadStrParam(docl & "button type=", frmNull.lstFile)
+			If doc(i, 0, 0) <> "" Then NumberOfDocuments = i + 1
 			'stores the "always edit" status
 			doc(i, 0, 13) = LoadStrParam(docl & "always edit=", frmNull.lstFile)
 			'stores the "always view" status

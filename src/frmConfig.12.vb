@@ -7,12 +7,14 @@ Partial Friend Class frmConfig
         Dim i As Short
 
         LoadfiletoList(DBPath & "CONFIG\DOCS.CFG", lstFile)
+        NumberOfDocuments = 0
         ' Document types are numbered 1 to 21 in DOCS.CFG and stored at indexes 0 to 20.
         For i = 0 To 20
             ' Str puts a sign space before positive numbers, and Trim removes it, so the keys read
             ' "1button type=" through "21button type=".
             com = Trim(Str(i + 1))
             doc(i, 0, 0) = LoadStrParam(com & "button type=", lstFile)
+            If doc(i, 0, 0) <> "" Then NumberOfDocuments = i + 1
             doc(i, 0, 1) = LoadStrParam(com & "default label=", lstFile)
             doc(i, 0, 13) = LoadStrParam(com & "always edit=", lstFile)
             doc(i, 0, 16) = LoadStrParam(com & "always view=", lstFile)

@@ -20,6 +20,7 @@ Partial Friend Class frmECO
         Dim ECOdate As String
         Dim eleroot As String
         Dim tostring As String
+        Dim notifyonly As String
         s = inkey
         pn = inkey
         ' Only the text left of a + is used as the part number for the name and description.
@@ -68,21 +69,21 @@ Partial Friend Class frmECO
         If noticenum = 1 Then
             ' Keeps the first five fields and swaps the status tag for (NOTIFY ONLY). Approvers
             ' that are shown but disabled only get this copy.
-            line = GetLineArg(line, 1) & TB & GetLineArg(line, 2) & TB & GetLineArg(line, 3) & TB & GetLineArg(line, 4) & TB & GetLineArg(line, 5) & TB & "(NOTIFY ONLY)"
+            notifyonly = GetLineArg(line, 1) & TB & GetLineArg(line, 2) & TB & GetLineArg(line, 3) & TB & GetLineArg(line, 4) & TB & GetLineArg(line, 5) & TB & "(NOTIFY ONLY)"
             If optAprvl1.Visible And Not optAprvl1.Enabled Then
-                SendOutNotification("ECO1NOTFILE", line) 'Notification of Changes Pending;  for approver
+                SendOutNotification("ECO1NOTFILE", notifyonly) 'Notification of Changes Pending;  for approver
             End If
             If optAprvl2.Visible And Not optAprvl2.Enabled Then
-                SendOutNotification("ECO2NOTFILE", line) 'Notification of Changes Pending;  for approver
+                SendOutNotification("ECO2NOTFILE", notifyonly) 'Notification of Changes Pending;  for approver
             End If
             If optAprvl3.Visible And Not optAprvl3.Enabled Then
-                SendOutNotification("ECO3NOTFILE", line) 'Notification of Changes Pending;  for approver
+                SendOutNotification("ECO3NOTFILE", notifyonly) 'Notification of Changes Pending;  for approver
             End If
             If optAprvl4.Visible And Not optAprvl4.Enabled Then
-                SendOutNotification("ECO4NOTFILE", line) 'Notification of Changes Pending;  for approver
+                SendOutNotification("ECO4NOTFILE", notifyonly) 'Notification of Changes Pending;  for approver
             End If
             If optAprvl5.Visible And Not optAprvl5.Enabled Then
-                SendOutNotification("ENGMGR", line) 'Notification of Changes Pending;  for Designer and Engineering and Detailers
+                SendOutNotification("ENGMGR", notifyonly) 'Notification of Changes Pending;  for Designer and Engineering and Detailers
             End If
         End If
 

@@ -59,8 +59,8 @@ Public Class ConfigTests
 
     <Fact>
     Public Sub DocumentTypesAreAddedEditedMovedAndDeleted()
-        Has("ConfigDocsPartNumbers", "Create? True Drawing:DWG.TXT,Spec:SPEC\.PDF" & vbLf, "doc type edit:  Drawing:DWG.TXT,Spec:SPEC\.PDF.DOC",
-            "doc type move:  Spec:SPEC\.PDF.DOC,Drawing:DWG.TXT", "doc types reopened: Spec,Drawing", "Document Type? Drawing:DWG.TXT" & vbLf)
+        Has("ConfigDocsPartNumbers", "Create? True Drawing:DWG\.TXT,Spec:SPEC\.PDF" & vbLf, "doc type edit:  Drawing:DWG\.TXT,Spec:SPEC\.PDF.DOC",
+            "doc type move:  Spec:SPEC\.PDF.DOC,Drawing:DWG\.TXT", "doc types reopened: Spec,Drawing", "Document Type? Drawing:DWG\.TXT" & vbLf)
     End Sub
 
     <Fact>

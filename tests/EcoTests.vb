@@ -86,9 +86,12 @@ Public Class EcoTests
     <Fact>
     Public Sub UndoAndUnimplementRemoveWhatTheEcoMade()
         Using db = EcoDb()
+            db.Write("DWG\AB_2000_A.TXT", "drawing of the sub assembly")
             Dim r = db.Run("EcoUndoAndUnimplement", "USER=ADMIN", "PASS=secret")
             ' 7 undo: frmUndoECO ticks every step; the new revision, its BOM, record and lines are gone
             Assert.Contains("undo steps: 1,2,3,4,5,6,7,8", r.Output)
+            ' the drawing is copied to the new revision by Transfer, and deleted by the undo and the un-implement
+            Assert.Matches("(?s)drawing transferred: True.*drawing kept: False.*drawing transferred: True.*drawing kept: False", r.Output)
             Assert.Contains("undone: " & String.Join("|", False, False, False, False, True), r.Output)
             Assert.Contains("ADMIN|UNDO|ECO|AB-2000-B|", Txt(db, "CONFIG\logs\log.DAT"))
             ' 7 un-implemented: the part goes again, the record stays, marked and closed
@@ -147,6 +150,9 @@ Public Class EcoTests
                      "ECO Approval 3=Purchasing", "Approval 3 req=0", "ECO Approval 4=Production", "Approval 4 req=2", "Sequence Signoffs=1")
             WritePassFileLine(db.Path & "CONFIG\PCHECK2.PSW", "PAT" & TB & "pw" & TB & CStr(ECO1_SIGNOFF Or ECO4_SIGNOFF) & TB & "Pat Prod" & TB & "Eng" & TB & "pat@example.com", True)
             db.Run("EcoAuthorOneLevel", "USER=ADMIN", "PASS=secret")
+            ' the new ECO's notice: the approver who must sign (Design) is asked, the notify-only one (Quality) told
+            Assert.Matches("^ECO\|AB-2000, rev B\|.*\|\(NEW/EDIT\)\n", Txt(db, "CONFIG\notifs\ECO1NOTFILE.DAT"))
+            Assert.Matches("^ECO\|AB-2000, rev B\|.*\|\(NOTIFY ONLY\)\n", Txt(db, "CONFIG\notifs\ECO2NOTFILE.DAT"))
             Dim r = db.Run("EcoSignInSequence", "USER=PAT", "PASS=pw")
             ' required (2) signs, notify-only (1) shows disabled, 0 is hidden; in sequence only the first pending one signs
             Assert.Contains("pending: VE|V-|--|V-|--|open True", r.Output)
@@ -332,19 +338,25 @@ Public Class EcoScenarios
         End
     End Sub
 
-    ''' <summary>ADMIN: a 1 LEVEL ECO for AB-2000-A undone, then another closed as un-implemented.</summary>
+    ''' <summary>ADMIN: a 1 LEVEL ECO for AB-2000-A with its drawing transferred, undone, then another closed as un-implemented.</summary>
     Public Shared Sub EcoUndoAndUnimplement()
         StartScenarios.LogIn()
+        Forms.frmPDM.mnuDocs.PerformClick()
         Dim f As frmECO
+        Dim drawing = (DBPath & "DWG\AB_2000_B.TXT").Replace("\", "/")
         For Each undo In {True, False}
-            Using d As New Dialogs("No", "No")
+            Using d As New Dialogs("No", "No", "Yes")
                 f = Begin("AB-2000-A", Function(c) c.chkCorrection, d)
                 FillAndSave(f, "Sub assembly v2")
-                Click(f.cmdTransferDocs)
+                Do While f.cmdTransferDocs.Visible And f.cmdTransferDocs.Enabled
+                    Click(f.cmdTransferDocs)
+                Loop
+                Say("drawing transferred:", File.Exists(drawing))
                 f.mnuSave.PerformClick()
+                Say("seen:", String.Join(" | ", d.Seen))
             End Using
             Forms.frmDocs.mnuMyECOs.PerformClick()
-            Using d As New Dialogs("Yes")
+            Using d As New Dialogs("Yes", "Yes")
                 Raise(Forms.frmMyECOs.Grid, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
                 f = Forms.frmECO
                 If undo Then f.mnuUndo.PerformClick() Else f.mnuUnimpl.PerformClick()
@@ -357,6 +369,7 @@ Public Class EcoScenarios
                     File.ReadAllText((DBPath & "parts\AB.DAT").Replace("\", "/")).Contains("AB_2000_B"), File.Exists((DBPath & "boms\AB_2000_B.BOM").Replace("\", "/")), ReturnStatus("AB-2000-A") = DefaultStatus))
                 u.Close()
             End If
+            Say("drawing kept:", File.Exists(drawing))
         Next
         End
     End Sub

@@ -69,6 +69,10 @@ Public Class StartTests
         End Using
     End Sub
 
+    ' Debian's faketime library lies in the folder of the machine's architecture.
+    Private Shared ReadOnly FakeTime As String = "LD_PRELOAD=" & Directory.GetDirectories("/usr/lib").Select(
+        Function(d) d & "/faketime/libfaketime.so.1").First(Function(f) File.Exists(f))
+
     ' Job 4: within the trial period Continue opens the main window; 40 days later the trial has
     ' ended and the program ends without it, also when the stored trial code without its "T" is
     ' entered as an authorization code.
@@ -77,7 +81,7 @@ Public Class StartTests
         Using db As New TestDb
             Dim r = db.Run("LogIn", "USER=ADMIN", "PASS=secret")
             Assert.Contains("main window open: True", r.ToString())
-            r = db.Run("Start", Login, Pass, "LD_PRELOAD=/usr/lib/x86_64-linux-gnu/faketime/libfaketime.so.1", "FAKETIME=+40d")
+            r = db.Run("Start", Login, Pass, FakeTime, "FAKETIME=+40d")
             Assert.Contains("trial: The limited-time license of this workstation has ended.", r.Output)
             Assert.DoesNotContain("main window open", r.Output)
             Dim forged As String
@@ -85,10 +89,10 @@ Public Class StartTests
                 LoadPassfile(db.Path & "CONFIG\WRKSTN2.PSW", l)
                 forged = GetLineArg(l.Items(0).ToString(), 5).Substring(1)
             End Using
-            r = db.Run("Start", Login, Pass, "TRIAL=Code", "ANSWERS==" & forged, "LD_PRELOAD=/usr/lib/x86_64-linux-gnu/faketime/libfaketime.so.1", "FAKETIME=+40d")
+            r = db.Run("Start", Login, Pass, "TRIAL=Code", "ANSWERS==" & forged, FakeTime, "FAKETIME=+40d")
             Assert.Contains("Incorrect Authorization Code for this workstation.", r.Output)
             Assert.DoesNotContain("main window open", r.Output)
-            r = db.Run("Start", "THEN=DebugLogIn", "CHOOSE=" & db.Path, "LD_PRELOAD=/usr/lib/x86_64-linux-gnu/faketime/libfaketime.so.1", "FAKETIME=+40d")
+            r = db.Run("Start", "THEN=DebugLogIn", "CHOOSE=" & db.Path, FakeTime, "FAKETIME=+40d")
             Assert.Contains("trial: The limited-time license of this workstation has ended.", r.Output)
             Assert.DoesNotContain("main window open", r.Output)
         End Using

@@ -104,7 +104,7 @@ Public Class TestDb
         WritePassFileLine(Path & "CONFIG\WRKSTN2.PSW", GetCompName() & TB & GetMACs_AdaptInfo() & TB & "V" & TB & "Lab" & TB & "X", False)
         Write("CONFIG\ORG.CFG", "Organization=Test Org", "Administrator=ADMIN", "DB Name=Test DB")
         Write("CONFIG\PN.CFG", "'Part number configurations", "Prefix Seperator=-", "Prefix Length=2", "Rev Seperator=-", "Rev Length=1", "Rev Release=N", "Include Rev=N")
-        Write("CONFIG\DOCS.CFG", "'NV_PDM document control list", "1button type=A", "1default label=Drawing", "1primary label=Drawing", "1primary path=DWG", "1primary filetype=FPNfile", "1primary extension1=.TXT")
+        Write("CONFIG\DOCS.CFG", "'NV_PDM document control list", "1button type=A", "1default label=Drawing", "1primary label=Drawing", "1primary path=DWG\", "1primary filetype=FPNfile", "1primary extension1=.TXT")
         Write("CONFIG\ECOS.CFG", "'ECO globals", "ECO Approval 1=Design", "Approval 1 req=2", "ECO Name=ECO", "ECO Ref Name=Reference")
         Write("CONFIG\CAT.CFG", "PRODUCTS")
         Write("CONFIG\Categories\PRODUCTS.TXT", "AB_1000_A")
