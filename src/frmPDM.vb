@@ -25,6 +25,8 @@ Friend Class frmPDM
 		checkmincfgfiles()
 		' The master-parts cache that frmNull.MPLtimer kept in the local files, when still current.
 		LoadtMPL()
+		' The document types, which ECOs opened from here transfer and check.
+		LoadDocArray()
 		LogUser(True)
 		TimerNotifs.Interval = NOTIFTIMEINTERVAL
 		TimerNotifs_Tick(Nothing, New System.EventArgs())

@@ -341,7 +341,6 @@ Public Class EcoScenarios
     ''' <summary>ADMIN: a 1 LEVEL ECO for AB-2000-A with its drawing transferred, undone, then another closed as un-implemented.</summary>
     Public Shared Sub EcoUndoAndUnimplement()
         StartScenarios.LogIn()
-        Forms.frmPDM.mnuDocs.PerformClick()
         Dim f As frmECO
         Dim drawing = (DBPath & "DWG\AB_2000_B.TXT").Replace("\", "/")
         For Each undo In {True, False}
