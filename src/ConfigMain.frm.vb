@@ -22,6 +22,7 @@ Partial Friend Class frmConfig
 		ToolTip1.SetToolTip(Command6, "Delete Document Type")
 		
 		
+		If lstButtons.SelectedIndex = -1 Then Exit Sub
 		For i = 0 To 20
 			''Test for actual string index
 
@@ -189,6 +190,7 @@ Partial Friend Class frmConfig
 		lblAuth.Text = ""
 		txtLocation.Text = ""
 		Dim i As Integer = lstComps.SelectedIndex
+		If i = -1 Then cmdCompDelete.Enabled = False : Exit Sub
 		lstvalue = frmNull.lstComp.Items(i).ToString
 		
 		If lstComps.Items(lstComps.SelectedIndex).ToString = Strings.Left(lstvalue, Len(lstComps.Items(lstComps.SelectedIndex))) Then
@@ -227,6 +229,7 @@ Partial Friend Class frmConfig
 	End Sub
 	
 	Private Sub lstOldVer_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstOldVer.SelectedIndexChanged
+		If lstOldVer.SelectedIndex = -1 Then Exit Sub
 		If lstOldVer.Items(lstOldVer.SelectedIndex).ToString = "" Then Exit Sub
 		cmdOldVersion.Enabled = True
 		cmdMove.Enabled = False
@@ -279,6 +282,9 @@ Partial Friend Class frmConfig
 		fontcolor = System.Drawing.Color.Navy
 		fgbrush = New System.Drawing.SolidBrush(fontcolor)
 		e.Graphics.DrawString(sender.items(e.Index), e.Font, fgbrush, e.Bounds.X, e.Bounds.Y)
+		miscbrush.Dispose()
+		mpen.Dispose()
+		fgbrush.Dispose()
 	End Sub
 	
 	Private Sub lstStat_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lstStat.SelectedIndexChanged
@@ -326,6 +332,7 @@ Partial Friend Class frmConfig
 		txtPassword2.Visible = False
 		lblPassword2.Visible = False
 
+		If lstUser.SelectedIndex = -1 Then Exit Sub
 		For userindex = 0 To frmNull.lstPass.Items.Count - 1
 			If lstUser.Items(lstUser.SelectedIndex).ToString & (TB) = Strings.Left(frmNull.lstPass.Items(userindex).ToString, Len(lstUser.Items(lstUser.SelectedIndex)) + 1) Then Exit For
 		Next 

@@ -317,6 +317,7 @@ Partial Friend Class frmConfig
                 'successfully deleted, so rewrite passfile
                 PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\WRKSTN2.PSW", frmNull.lstComp, False)
 
+                cmdCompDelete.Enabled = False
                 loadcomputers()
 
                 Exit Sub
