@@ -85,7 +85,9 @@ Module CustCfg
                 ' that same parent.
                 PDM1.CopyKey(hklm, toapp, newapp)
             End If
+            If hklm IsNot Nothing Then hklm.Close()
         End If
+        If hkcu IsNot Nothing Then hkcu.Close()
 
         hkcu = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\" & newapp, True)
         If hkcu Is Nothing Then
@@ -94,7 +96,9 @@ Module CustCfg
             If hkcu IsNot Nothing Then
                 PDM1.CopyKey(hklm, toapp, newapp)
             End If
+            If hklm IsNot Nothing Then hklm.Close()
         End If
+        If hkcu IsNot Nothing Then hkcu.Close()
 
         ' A DBName value left in the per-user key is removed. If the subkey cannot be opened,
         ' DeleteValue fails and the error handler moves on.
@@ -102,6 +106,7 @@ Module CustCfg
         If tmpDBname <> "" Then
             hkcu = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\" & newapp & "\rennenia", True)
             hkcu.DeleteValue("DBName")
+            hkcu.Close()
         End If
 
     End Sub
@@ -126,16 +131,16 @@ Module CustCfg
             ' exist yet. This keeps an already converted file from being overwritten. The old file
             ' is left in place.
             If File.Exists(PDM1.DBPath & "CONFIG\PCHECK.PSW") = True And File.Exists(PDM1.DBPath & "CONFIG\PCHECK2.PSW") = False Then
-                PDM1.LoadOldPassfile(PDM1.DBPath & "CONFIG\PCHECK.PSW", frmNull.lstFile)
-                PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\PCHECK2.PSW", frmNull.lstFile, False)
+                PDM1.LoadOldPassfile(PDM1.DBPath & "CONFIG\PCHECK.PSW", frmNull.lstTemp4)
+                PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\PCHECK2.PSW", frmNull.lstTemp4, False)
             End If
             If File.Exists(PDM1.DBPath & "CONFIG\WRKSTN.PSW") = True And File.Exists(PDM1.DBPath & "CONFIG\WRKSTN2.PSW") = False Then
-                PDM1.LoadOldPassfile(PDM1.DBPath & "CONFIG\WRKSTN.PSW", frmNull.lstFile)
-                PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\WRKSTN2.PSW", frmNull.lstFile, False)
+                PDM1.LoadOldPassfile(PDM1.DBPath & "CONFIG\WRKSTN.PSW", frmNull.lstTemp4)
+                PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\WRKSTN2.PSW", frmNull.lstTemp4, False)
             End If
             If File.Exists(PDM1.DBPath & "CONFIG\EMAIL.CFG") = True And File.Exists(PDM1.DBPath & "CONFIG\EMAIL2.CFG") = False Then
-                PDM1.LoadOldPassfile(PDM1.DBPath & "CONFIG\EMAIL.CFG", frmNull.lstFile)
-                PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\EMAIL2.CFG", frmNull.lstFile, False)
+                PDM1.LoadOldPassfile(PDM1.DBPath & "CONFIG\EMAIL.CFG", frmNull.lstTemp4)
+                PDM1.WritePassFileList(PDM1.DBPath & "CONFIG\EMAIL2.CFG", frmNull.lstTemp4, False)
             End If
             PDM1.WriteFileLine(PDM1.DBPath & "CONFIG\filecvt1.dat", Today & ", Password files converted to unicode", True)
         End If
@@ -294,8 +299,8 @@ Module CustCfg
                 ' The category file is converted to Unicode in place first, then read again for
                 ' the part number rewrite.
                 If PDM1.IsFileUnicode(curr_file) = False Then
-                    PDM1.LoadfiletoList(curr_file, frmNull.lstFile)
-                    PDM1.WriteFileList(curr_file, frmNull.lstFile, False)
+                    PDM1.LoadfiletoList(curr_file, frmNull.lstTemp4)
+                    PDM1.WriteFileList(curr_file, frmNull.lstTemp4, False)
                 End If
                 PDM1.LoadfiletoList(curr_file, frmNull.lstTemp4)
 
@@ -497,11 +502,11 @@ Module CustCfg
     Public Sub EstablishMinConfigs()
         On Error Resume Next
 
-        ' If the rennenia key is missing, GetValue fails, tryval stays Nothing, and the default is
+        ' If the rennenia key or the value is missing, tryval is Nothing, and the default is
         ' written.
-        Dim tryval As Object = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Belvofen\rennenia", True).GetValue("ShowDBChoices")
+        Dim tryval As Object = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "ShowDBChoices", Nothing)
         If tryval Is Nothing Then ADVAPI32.RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "ShowDBChoices", "NO")
-        tryval = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Belvofen\rennenia", True).GetValue("NotifSort")
+        tryval = Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "NotifSort", Nothing)
         If tryval Is Nothing Then ADVAPI32.RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "NotifSort", "32")
 
         ' Each folder is created only when it is absent. My.Computer.FileSystem.CreateDirectory
