@@ -84,12 +84,12 @@ Dim tempDbpath As String
             ' Nothing is switched or written when the selected path is already the current one.
             If Trim(UCase(gridDB.Rows(row).Cells(1).Value.ToString)) <> Trim(UCase(DBPath)) Then
                 tempDbpath = Trim(UCase(gridDB.Rows(row).Cells(1).Value.ToString))
-                RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "CurrentProdTree", "")
                 ' When this returns False the dialog stays open, DBPath is unchanged and
                 ' ShowDBChoices is not written.
                 If Not ChecktoUpdateDBfromLocal(tempDbpath) Then
                     Exit Sub
                 End If
+                RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "CurrentProdTree", "")
                 DBPath = tempDbpath
                 DBName = Trim(gridDB.Rows(row).Cells(0).Value.ToString)
                 RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "NetworkDrive", DBPath)
