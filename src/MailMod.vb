@@ -42,6 +42,7 @@ Module MailMod
         End If
         If (ValidEmailVar.IsMatch(MailFromValue) = False) Then
                 MsgBox("Invalid Email From Address: " + MailFromValue)
+                Cursor.Current = Cursors.Default
                 Exit Sub
         End If
             ' When the sender is not the user, the originator's name and e-mail and a no-reply
@@ -91,7 +92,12 @@ Module MailMod
             End If
 
 
-            SmtpMail.Send(mail)
+            Try
+                SmtpMail.Send(mail)
+            Finally
+                mail.Dispose()
+                SmtpMail.Dispose()
+            End Try
             Cursor.Current = Cursors.Default
 
         Catch ex As Exception
