@@ -56,7 +56,7 @@ ErrHandler:
             For I = 0 To ingrid.Rows.Count - 1
                 outstr = ""
                 For J = 0 To ingrid.Columns.Count - 1
-                    outstr = outstr & TB & ingrid.Rows(I).Cells(J).Value.ToString
+                    outstr = outstr & TB & Convert.ToString(ingrid.Rows(I).Cells(J).Value)
                 Next J
                 ' Every cell is written with a leading TB, so the first one is dropped: cells
                 ' "A","B" give "A" & TB & "B".
