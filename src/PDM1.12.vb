@@ -688,8 +688,8 @@ Partial Module PDM1
 
 ErrHandlerFunc:
         MsgBox(ErrorToString())
-        ' The in-use hint appears only when the error message reads Permission denied.
-        If UCase(ErrorToString()) = "PERMISSION DENIED" Then
+        ' The in-use hint appears for a file already open (55), a sharing or other I/O error (57) or refused access.
+        If Err.Number = 55 Or Err.Number = 57 Or TypeOf Err.GetException() Is UnauthorizedAccessException Then
             MsgBox("Can't create new document.  File '" & srcfile & "' is currently in use.")
         End If
 
@@ -728,7 +728,7 @@ ErrHandlerFunc:
 
 ErrHandlerFunc:
         MsgBox(ErrorToString())
-        If UCase(ErrorToString()) = "PERMISSION DENIED" Then
+        If Err.Number = 55 Or Err.Number = 57 Or TypeOf Err.GetException() Is UnauthorizedAccessException Then
             MsgBox("Can't copy file to directory.  File '" & srcfile & "' may be in use.")
         End If
 
