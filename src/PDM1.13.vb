@@ -133,7 +133,7 @@ ErrHandler:
     'Copies all files from srcdir to destdir.  If overwrite=True, clears destdir first,
     'else, only verifies a file exists in destdir before skipping it
     Public Sub DirCopy(ByRef srcdir As String, ByRef destdir As String, ByRef overwrite As Boolean)
-        On Error Resume Next
+        On Error GoTo ErrHandler
         Dim tSrcDir As String
         Dim tdestdir As String
         tSrcDir = srcdir
@@ -175,6 +175,10 @@ ErrHandler:
         CopyDir(tSrcDir, tdestdir)
         Application.DoEvents()
         Cursor.Current = Cursors.Default
+        Exit Sub
+ErrHandler:
+        Cursor.Current = Cursors.Default
+        MsgBox("Folder copy error: " & Err.Description)
     End Sub
 
     Public Sub CopyDir(ByVal srcdir As String, ByVal destdir As String)
@@ -193,12 +197,14 @@ ErrHandler:
             destfile = destdir & getfilefrompath(foundfile)
             If Not My.Computer.FileSystem.FileExists(destfile) Then
                 My.Computer.FileSystem.CopyFile(foundfile, destfile)
+                If Err.Number <> 0 Then MsgBox("Folder copy error: " & Err.Description) : Err.Clear()
             End If
         Next
         For Each foundfolder In My.Computer.FileSystem.GetDirectories(srcdir)
             destfolder = destdir & getfilefrompath(foundfolder)
             If Not My.Computer.FileSystem.DirectoryExists(destfolder) Then
                 My.Computer.FileSystem.CreateDirectory(destfolder)
+                If Err.Number <> 0 Then MsgBox("Folder copy error: " & Err.Description) : Err.Clear()
             End If
             CopyDir(foundfolder, destfolder)
         Next
