@@ -241,11 +241,11 @@ Partial Module PDM1
         Else
             tabstd = 32 'next tab
         End If
-        ' Each step adds a full 8 spaces, not the distance to the next stop. A length of 10
-        ' therefore gets 24 spaces, so this does not line up with the tab version.
+        ' Each step adds the spaces needed to reach the next multiple of 8. A length of 10
+        ' therefore gets 22 spaces, so this lines up with the tab version.
         Do While ind < tabstd
+            temp = temp & Space(8 - (ind Mod 8))
             ind = ind + (8 - (ind Mod 8))
-            temp = temp & Space(8)
         Loop
         GetAdjustedSpacePN = temp
     End Function
