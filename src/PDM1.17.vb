@@ -11,6 +11,7 @@ Partial Module PDM1
         Dim tr As String = ""
         Dim l2 As String = ""
         Dim l3 As String = ""
+        Dim pl As String = ""
 
         Dim tpart As Boolean
         Dim tcrit As Boolean
@@ -39,12 +40,14 @@ Partial Module PDM1
                 End If
                 tctl.Items.Add((tr))
                 tpart = True
+                pl = l3
             End If
         Next
         If tpart = False Then
+            LoadingRevs = False
             Exit Function
         End If
-        prt = GetPNRoot(l3)
+        prt = GetPNRoot(pl)
         tcrit = False
         frmNull.lstTemp.Items.Clear()
         ' This scans from the end and stops at the first root change after a match, so it relies
