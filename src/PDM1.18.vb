@@ -504,7 +504,7 @@ Partial Module PDM1
 
             If wcomps Then
                 ' RoHS quantity as a percentage of total quantity, rounded to a whole number.
-                cost = MakeStringLength(Format(((rohsscnt * 100) / cscnt), "##0"), 11, True)
+                cost = MakeStringLength(If(cscnt > 0, Format(((rohsscnt * 100) / cscnt), "##0"), ""), 11, True)
 
                 If frmt = "TEXT" Then
                     outlist.Items.Add(New String(CChar("-"), 84))
