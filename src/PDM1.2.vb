@@ -316,7 +316,12 @@ Partial Module PDM1
             ' Revisions of one root must be adjacent in the part list. Each run is gathered in
             ' lstRevs and flushed on a change of root, keeping only its latest revision.
             If frmNull.lstTPL.Items.Count < 2 Then
-                frmNull.lstTemp2.Items.Add(res_pn & TB & latest_date & TB & latest_tchgt & TB & tpl_root)
+                If prv_rev <> "" Then
+                    linkedpn = res_pn & revsepform & prv_rev
+                Else
+                    linkedpn = res_pn
+                End If
+                frmNull.lstTemp2.Items.Add(linkedpn & TB & latest_date & TB & latest_tchgt & TB & linkedpn)
             Else
 
                 For i = 1 To (frmNull.lstTPL.Items.Count - 1)
@@ -400,10 +405,10 @@ Partial Module PDM1
                 tdate = GetLineArg(tpn, 2)
                 tchgt = GetLineArg(tpn, 6)
 
-                ' Only items before the last two are compared with their successor. An item whose
+                ' Only items before the last are compared with their successor. An item whose
                 ' part and revision equal the next one's is left out of the list and its index is
-                ' kept. The last two items are always added.
-                If i < (frmNull.lstTPL.Items.Count - 2) Then
+                ' kept. The last item is always added.
+                If i < (frmNull.lstTPL.Items.Count - 1) Then
                     If tpl_root <> GetLineArg(frmNull.lstTPL.Items.Item(i + 1).ToString, 1) Then
                         frmNull.lstFileSorted.Items.Add(prv_pn & TB & tdate & TB & tchgt & TB & tpl_root)
                     Else
