@@ -132,6 +132,10 @@ Partial Module PDM1
         Cursor.Current = Cursors.WaitCursor
         LoadPartFile(Prefix, frmNull.lstTPL, False)
         inlist.Items.Clear()
+        If frmNull.lstTPL.Items.Count = 0 Then
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
         lastpn = GetLineArg(frmNull.lstTPL.Items(0).ToString, 1)
         lastdesc = GetLineArg(frmNull.lstTPL.Items(0).ToString, 2)
 
@@ -158,7 +162,7 @@ Partial Module PDM1
                 inlist.Items.Add(oldkey & TB & ReturnDescription(oldkey))
             End If
             inlist.Items.Add(pn & TB & GetLineArg(frmNull.lstTPL.Items(i - 1).ToString, 2))
-            For i = 0 To inlist.Items.Count - 2
+            For i = inlist.Items.Count - 2 To 0 Step -1
                 pn = GetLineArg(inlist.Items(i).ToString, 1)
                 If pn = GetLineArg(inlist.Items(i + 1).ToString, 1) Then
                     inlist.Items.RemoveAt(i + 1)
