@@ -186,13 +186,14 @@ Partial Module PDM1
                 linein = frmNull.lstTemp3.Items(i).ToString
                 cost = Val(GetLineArg(linein, ADMINISTER)) ' get the nearest break cost
                 ' getBOMitemsCost is called here with getitemscost True, but it calls getPNcost
-                ' back with False. This keeps the roll-up one level deep, and the shared lists in
-                ' frmNull are not re-entered.
+                ' back with False. This keeps the roll-up one level deep; the nested calls load
+                ' other files into lstTemp3, so this part's supplier file is loaded again after.
                 If getitemscost = True And BOMexists(ttpn) = True And pbqty = 0 Then ' no price break for this bom, get the cost of the bom and continue
                     pbqty = getBOMitemsCost(ttpn, getmins)
                     ' getBOMitemsCost has just set curlabcost to the labour of the BOM's items,
                     ' and that is added to this row's column-16 value.
                     cost = cost + Val(curlabcost)
+                    LoadfiletoList(supbreaklst, frmNull.lstTemp3)
                 End If
                 ' The first row always beats the 10000000000.0 starting value. With getmins False
                 ' only that first row is read.
