@@ -67,7 +67,7 @@ Partial Module PDM1
             ElseIf Len(checkstring) = 2 Then
                 ' Two letters are padded to three, so "AB" gives "AAB"; two digits likewise, so
                 ' "12" gives "012".
-                If checkstring Like prfxpnform Then
+                If checkstring Like "[A-Z][A-Z]" Then
                     checkstring = "A" & checkstring
                 ElseIf checkstring Like "[0-9][0-9]" Then
                     checkstring = "0" & checkstring
