@@ -164,6 +164,7 @@ Partial Module PDM1
         ' down. A, B, C therefore end up ordered A, B, C, with the latest last.
         Do While frmNull.lstTemp4.Items.Count > 1
             iy = GetLatestRevIndexFromList(frmNull.lstTemp4)
+            If iy < 0 Then iy = 0
             inctl.Items.Insert(0, frmNull.lstTemp4.Items(iy))
             frmNull.lstTemp4.Items.RemoveAt(iy)
         Loop
@@ -189,15 +190,12 @@ Partial Module PDM1
         inctl.Items.Clear()
         Do While frmNull.lstTemp4.Items.Count > 1
             iy = GetLatestRevIndexFromList(frmNull.lstTemp4)
-            ' -1 means no remaining entry has a revision that can be ranked. Lines still in
-            ' lstTemp3 are then not put back into inctl.
-            If iy > -1 Then
-                inctl.Items.Insert(0, frmNull.lstTemp3.Items(iy))
-                frmNull.lstTemp4.Items.RemoveAt(iy)
-                frmNull.lstTemp3.Items.RemoveAt(iy)
-            Else
-                Exit Sub
-            End If
+            ' -1 means no remaining entry has a revision that can be ranked. The last line is
+            ' then taken, so the lines still in lstTemp3 are put back into inctl in list order.
+            If iy < 0 Then iy = frmNull.lstTemp4.Items.Count - 1
+            inctl.Items.Insert(0, frmNull.lstTemp3.Items(iy))
+            frmNull.lstTemp4.Items.RemoveAt(iy)
+            frmNull.lstTemp3.Items.RemoveAt(iy)
         Loop
         inctl.Items.Insert(0, frmNull.lstTemp3.Items(0))
     End Sub
