@@ -75,7 +75,7 @@ Partial Module PDM1
 
 		instrindex = InStr(InstrReplace, searchstr)
 
-		' Each pass searches again from position 1 of the already replaced text.
+		' Each pass searches again from just after the text inserted by the previous pass.
 		Do Until instrindex = 0
 
 			' Length left after the match. For "abcde" with "bc" found at 2: 5 - (2 + 1) = 2,
@@ -88,7 +88,7 @@ Partial Module PDM1
 
 			If firstonly Then Exit Function
 
-			instrindex = InStr(InstrReplace, searchstr)
+			instrindex = InStr(instrindex + Len(replstr), InstrReplace, searchstr)
 
 		Loop
 
