@@ -49,17 +49,23 @@ Partial Module PDM1
             ' The Using block disposes the entry; setting ent to Nothing afterwards only drops the
             ' reference.
             Using NtEntry As System.DirectoryServices.DirectoryEntry = ent
-                Dim search As System.DirectoryServices.DirectorySearcher = New System.DirectoryServices.DirectorySearcher(ent, "(&(objectCategory=person)(objectClass=user))", New String() {"Computer"})
-                Dim NtSearchEng As System.DirectoryServices.DirectorySearcher = New System.DirectoryServices.DirectorySearcher(NtEntry) With {.Filter = "(objectClass=computer)"}
+                Using search As System.DirectoryServices.DirectorySearcher = New System.DirectoryServices.DirectorySearcher(ent, "(&(objectCategory=person)(objectClass=user))", New String() {"Computer"})
+                Using NtSearchEng As System.DirectoryServices.DirectorySearcher = New System.DirectoryServices.DirectorySearcher(NtEntry) With {.Filter = "(objectClass=computer)"}
+                Using results As System.DirectoryServices.SearchResultCollection = NtSearchEng.FindAll()
 
                 Dim mycomp As String
-                For Each searchres As System.DirectoryServices.SearchResult In NtSearchEng.FindAll()
-                    mycomp = searchres.GetDirectoryEntry.Name.ToString
+                For Each searchres As System.DirectoryServices.SearchResult In results
+                    Using resEntry As System.DirectoryServices.DirectoryEntry = searchres.GetDirectoryEntry
+                        mycomp = resEntry.Name.ToString
+                    End Using
                     ' If the object is in a child OU then it is prepended with "CN="
                     ' if in the immediate root OU the "CN=" is not present. Anyway, remove it.
                     If InStr(mycomp, "CN=") > 0 Then mycomp = GetRightOf(mycomp, "CN=")
                     frmNull.lstCompsOnline.Items.Add(mycomp)
                 Next
+                End Using
+                End Using
+                End Using
             End Using
             ent = Nothing
         Next
@@ -265,6 +271,7 @@ Partial Module PDM1
                 Security.AccessControl.FileSystemRights.Delete Or Security.AccessControl.FileSystemRights.ReadPermissions, _
                 Security.AccessControl.InheritanceFlags.ContainerInherit Or Security.AccessControl.InheritanceFlags.ObjectInherit, Security.AccessControl.PropagationFlags.None, Security.AccessControl.AccessControlType.Allow))
             IO.Directory.SetAccessControl(dInfo.FullName, dSecurity)
+            SetFolderPermissiontoUsersModify = True
         Catch myerr
         End Try
     End Function
@@ -424,7 +431,7 @@ Partial Module PDM1
                 Else
                     fSecurity.SetAccessRule(New System.Security.AccessControl.FileSystemAccessRule(Rule1.IdentityReference, Security.AccessControl.FileSystemRights.FullControl, Rule1.InheritanceFlags, Rule1.PropagationFlags, Security.AccessControl.AccessControlType.Allow))
                 End If
-                frmProgress.Prog1.Value = frmProgress.Prog1.Value + 1
+                If frmProgress.Prog1.Value < frmProgress.Prog1.Maximum Then frmProgress.Prog1.Value = frmProgress.Prog1.Value + 1
                 System.Windows.Forms.Application.DoEvents()
             Next
             ' Set the permissions to the file
