@@ -155,7 +155,7 @@ Partial Module PDM1
                 ' A part with no sourcing lines still gets one row with P/N, description and
                 ' required quantity, e.g. bldqty 5 and BOM qty 2 give 10.
                 If frmNull.lstTemp2.Items.Count = 0 Then ' add a blank
-                    frmNull.lstExport.Items.Add(PN2 & delim & desc & delim & Trim(Str(bldqty * Val(BOMqty))))
+                    frmNull.lstExport.Items.Add(PN2 & TB & desc & TB & Trim(Str(bldqty * Val(BOMqty))))
                 Else
                     For x2 = 0 To frmNull.lstTemp2.Items.Count - 1
                         qual = frmNull.lstTemp2.Items(x2).ToString
@@ -298,9 +298,9 @@ Partial Module PDM1
             ' was never changed.
             If results = True Then
                 If useexcel = True Then
+                    XLApp.Caption = "PDMLynx Export" & TimeOfDay
                     BKF.Close()
                     XLApp.Quit()
-                    XLApp.Caption = "PDMLynx Export" & TimeOfDay
                     System.Threading.Thread.CurrentThread.CurrentCulture = currentculture
                 End If
                 ' The prompt appears only in verbose mode and only when the file really exists.

@@ -259,10 +259,10 @@ Partial Module PDM1
 					
 					' release excel objects and close applicaiton
 					xlBook.Close()
-					xlApp.Quit()
 					
 					' show the excel doc title and the time inserted
 					xlApp.Caption = "PDMLynx Export" & CStr(TimeOfDay)
+					xlApp.Quit()
 					
 					'reset culture settings
 					System.Threading.Thread.CurrentThread.CurrentCulture = culture

@@ -370,8 +370,8 @@ Partial Module PDM1
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             If isexcel = True Then
                 ExcelWkBk.Close()
-                appexcel.Quit()
                 appexcel.Caption = "PDMLynx Export" & TimeOfDay
+                appexcel.Quit()
                 System.Threading.Thread.CurrentThread.CurrentCulture = oldculture
                 If System.IO.File.Exists(LocalDataPath & "TEMPBOM-" & Trim(Str(fileno)) & ".XLS") Then
                     response = MsgBox("Open report?", MsgBoxStyle.YesNo)

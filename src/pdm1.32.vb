@@ -247,8 +247,8 @@ Partial Module PDM1
             If ExportMultiLevelBOM Then 'show report
                 If useexcel Then
                     wb.Close()
-                    xlsapp.Quit()
                     xlsapp.Caption = "PDMLynx Export" & VB.TimeOfDay()
+                    xlsapp.Quit()
                     'reset culture setting
                     System.Threading.Thread.CurrentThread.CurrentCulture = prevcul
                 End If
