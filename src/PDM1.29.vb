@@ -112,7 +112,7 @@ Partial Module PDM1
             temp = GetBOMItems(bomlist(i).ToString)
             For Each temp1 In temp
                 childpn = GetLineArg(temp1, 1)
-                If BOMexists(childpn) Then
+                If BOMexists(childpn) AndAlso Not bomlist.Contains(childpn) Then
                     bomlist.Add(childpn)
                 End If
             Next temp1
