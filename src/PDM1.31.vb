@@ -263,8 +263,8 @@ Partial Module PDM1
             If ok Then
                 If useexcel Then
                     xlbook.Close()
-                    xlapp.Quit()
                     xlapp.Caption = "PDMLynx Export" & TimeOfDay()
+                    xlapp.Quit()
                     Threading.Thread.CurrentThread.CurrentCulture = co
                 End If
                 If verbose And File.Exists(tfile) Then
