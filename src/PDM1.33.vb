@@ -46,6 +46,8 @@ Module PDM1
         ' for writing.
         sourceKey = parentKey.OpenSubKey(keyNameToCopy)
         RecurseCopyKey(sourceKey, destinationKey)
+        sourceKey.Close()
+        destinationKey.Close()
     End Sub
     '-----------------------------------------------------------------
     Private Sub RecurseCopyKey(ByVal sourceKey As RegistryKey, ByVal destinationKey As RegistryKey)
@@ -79,6 +81,8 @@ Module PDM1
             destSubkey = destinationKey.CreateSubKey(item)
             ' Copy the next level of subkeys.
             RecurseCopyKey(sourceSubkey, destSubkey)
+            sourceSubkey.Close()
+            destSubkey.Close()
         Next
     End Sub
     '-----------------------------------------------------------------
@@ -126,9 +130,11 @@ Module PDM1
             Info.Verb = "runas" 'forces UAC interacion with the user
             ' InitCode goes to the new instance as its command line argument.
             Info.Arguments = InitCode
-            ' Because errors are ignored, End runs even if Process.Start raises an error, for
-            ' example when the UAC prompt is declined.
+            ' End runs only when Process.Start succeeds; an error, for example when the UAC
+            ' prompt is declined, leaves this instance running.
+            Err.Clear()
             Process.Start(Info)         'start the process with elevated rights
+            If Err.Number <> 0 Then Exit Sub
             End     'end the app
         End If
     End Sub
@@ -454,6 +460,9 @@ Module PDM1
         Catch
             GetAssociatedProgram = ""
 
+        Finally
+            If TempKey IsNot Nothing AndAlso TempKey IsNot Registry.ClassesRoot Then TempKey.Close()
+            If Classkey IsNot Nothing AndAlso Classkey IsNot Registry.ClassesRoot Then Classkey.Close()
         End Try
 
     End Function
