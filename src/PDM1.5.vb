@@ -112,7 +112,7 @@ Partial Module PDM1
         ElseIf tuom = "MIN" Then
             SetUOM = "MINUTES"
         ElseIf tuom = "ML" Then
-            SetUOM = "MOLES"
+            SetUOM = "MILLILITERS"
         ElseIf tuom = "MO" Then
             SetUOM = "MONTHS"
         ElseIf tuom = "OZ" Then
@@ -312,7 +312,7 @@ Partial Module PDM1
         End If
         If File.Exists(DBPath & NotifPath & notiffile & ".NOT") = True Then
             'check for dupe msg
-            LoadNotifFile(notiffile, frmNull.lstFile)
+            LoadfiletoList(DBPath & NotifPath & notiffile & ".NOT", frmNull.lstFile)
             For i = 0 To frmNull.lstFile.Items.Count - 1
                 If UCase(allstr) = UCase(frmNull.lstFile.Items(i).ToString) Then
                     'had it, get out
