@@ -209,7 +209,8 @@ Cleanup:
         If IO.File.Exists(infile) = False Then Exit Function
         Dim linedone As String
         Dim pitline As String
-        With New FileIO.TextFieldParser(infile, System.Text.Encoding.Unicode)
+        Using tfp As New FileIO.TextFieldParser(infile, System.Text.Encoding.Unicode)
+        With tfp
             While .EndOfData = False
                 Try
                     pitline = ""
@@ -224,6 +225,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
     Public Function LoadOldPassfile(ByRef infile As String, ByRef inctl As ListBox) As Boolean
@@ -284,7 +286,8 @@ Cleanup:
         LoadfiletoList = False
 
         If IO.File.Exists(infile) = False Then Exit Function
-        With New FileIO.TextFieldParser(infile)
+        Using tfp As New FileIO.TextFieldParser(infile)
+        With tfp
             While .EndOfData = False
                 Try
                     inctl.Items.Add(.ReadLine)
@@ -294,6 +297,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
     Public Function LoadfiletoListNoDupes(ByRef infile As String, ByRef inctl As ListBox) As Boolean
@@ -302,7 +306,8 @@ Cleanup:
         Dim linedone As String
 
         If IO.File.Exists(infile) = False Then Exit Function
-        With New FileIO.TextFieldParser(infile)
+        Using tfp As New FileIO.TextFieldParser(infile)
+        With tfp
             While .EndOfData = False
                 Try
                     linedone = .ReadLine
@@ -312,12 +317,14 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
     Public Function LoadfiletoListAppend(ByRef infile As String, ByRef inctl As ListBox) As Boolean
         LoadfiletoListAppend = False
         If IO.File.Exists(infile) = False Then Exit Function
-        With New FileIO.TextFieldParser(infile)
+        Using tfp As New FileIO.TextFieldParser(infile)
+        With tfp
             While .EndOfData = False
                 Try
                     inctl.Items.Add(.ReadLine)
@@ -327,6 +334,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
 
@@ -335,7 +343,8 @@ Cleanup:
         LoadfiletoListTrim = False
         Dim linedone As String
         If IO.File.Exists(infile) = False Then Exit Function
-        With New FileIO.TextFieldParser(infile)
+        Using tfp As New FileIO.TextFieldParser(infile)
+        With tfp
             While .EndOfData = False
                 Try
                     linedone = Trim(.ReadLine)
@@ -345,6 +354,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
     'Combobox to file functions
@@ -352,7 +362,8 @@ Cleanup:
         inctl.Items.Clear()
         Loadfiletocombo = False
         If IO.File.Exists(infile) = False Then Exit Function
-        With New FileIO.TextFieldParser(infile)
+        Using tfp As New FileIO.TextFieldParser(infile)
+        With tfp
             While .EndOfData = False
                 Try
                     inctl.Items.Add(GetLineArg(.ReadLine, 1))
@@ -363,6 +374,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
     'Passfile functions
@@ -370,7 +382,8 @@ Cleanup:
         inctl.Items.Clear()
         LoadfileZeroLen = False
         If IO.File.Exists(infile) = False Then Exit Function
-        With New FileIO.TextFieldParser(infile)
+        Using tfp As New FileIO.TextFieldParser(infile)
+        With tfp
             While .EndOfData = False
                 Try
                     inctl.Items.Add(.ReadLine)
@@ -380,6 +393,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
         Return True
     End Function
 
@@ -398,6 +412,7 @@ Cleanup:
         Dim convpart As String
         Dim qty As String
         If InStr(pn, "+update") > 0 Then convpart = ConverToDocPN(GetLeftOf(pn, "+update")) & "+update" Else convpart = ConverToDocPN(pn)
+        Err.Clear()
 
         Using wstream As New IO.StreamWriter(DBPath & BOMPath & convpart & BOMPattern, wfltype, System.Text.Encoding.Unicode)
             For i = 0 To inlist.Items.Count - 1
@@ -408,6 +423,7 @@ Cleanup:
             Next
             wstream.Close()
         End Using
+        If Err.Number <> 0 Then MsgBox("ERROR!  " & Err.Description & "  BOM file for '" & DisplayPN(pn) & "' was not saved.")
     End Sub
     Public Sub WriteBOMFileGrid(ByRef pn As String, ByRef ingrid As DataGridView, ByRef wfltype As Boolean)
 
@@ -421,17 +437,20 @@ Cleanup:
         Dim qty As String
         Dim rev As String
         If InStr(pn, "+update") > 0 Then convpart = ConverToDocPN(GetLeftOf(pn, "+update")) & "+update" Else convpart = ConverToDocPN(pn)
+        Err.Clear()
 
         Using wstream As New IO.StreamWriter(DBPath & BOMPath & convpart & BOMPattern, wfltype, System.Text.Encoding.Unicode)
             For i = 0 To ingrid.Rows.Count - 1
-                convpart = ingrid.Rows(i).Cells(6).Value.ToString
-                rev = Trim(ingrid.Rows(i).Cells(3).Value.ToString)
+                If ingrid.Rows(i).IsNewRow Then Continue For
+                convpart = Convert.ToString(ingrid.Rows(i).Cells(6).Value)
+                rev = Trim(Convert.ToString(ingrid.Rows(i).Cells(3).Value))
                 If InStr(rev, " ") > 0 Then rev = GetLeftOf(rev, " ")
-                qty = ingrid.Rows(i).Cells(5).Value.ToString
+                qty = Convert.ToString(ingrid.Rows(i).Cells(5).Value)
                 wstream.WriteLine(ConverToDocPN(convpart) & TB & rev & TB & qty)
             Next
             wstream.Close()
         End Using
+        If Err.Number <> 0 Then MsgBox("ERROR!  " & Err.Description & "  BOM file for '" & DisplayPN(pn) & "' was not saved.")
     End Sub
     Public Sub LoadBOMfile(ByRef pn As String, ByRef inctl As ListBox)
 
@@ -449,7 +468,8 @@ Cleanup:
         If InStr(convpart, "+update") > 0 Then convpart = ConverToDocPN(GetLeftOf(convpart, "+update")) & "+update" Else convpart = ConverToDocPN(convpart)
         If IO.File.Exists(DBPath & BOMPath & convpart & BOMPattern) = False Then Exit Sub
 
-        With New FileIO.TextFieldParser(DBPath & BOMPath & convpart & BOMPattern)
+        Using tfp As New FileIO.TextFieldParser(DBPath & BOMPath & convpart & BOMPattern)
+        With tfp
             While .EndOfData = False
                 Try
                     'Get the partnumber out
@@ -466,6 +486,7 @@ Cleanup:
                 End Try
             End While
         End With
+        End Using
     End Sub
 
 #End Region
