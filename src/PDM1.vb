@@ -844,9 +844,8 @@ Partial Module PDM1
         Dim i As Integer
         AntiBufferText = ""
 
-        ' An empty string or a one-character string returns "", not the input, so a lone character
-        ' is dropped.
-        If Len(intext) <= 1 Then
+        ' An empty string returns "".
+        If Len(intext) < 1 Then
             Exit Function
         End If
 
