@@ -9,7 +9,7 @@ Friend Class frmAss
     Dim RohsStatus As Boolean
 	Private Sub frmAss_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
-        If frmAssPN = "" Then Me.Close()
+        If frmAssPN = "" Then Me.Close() : Exit Sub
         ' Centres the form on the primary screen; the zero width and height are ignored because
         ' only X and Y are specified.
         Me.SetBounds((Screen.PrimaryScreen.Bounds.Width - Me.Width) \ 2, (Screen.PrimaryScreen.Bounds.Height - Me.Height) \ 2, 0, 0, Windows.Forms.BoundsSpecified.X Or Windows.Forms.BoundsSpecified.Y)
@@ -65,6 +65,7 @@ Friend Class frmAss
 	Private Sub frmAss_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         On Error Resume Next
         Dim FileName As String
+        If frmAssPN = "" Then Exit Sub
         If AssWindowFunction = "Assign" Then
             ' An empty list deletes the data file rather than writing an empty one.
             If lstAss.Items.Count > 0 Then
@@ -108,12 +109,12 @@ Friend Class frmAss
 		lstAss.Refresh()
         If lstAss.Items.Count = 0 Then
             If AssWindowFunction = "Assign" Then
-                If System.IO.File.Exists(DBPath & "CONFIG\Assignments\" & frmAssPN & ".DAT") = True Then
-                    System.IO.File.Delete(DBPath & "CONFIG\Assignments\" & frmAssPN & ".DAT")
+                If System.IO.File.Exists(DBPath & "CONFIG\Assignments\" & ConverToDocPN(frmAssPN) & ".DAT") = True Then
+                    System.IO.File.Delete(DBPath & "CONFIG\Assignments\" & ConverToDocPN(frmAssPN) & ".DAT")
                 End If
             ElseIf AssWindowFunction = "Compliance" Then
-                If System.IO.File.Exists(DBPath & "parts\Compliances\" & frmAssPN & ".DAT") = True Then
-                    System.IO.File.Delete(DBPath & "parts\Compliances\" & frmAssPN & ".DAT")
+                If System.IO.File.Exists(DBPath & "parts\Compliances\" & ConverToDocPN(frmAssPN) & ".DAT") = True Then
+                    System.IO.File.Delete(DBPath & "parts\Compliances\" & ConverToDocPN(frmAssPN) & ".DAT")
                 End If
             End If
         End If
