@@ -35,7 +35,7 @@ Partial Friend Class frmConfig
             Else
                 WriteFileLine(DBPath & "CONFIG\ASS.CFG", "SHOWTREESTATCOLOR=FALSE", True)
             End If
-            WriteFileLine(DBPath & "CONFIG\ASS.CFG", "DEFAULTSTATUS=OK" & DefaultStatus, True)
+            WriteFileLine(DBPath & "CONFIG\ASS.CFG", "DEFAULTSTATUS=" & DefaultStatus, True)
         End If
         LoadfiletoList(DBPath & "CONFIG\ASS.CFG", frmNull.lstFile)
         If frmNull.lstFile.Items(0).ToString = "NOASSNOEDIT" Then
