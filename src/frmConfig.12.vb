@@ -85,6 +85,8 @@ Partial Friend Class frmConfig
         On Error Resume Next
         If KeyCode = System.Windows.Forms.Keys.Delete Then
             KeyCode = 0
+            eventArgs.Handled = True
+            eventArgs.SuppressKeyPress = True
         End If
     End Sub
     Private Sub txtPrfxSep_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPrfxSep.KeyPress
@@ -130,6 +132,8 @@ Partial Friend Class frmConfig
         On Error Resume Next
         If KeyCode = System.Windows.Forms.Keys.Delete Then
             KeyCode = 0
+            eventArgs.Handled = True
+            eventArgs.SuppressKeyPress = True
         End If
     End Sub
     Private Sub txtRevSep_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRevSep.KeyPress

@@ -18,7 +18,7 @@ On Error Resume Next
 	Private Sub txtPrfxLen_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPrfxLen.KeyDown
 		Dim KeyCode As Integer = eventArgs.KeyCode
 On Error Resume Next
-		If KeyCode = System.Windows.Forms.Keys.Delete Then KeyCode = 0
+		If KeyCode = System.Windows.Forms.Keys.Delete Then KeyCode = 0 : eventArgs.Handled = True : eventArgs.SuppressKeyPress = True
 	End Sub
 	Private Sub txtPrfxLen_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPrfxLen.KeyPress
 		Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
