@@ -266,6 +266,7 @@ Partial Class frmConfig
             EOFdelete.Enabled = False
             txtEOF.Text = ""
             EOFadd.Enabled = True
+            PriorityAdd.Enabled = True
             lstEOF.SelectedIndex = -1
             lstEOF.Focus()
 
