@@ -91,8 +91,10 @@ Partial Friend Class frmConfig
                         newmasterfolder = getpathfromfile(foundFile1)
                         newcr = newmasterfolder & ConvertPN(GetFileWithoutExtension(getfilefrompath(oldcr)))
                         If newcr <> oldcr Then
+                            System.IO.Directory.CreateDirectory(newcr)
                             DirCopy(oldcr, newcr, False)
                             System.Windows.Forms.Application.DoEvents()
+                            If System.IO.Directory.Exists(newcr) Then System.IO.Directory.Delete(oldcr, True)
                         End If
                         UpdateFilenamesinFolder(newcr & "\", ".*", False)
                     Next foundFile1
@@ -106,10 +108,11 @@ Partial Friend Class frmConfig
                         If newcr <> oldcr Then
                             System.IO.Directory.CreateDirectory(newcr)
                             System.Windows.Forms.Application.DoEvents()
-                            If Not System.IO.Directory.Exists(newpath) Then
-                                MsgBox("New Database folder: '" & newpath & "' could not be created.  Database conversion cancelled.", MsgBoxStyle.OkOnly)
+                            If Not System.IO.Directory.Exists(newcr) Then
+                                MsgBox("New Database folder: '" & newcr & "' could not be created.  Database conversion cancelled.", MsgBoxStyle.OkOnly)
                             Else
                                 DirCopy(oldcr, newcr, False)
+                                System.IO.Directory.Delete(oldcr, True)
                             End If
                             System.Windows.Forms.Application.DoEvents()
                         End If
@@ -135,8 +138,10 @@ Partial Friend Class frmConfig
                         newmasterfolder = getpathfromfile(foundFile1)
                         newcr = newmasterfolder & ConvertPN(GetFileWithoutExtension(getfilefrompath(oldcr)))
                         If newcr <> oldcr Then
+                            System.IO.Directory.CreateDirectory(newcr)
                             DirCopy(oldcr, newcr, False)
                             System.Windows.Forms.Application.DoEvents()
+                            If System.IO.Directory.Exists(newcr) Then System.IO.Directory.Delete(oldcr, True)
                         End If
                         UpdateFilenamesinFolder(newcr & "\", ".*", False)
                     Next foundFile1
@@ -150,10 +155,11 @@ Partial Friend Class frmConfig
                         If newcr <> oldcr Then
                             System.IO.Directory.CreateDirectory(newcr)
                             System.Windows.Forms.Application.DoEvents()
-                            If Not System.IO.Directory.Exists(newpath) Then
-                                MsgBox("New Database folder: '" & newpath & "' could not be created.  Database conversion cancelled.", MsgBoxStyle.OkOnly)
+                            If Not System.IO.Directory.Exists(newcr) Then
+                                MsgBox("New Database folder: '" & newcr & "' could not be created.  Database conversion cancelled.", MsgBoxStyle.OkOnly)
                             Else
                                 DirCopy(oldcr, newcr, False)
+                                System.IO.Directory.Delete(oldcr, True)
                             End If
                             System.Windows.Forms.Application.DoEvents()
                         End If
@@ -265,7 +271,7 @@ Partial Friend Class frmConfig
                     ' The copy is made first and the old file is deleted only if the new name
                     ' exists afterwards. A failed copy therefore leaves the file under its old
                     ' name instead of losing it.
-                    If newCRFOLDERNAME <> foundFile Then
+                    If Not String.Equals(newCRFOLDERNAME, foundFile, StringComparison.OrdinalIgnoreCase) Then
                         FileCopy(foundFile, newCRFOLDERNAME)
                         System.Windows.Forms.Application.DoEvents()
                         If System.IO.File.Exists(newCRFOLDERNAME) Then
@@ -380,6 +386,9 @@ Partial Friend Class frmConfig
 			sngYes = MsgBox("This image name is already being used for 2nd custom reference button.  Overwrite?", MsgBoxStyle.YesNo)
 			If sngYes = MsgBoxResult.No Then Exit Sub
 		End If
+		Dim oldimg As System.Drawing.Image = Picture3.Image
+		Picture3.Image = Nothing
+		If oldimg IsNot Nothing Then oldimg.Dispose()
 		CpyFileOverwrite(fname, DBPath & "CONFIG\" & newlogodb, True)
 		txtPDMImg2.Text = DBPath & "CONFIG\" & newlogodb
 		' Image.FromFile keeps the file open for as long as the image is in use.
