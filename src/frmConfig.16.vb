@@ -3,9 +3,10 @@ Partial Class frmConfig
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdCleanDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCleanDatabase.Click
-        ' Any statement that throws is skipped and the next one runs. An absent folder or
-        ' unreadable file therefore does not stop the cleanup, and no error is shown.
-        On Error Resume Next
+        ' Any statement that throws, or a rewrite that fails, ends the cleanup at that point and
+        ' the error is shown. A failed deletion offers Retry. Deletions and rewrites already saved
+        ' stay.
+        On Error GoTo CleanupError
         Dim ix, ix2, ix4 As Integer
         Dim btn As MsgBoxResult
         Dim tn, listname, eco, prevrevline As String
@@ -30,7 +31,7 @@ Partial Class frmConfig
                 ' Cancel on any prompt ends the whole cleanup. Deletions and rewrites already made
                 ' stay, because each one is saved as soon as it is confirmed.
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
 1:      For filestr = 0 To lstFile.Items.Count - 1
@@ -42,7 +43,7 @@ Partial Class frmConfig
                 If btn = MsgBoxResult.Cancel Then Exit Sub
                 If btn = MsgBoxResult.Yes Then
                     lstFile.Items.RemoveAt(filestr)
-                    WriteFileList(DBPath + "CONFIG\CAT.CFG", lstFile, False)
+                    If Not WriteFileListVerbose(DBPath + "CONFIG\CAT.CFG", lstFile, False) Then Exit Sub
                     ' After RemoveAt the indexes shift and the For bound was fixed on entry, so
                     ' the scan restarts at 0 on the shortened list. Entries answered No earlier
                     ' are asked about again.
@@ -63,7 +64,7 @@ Partial Class frmConfig
                 If Not IsListedUsername(listname) Then
                     btn = MsgBox("Notification for username '" & listname & "' is not listed in the usernames database.  DELETE Notification file?", MsgBoxStyle.YesNoCancel)
                     If btn = MsgBoxResult.Cancel Then Exit Sub
-                    If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                    If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
                 End If
             End If
         Next
@@ -80,7 +81,7 @@ Partial Class frmConfig
                     If btn = MsgBoxResult.Cancel Then Exit Sub
                     If btn = MsgBoxResult.Yes Then
                         lstFile.Items.RemoveAt(filestr)
-                        WriteFileList(DBPath + "parts\rennenia.PRF", lstFile, False)
+                        If Not WriteFileListVerbose(DBPath + "parts\rennenia.PRF", lstFile, False) Then Exit Sub
                         GoTo 2
                     End If
                 End If
@@ -92,7 +93,7 @@ Partial Class frmConfig
                 If btn = MsgBoxResult.Cancel Then Exit Sub
                 If btn = MsgBoxResult.Yes Then
                     lstFile.Items.RemoveAt(filestr)
-                    WriteFileList(DBPath + "parts\rennenia.PRF", lstFile, False)
+                    If Not WriteFileListVerbose(DBPath + "parts\rennenia.PRF", lstFile, False) Then Exit Sub
                     GoTo 2
                 End If
             End If
@@ -116,7 +117,7 @@ Partial Class frmConfig
             If incat = -1 Then
                 btn = MsgBox("Prefix '" & listname & "' is not in the current prefix list.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         ' Each .DAT under parts\ is read as a parts list whose lines start with a part number in
@@ -134,7 +135,7 @@ Partial Class frmConfig
                     If btn = MsgBoxResult.Cancel Then Exit Sub
                     If btn = MsgBoxResult.Yes Then
                         lstFile.Items.RemoveAt(filestr)
-                        WriteFileList(filen, lstFile, False)
+                        If Not WriteFileListVerbose(filen, lstFile, False) Then Exit Sub
                         GoTo 3
                     End If
                 End If
@@ -148,7 +149,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("Custom attribute/s exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Datasheets\", FileIO.SearchOption.SearchAllSubDirectories, "*.*")
@@ -159,7 +160,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("Datasheet exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Supply\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
@@ -170,7 +171,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("Supplier info exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "parts\Supply\Docs\", FileIO.SearchOption.SearchAllSubDirectories, "*.*")
@@ -185,7 +186,7 @@ Partial Class frmConfig
                 If Not IsListedPN(listname) Then
                     btn = MsgBox("P/N Supplier document exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                     If btn = MsgBoxResult.Cancel Then Exit Sub
-                    If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                    If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
                 End If
             End If
         Next
@@ -197,7 +198,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("A BOM exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "boms\", FileIO.SearchOption.SearchAllSubDirectories, "*.BOM")
@@ -213,7 +214,7 @@ Partial Class frmConfig
                     If btn = MsgBoxResult.Cancel Then Exit Sub
                     If btn = MsgBoxResult.Yes Then
                         lstFile.Items.RemoveAt(filestr)
-                        WriteFileList(filen, lstFile, False)
+                        If Not WriteFileListVerbose(filen, lstFile, False) Then Exit Sub
                         GoTo 4
                     End If
                 End If
@@ -233,7 +234,7 @@ Partial Class frmConfig
                 If Not IsListedPN(listname) Then
                     btn = MsgBox("ECO/s exists for unlisted Part Number '" & ConverDocToPN(Trim(suppfiles)) & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                     If btn = MsgBoxResult.Cancel Then Exit Sub
-                    If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                    If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
                 End If
             End If
         Next
@@ -274,10 +275,10 @@ Partial Class frmConfig
                                             lstfile2.Items.Add(lstFile.Items(filestr).ToString)
                                         Next
                                         If lstfile2.Items.Count > 3 Then
-                                            WriteFileList(filen, lstfile2, False)
+                                            If Not WriteFileListVerbose(filen, lstfile2, False) Then Exit Sub
                                             GoTo 5
                                         Else
-                                            DeleteFile(filen, False)
+                                            DeleteFile(filen, True)
                                             Exit For
                                         End If
                                     Else
@@ -288,7 +289,7 @@ Partial Class frmConfig
                                         For filestr = writeat To lstFile.Items.Count - 1
                                             lstfile2.Items.Add(lstFile.Items(filestr).ToString)
                                         Next
-                                        WriteFileList(filen, lstfile2, False)
+                                        If Not WriteFileListVerbose(filen, lstfile2, False) Then Exit Sub
                                     End If
                                     ' The file changed on disk, so it is reloaded and scanned from
                                     ' the end again, because the old indexes no longer match.
@@ -368,7 +369,7 @@ Partial Class frmConfig
                         ' Appending "*****" ends the last section, so the scans above no longer
                         ' treat this ECO as open.
                         lstFile.Items.Add("*****")
-                        WriteFileList(filen, lstFile, False)
+                        If Not WriteFileListVerbose(filen, lstFile, False) Then Exit Sub
                     End If
                 End If
             End If
@@ -399,7 +400,7 @@ Partial Class frmConfig
                 If btn = MsgBoxResult.Cancel Then Exit Sub
                 If btn = MsgBoxResult.Yes Then
                     lstFile.Items.RemoveAt(filestr)
-                    WriteFileList(DBPath + "ECO\OPEN.ECO", lstFile, False)
+                    If Not WriteFileListVerbose(DBPath + "ECO\OPEN.ECO", lstFile, False) Then Exit Sub
                     GoTo 7
                 End If
             End If
@@ -427,7 +428,7 @@ Partial Class frmConfig
                 If btn = MsgBoxResult.Cancel Then Exit Sub
                 If btn = MsgBoxResult.Yes Then
                     lstFile.Items.RemoveAt(filestr)
-                    WriteFileList(DBPath + "ECO\OPEN.ECO", lstFile, False)
+                    If Not WriteFileListVerbose(DBPath + "ECO\OPEN.ECO", lstFile, False) Then Exit Sub
                     GoTo 7
                 End If
             Else
@@ -438,7 +439,7 @@ Partial Class frmConfig
                     If btn = MsgBoxResult.Cancel Then Exit Sub
                     If btn = MsgBoxResult.Yes Then
                         lstFile.Items.RemoveAt(filestr)
-                        WriteFileList(DBPath + "ECO\OPEN.ECO", lstFile, False)
+                        If Not WriteFileListVerbose(DBPath + "ECO\OPEN.ECO", lstFile, False) Then Exit Sub
                         GoTo 7
                     End If
                 End If
@@ -458,7 +459,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("ECO Approvals exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         For Each filen In My.Computer.FileSystem.GetFiles(DBPath + "ECR\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
@@ -469,7 +470,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("ECR exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(filen, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(filen, True)
             End If
         Next
         ' nvtemp is emptied without prompting, files first and then subfolders. The folder itself
@@ -489,7 +490,7 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("Assignment info exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(partpath, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(partpath, True)
             End If
         Next
         For Each coafile In My.Computer.FileSystem.GetFiles(DBPath + "parts\Compliances\", FileIO.SearchOption.SearchAllSubDirectories, "*.DAT")
@@ -500,10 +501,13 @@ Partial Class frmConfig
             If Not IsListedPN(listname) Then
                 btn = MsgBox("Compliance info exists for unlisted Part Number '" & listname & "'.  DELETE?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
-                If btn = MsgBoxResult.Yes Then DeleteFile(coafile, False)
+                If btn = MsgBoxResult.Yes Then DeleteFile(coafile, True)
             End If
         Next
         MsgBox("Finished with database cleanup.")
+        Exit Sub
+CleanupError:
+        MsgBox("Database cleanup stopped: " & Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
 End Class
