@@ -33,7 +33,7 @@ Partial Friend Class frmConfig
     End Sub
     Private Sub cmdStatColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStatColor.Click
         On Error Resume Next
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         txtStat.BackColor = ColorDialog1.Color
         ' A Tag of ">" means the status is being added, so only the text box color changes. In
         ' edit mode the matching entry in lstColor is updated too.
