@@ -286,6 +286,8 @@ Partial Friend Class frmConfig
             End If
         Loop Until tmpPath = ""
 
+        okDB.Close()
+
         UpdateDBGrid()
 
         ' The reloaded grid has no valid selection, so the buttons that act on one are switched
