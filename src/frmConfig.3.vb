@@ -249,7 +249,7 @@ Partial Friend Class frmConfig
     Private Sub cmbBDocDir_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles cmbBDocDir.KeyUp
         On Error Resume Next
         If txtBButLbl.Text <> "" And cmbBDocDir.Text <> "" And txtBPath.Text <> "" Then
-            chkbyRefB.Enabled = True
+            If EditMode And cmbBDocDir.Text <> "RPNdir" And cmbBDocDir.Text <> "FPNdir" Then chkbyRefB.Enabled = True
             chkB9.Enabled = True
             chkB10.Enabled = True
         End If
@@ -275,6 +275,9 @@ Partial Friend Class frmConfig
 
         Dim ForeBrush As New SolidBrush(ForeColor)
         e.Graphics.DrawString(sender.Items(e.Index), e.Font, ForeBrush, e.Bounds.X, e.Bounds.Y)
+        ForeBrush.Dispose()
+        newpen.Dispose()
+        newbrush.Dispose()
     End Sub
 
     ''' <summary>
@@ -382,15 +385,16 @@ Public Function checkminfields() As Boolean
 
     Dim response As MsgBoxResult
     ' A shared folder only draws a warning, but matching button labels are refused; both
-    ' comparisons ignore case. Only the first matching branch of this chain runs. After Yes on the
-    ' shared-folder warning, the remaining branches are not checked.
+    ' comparisons ignore case. Only the first matching branch of the chain after the shared-folder
+    ' check runs. After Yes on the shared-folder warning, the remaining branches are still checked.
     If UCase(txtAPath.Text) <> "" And UCase(txtAPath.Text) = UCase(txtBPath.Text) Then
         response = MsgBox("WARNING! - Secondary Application Folder name is the same as the Primary Application Folder.  Proceed?", MsgBoxStyle.YesNo)
         If response = MsgBoxResult.No Then
             txtBPath.Focus()
             Exit Function
         End If
-    ElseIf txtBButLbl.Text <> "" And UCase(txtBButLbl.Text) = UCase(txtAButLbl.Text) Then
+    End If
+    If txtBButLbl.Text <> "" And UCase(txtBButLbl.Text) = UCase(txtAButLbl.Text) Then
         MsgBox("Secondary Application Button Label cannot be the same as the Primary Application Button Label.")
         txtBButLbl.Focus()
         Exit Function
@@ -449,6 +453,11 @@ Public Function checkminfields() As Boolean
             response = MsgBox("Folder Name '" & aTargetFolder & "' does not exist.  Create?", MsgBoxStyle.YesNo)
             If response = MsgBoxResult.Yes Then
                 My.Computer.FileSystem.CreateDirectory(aTargetFolder)
+                If Not Directory.Exists(aTargetFolder) Then
+                    MsgBox("Folder Name '" & aTargetFolder & "' could not be created.")
+                    txtAPath.Focus()
+                    Exit Function
+                End If
             Else
                 ' Declining the creation reloads the document file and reselects the button, which
                 ' discards the edits on the form, and returns False.
@@ -477,6 +486,11 @@ Public Function checkminfields() As Boolean
             response = MsgBox("Folder Name '" & aTargetFolder & "' does not exist.  Create?", MsgBoxStyle.YesNo)
             If response = MsgBoxResult.Yes Then
                 My.Computer.FileSystem.CreateDirectory(aTargetFolder)
+                If Not Directory.Exists(aTargetFolder) Then
+                    MsgBox("Folder Name '" & aTargetFolder & "' could not be created.")
+                    txtBPath.Focus()
+                    Exit Function
+                End If
             Else
                 loaddocfile()
                 refreshdocs()
