@@ -123,7 +123,7 @@ Partial Friend Class frmConfig
         For i = 0 To lstCategory.Items.Count - 1
             ' Renames run first, so existing files already carry their new names before missing
             ' files are created here.
-            filnam = Trim(lstCategory.Items.Item(i).ToString)
+            filnam = Trim(GetLineArg(lstCategory.Items.Item(i).ToString, 1))
             If Not File.Exists(DBPath & "CONFIG\Categories\" & filnam & ".TXT") Then
                 WriteFileLine(DBPath & "CONFIG\Categories\" & filnam & ".TXT", " ", False)
             End If
@@ -556,9 +556,10 @@ Partial Friend Class frmConfig
         Dim vText1 As String = lstCurVer.Items.Item(lstCurVer.SelectedIndex).ToString
 
         ' A file of the same name in NVHISTORY is overwritten.
+        Err.Clear()
         File.Copy(DBPath & "CONFIG\NVCURRENT\" & vText1, DBPath & "CONFIG\NVHISTORY\" & vText1, True)
 
-        DeleteFile(DBPath & "CONFIG\NVCURRENT\" & vText1, False)
+        If Err.Number = 0 Then DeleteFile(DBPath & "CONFIG\NVCURRENT\" & vText1, False)
 
         loadversions()
 

@@ -146,11 +146,13 @@ Partial Friend Class frmConfig
             tempfile = PDM1.getfilefrompath(foundFile)
             'first move current version to history, unless it is same file
             If oldfile <> tempfile Then
+                Err.Clear()
                 System.IO.File.Copy(foundFile, PDM1.DBPath & "CONFIG\NVHISTORY\" & tempfile, True)
+                If Err.Number <> 0 Then Continue For
                 System.Windows.Forms.Application.DoEvents()
             End If
-            ' Every match is deleted, so after the copy below NVCURRENT holds only the restored
-            ' file for that prefix.
+            ' Every match is deleted unless its copy to history failed, so after the copy below
+            ' NVCURRENT holds only the restored file for that prefix.
             PDM1.DeleteFile(foundFile, False)
         Next
 

@@ -346,7 +346,9 @@ Partial Friend Class frmConfig
                                         Call PDM1.DeleteFile(tnet & "CONFIG\NVHISTORY\" & eval, False)
                                     End If
                                     System.Windows.Forms.Application.DoEvents()
+                                    Err.Clear()
                                     FileCopy(fltodel, tnet & "CONFIG\NVHISTORY\" & eval)
+                                    If Err.Number <> 0 Then Continue For
                                     System.Windows.Forms.Application.DoEvents()
                                     Call PDM1.DeleteFile(fltodel, False)
                                 End If

@@ -262,7 +262,7 @@ Partial Friend Class frmECO
                     Dim newindx As Boolean
                     oldindx = -1
                     newindx = False
-                    LoadfiletoList(DBPath & "CONFIG\Categories\" & lstSorted.Items.Item(y).ToString & ".TXT", lstFile)
+                    LoadfiletoList(DBPath & "CONFIG\Categories\" & GetLineArg(lstSorted.Items.Item(y).ToString, 1) & ".TXT", lstFile)
                     If lstFile.Items.Count > 0 Then
                         ' Category files whose first line starts with "PREFIX:" are left untouched
                         ' and are not rewritten.
@@ -322,7 +322,7 @@ Partial Friend Class frmECO
 
                             ' Every examined category file is written back, even when nothing in
                             ' it changed.
-                            WriteFileList(DBPath & "CONFIG\Categories\" & lstSorted.Items.Item(y).ToString & ".TXT", lstFile, False)
+                            WriteFileList(DBPath & "CONFIG\Categories\" & GetLineArg(lstSorted.Items.Item(y).ToString, 1) & ".TXT", lstFile, False)
                         End If
                     End If
                 Next y

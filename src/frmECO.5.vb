@@ -196,7 +196,7 @@ rstrt2:
             For x = 0 To lstSorted.Items.Count - 1
 
                 ' load category file
-                Call LoadfiletoList(DBPath & "CONFIG\Categories\" & lstSorted.Items(x).ToString & ".TXT", lstFile)
+                Call LoadfiletoList(DBPath & "CONFIG\Categories\" & GetLineArg(lstSorted.Items(x).ToString, 1) & ".TXT", lstFile)
                 For ky = 0 To lstFile.Items.Count - 1
                     If ConverToDocPN(newPN) = GetLineArg(lstFile.Items(ky).ToString, 1) Then
                         startfound = True 'this indicates that this category already has this pn in the list.
@@ -215,9 +215,9 @@ rstrt2:
                             Microsoft.VisualBasic.Compatibility.VB6.Support.SetItemString(Me.lstFile, ky, ConverToDocPN(newPN))
                         End If
                         lstFile.Refresh()
-                        Call WriteFileList(DBPath & "CONFIG\Categories\" & lstSorted.Items(x).ToString & ".TXT", lstFile, False)
+                        Call WriteFileList(DBPath & "CONFIG\Categories\" & GetLineArg(lstSorted.Items(x).ToString, 1) & ".TXT", lstFile, False)
                         'refresh the category if it is expanded
-                        tarr = frmDocs.TreeView1.Nodes.Find(lstSorted.Items(x).ToString, True)
+                        tarr = frmDocs.TreeView1.Nodes.Find(GetLineArg(lstSorted.Items(x).ToString, 1), True)
                         If tarr(0).IsExpanded Then
                             RegSetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "MPLdate", "0")
                             tarr(0).Collapse()
