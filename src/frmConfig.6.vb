@@ -258,9 +258,15 @@ Partial Friend Class frmConfig
 			lstFile.Items.Add(lstStat.Items.Item(i).ToString & TB & lstColor.Items.Item(i).ToString)
 		Next i
 
+		Err.Clear()
 		WriteFileList(DBPath & "CONFIG\STAT2.CFG", lstFile, False)
-		WriteFileList(DBPath & "CONFIG\SRCCD.CFG", lstSrcCode, False)
-		WriteFileList(DBPath & "CONFIG\COMPL.CFG", lstComp, False)
+		If (Err.Number = 0) Then WriteFileList(DBPath & "CONFIG\SRCCD.CFG", lstSrcCode, False)
+		If (Err.Number = 0) Then WriteFileList(DBPath & "CONFIG\COMPL.CFG", lstComp, False)
+		If (Err.Number <> 0) Then
+			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+			MsgBox("Unable to save configuration: " & Err.Description)
+			Exit Sub
+		End If
 
 
 		UpdateAssignCfgFile()
@@ -428,7 +434,14 @@ Partial Friend Class frmConfig
 
 		loadecofile()
 
+		Err.Clear()
 		WritePassFileList(DBPath & "CONFIG\PCHECK2.PSW", frmNull.lstPass, False)
+		If (Err.Number <> 0) Then
+			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+			MsgBox("Unable to save user information: " & Err.Description)
+			updateuserlist()
+			Exit Sub
+		End If
 		updateuserlist()
 
 		lstUser.SelectedIndex = userindex
