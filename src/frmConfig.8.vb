@@ -155,6 +155,11 @@ Partial Friend Class frmConfig
             Dim tr As MsgBoxResult = MsgBox("This image name is already being used for 1st custom reference button.  Overwrite?", MsgBoxStyle.YesNo)
             If tr = MsgBoxResult.No Then Exit Sub
         End If
+        If Picture2.Image IsNot Nothing Then
+            Dim oldimg As Image = Picture2.Image
+            Picture2.Image = Nothing
+            oldimg.Dispose()
+        End If
         Call PDM1.CpyFileOverwrite(q, PDM1.DBPath & "CONFIG\" & testbuf, True)
         txtPDMImg.Text = PDM1.DBPath & "CONFIG\" & testbuf
         ' Image.FromFile keeps the file open while the picture is shown, so the copy in CONFIG
