@@ -366,10 +366,10 @@ Partial Class frmECO
                 lstOpenECO.Items.Add(lstAllECO.Items.Item(ectr))
             End If
         Next ectr
-        ' ECOCount counts separators, minus one when the trailing block has fewer than 3 lines.
-        ' For example, 2 separators followed by a 5-line block give 2, but with an empty trailing
-        ' block they give 1.
-        If lstOpenECO.Items.Count < 3 Then
+        ' ECOCount counts separators, minus one when the trailing block has 3 lines or fewer,
+        ' which no reader takes as a record. For example, 2 separators followed by a 5-line block
+        ' give 2, but with an empty trailing block they give 1.
+        If lstOpenECO.Items.Count <= 3 Then
             ECOCount = ECOCount - 1
         End If
 
@@ -378,8 +378,8 @@ Partial Class frmECO
         testforeco(ECOFile)
 
         ' A trailing block of more than 3 lines is closed by appending "*****" and rewriting the
-        ' file, so the next load counts it as finished. A block of exactly 3 lines is counted
-        ' above but not closed here.
+        ' file, so the next load counts it as finished. A shorter block is neither counted above
+        ' nor closed here.
         If Not opeco Then
             If lstOpenECO.Items.Count > 3 Then
                 lstAllECO.Items.Add("*****")
