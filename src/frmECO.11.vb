@@ -215,10 +215,11 @@ Partial Class frmECO
                         If InStr(GetLineArg(eco, 1), "I") <> 0 Then cmbDispStat.Text = "Inactive"
                         If InStr(GetLineArg(eco, 1), "A") <> 0 Then cmbDispStat.Text = "Active"
                         ' A second argument overrides any status letter given in the first. With
-                        ' no second argument the disposition status falls back to the old status.
+                        ' no second argument and no status letter the disposition status falls
+                        ' back to the old status.
                         If GetLineArg(eco, 2) <> "" Then
                             cmbDispStat.Text = GetLineArg(eco, 2)
-                        Else
+                        ElseIf cmbDispStat.Text = "(no status)" Then
                             cmbDispStat.Text = lblOldStatus.Text
                         End If
                         ' The frame is red only when no disposition box is checked and the status
@@ -232,9 +233,8 @@ Partial Class frmECO
                 ElseIf Microsoft.VisualBasic.Left(eco, hdrlen) = "-NEWREV-" Then
                     lblNewPart.Text = Mid(eco, hdrlen + 1, Microsoft.VisualBasic.Len(eco) - hdrlen).Replace(StdRevSepChar, revsepform)
                     ' An un-implemented new part shows its whole text in lblPN2. It then jumps
-                    ' past the root and revision split, so lblNewRev keeps whatever it held
-                    ' before.
-                    If InStr(lblNewPart.Text, "~Un-Implemented") > 0 Then lblPN2.Text = lblNewPart.Text : GoTo noimp
+                    ' past the root and revision split, and lblNewRev is left empty.
+                    If InStr(lblNewPart.Text, "~Un-Implemented") > 0 Then lblNewRev.Text = "" : lblPN2.Text = lblNewPart.Text : GoTo noimp
                     ' With "+>" the new root and revision come from the text right of the marker.
                     ' Without it the root stays the old part's and only the revision is read from
                     ' the new text.
@@ -263,7 +263,7 @@ noimp:
                     ' and that line is handled by its own branch.
                     ecoindex1 = ecoindex1 + 1
                     eco = lstOpenECO.Items(ecoindex1).ToString
-                    Do Until Microsoft.VisualBasic.Left(eco, hdrlen) = "-DSCRPN-"
+                    Do Until ecoindex1 >= lstOpenECO.Items.Count OrElse Microsoft.VisualBasic.Left(eco, hdrlen) = "-DSCRPN-"
                         lstChgAfcts.Items.Add(eco.Replace(StdRevSepChar, revsepform))
                         ecoindex1 = ecoindex1 + 1
                         eco = lstOpenECO.Items(ecoindex1).ToString
@@ -276,7 +276,7 @@ noimp:
                     ' line.
                     ecoindex1 = ecoindex1 + 1
                     eco = lstOpenECO.Items(ecoindex1).ToString
-                    Do Until Microsoft.VisualBasic.Left(eco, hdrlen) = "-CLSDAT-"
+                    Do Until ecoindex1 >= lstOpenECO.Items.Count OrElse Microsoft.VisualBasic.Left(eco, hdrlen) = "-CLSDAT-"
                         Text1.Text = Text1.Text & eco & CRLF
                         ecoindex1 = ecoindex1 + 1
                         eco = lstOpenECO.Items(ecoindex1).ToString
