@@ -249,7 +249,7 @@ Partial Friend Class frmECO
                     tempstr = VB.Right(ListClose.Items.Item(x).ToString, VB.Len(ListClose.Items.Item(x)) - 1)
                     abegrev = GetBegrevFromStr(tempstr)
                     tempstr = VB.Right(ListClose.Items.Item(x).ToString, VB.Len(ListClose.Items.Item(x)) - 1)
-                    aendrev = GetBegrevFromStr(tempstr)
+                    aendrev = GetEndrevFromStr(tempstr)
                 Else
                     Dim tempstr As String
                     tempstr = ListClose.Items.Item(x).ToString
