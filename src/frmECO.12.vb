@@ -107,9 +107,9 @@ Partial Friend Class frmECO
                 Next j
             End If
             If i < lstChgAfcts.Items.Count - 1 Then
-                ' The threshold here is the indent of the highest row reached by the upward walk,
-                ' not the clicked row's own indent. With indents 0,1,2,1 and row 1 clicked, row 0
-                ' is reached above, so rows 2 and 3 (both deeper than 0) are changed too.
+                ' The threshold is reset to the clicked row's indent, so only that row's children
+                ' take the state.
+                indents = GetIndents(lstChgAfcts.Items.Item(i).ToString)
                 For j = i + 1 To lstChgAfcts.Items.Count - 1
                     If GetIndents(lstChgAfcts.Items.Item(j).ToString) > indents Then
                         If intendented Then

@@ -90,10 +90,8 @@ Partial Friend Class frmECO
 						lstChgAfctsB.SetSelected(i, False)
 					End If
 					x = lstChgAfctsB.Items.Item(i).ToString()
-					' mtest now holds the highest parent's indent, so the downward pass compares
-					' against it. With a clicked row at indent 2 under a parent at indent 1 just
-					' above it, following rows deeper than 1, siblings included, also take the
-					' state.
+					' mtest now holds the highest parent's indent; the downward pass resets it
+					' to the clicked row's indent so only that row's children take the state.
 					mtest = GetIndents(x)
 				Else
 					Exit For
@@ -101,6 +99,7 @@ Partial Friend Class frmECO
 			Next 
 		End If
 		If j < lstChgAfctsB.Items.Count - 1 Then
+			mtest = GetIndents(lstChgAfctsB.Items.Item(j).ToString())
 			For i = j + 1 To lstChgAfctsB.Items.Count - 1
 				x = lstChgAfctsB.Items.Item(i).ToString()
 				
@@ -135,8 +134,8 @@ Partial Friend Class frmECO
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 		System.Windows.Forms.Application.DoEvents()
 		
-		' Exit and save stay disabled while the commit runs; a No answer re-enables only the save
-		' button.
+		' Exit and save stay disabled while the commit runs; each way back to editing re-enables
+		' both.
 		mnuExit.Enabled = False
 		cmdSaveECO.Enabled = False
 		s = SearchECODocumentsCheckedOut(False)
@@ -150,6 +149,7 @@ Partial Friend Class frmECO
 			frmChkdOut.Visible = True
 			frmChkdOut.BringToFront()
 			If lret = MsgBoxResult.No Then
+				mnuExit.Enabled = True
 				cmdSaveECO.Enabled = True
 				Exit Sub
 			ElseIf lret = MsgBoxResult.Cancel Then
@@ -158,6 +158,9 @@ Partial Friend Class frmECO
 					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 					System.Windows.Forms.Application.DoEvents()
 					Me.Close()
+				Else
+					mnuExit.Enabled = True
+					cmdSaveECO.Enabled = True
 				End If
 				Exit Sub
 			End If
@@ -166,6 +169,8 @@ Partial Friend Class frmECO
 		dummy = SaveECO()
 		' A failed save leaves the form open and the order uncommitted.
 		If dummy = False Then
+			mnuExit.Enabled = True
+			cmdSaveECO.Enabled = True
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 			System.Windows.Forms.Application.DoEvents()
 			Exit Sub
