@@ -262,6 +262,7 @@ Partial Friend Class frmECO
                         If GetLineArg(lstFile.Items(j).ToString, 1) = an Then
                             lstFile.Items(j) = pn & TB & GetLineArg(lstFile.Items(j).ToString, 2) & TB & _
                                 GetLineArg(lstFile.Items(j).ToString, 3)
+                            Dim bomline As String = lstFile.Items(j).ToString
                             ' Sorting is switched on only for the write. It is then switched off
                             ' so the next BOM loaded into lstFile keeps its file order.
                             If AlwaysSortBOM Then lstFile.Sorted = True
@@ -273,7 +274,7 @@ Partial Friend Class frmECO
                             If EXTDATA Then
                                 ImpExp.ExportBomPartDel(pn1, an)
                                 ImpExp.ExportBomPartAdd(pn1, pn, _
-                                    GetLineArg(lstFile.Items(j).ToString, 2), GetLineArg(lstFile.Items(j).ToString, 3))
+                                    GetLineArg(bomline, 2), GetLineArg(bomline, 3))
                                 System.Windows.Forms.Application.DoEvents()
                             End If
                             ' lstExpBOM collects every BOM that was edited.
