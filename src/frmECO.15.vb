@@ -193,7 +193,13 @@ Partial Friend Class frmECO
         System.Windows.Forms.Application.DoEvents()
         ' The list is written before the reload so that LoadApprovalFile reads what was just
         ' saved.
+        Err.Clear()
         WriteFileList(currentaprvlfile, lstApprovals, False)
+        If Err.Number <> 0 Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            MsgBox("Unable to save approvals: " & Err.Description)
+            Exit Sub
+        End If
         System.Windows.Forms.Application.DoEvents()
         TmpStr = lblNewPart.Text
         LoadApprovalFile(TmpStr)
@@ -224,7 +230,13 @@ Partial Friend Class frmECO
             End If
         Next
         ' The file is rewritten and reloaded even when no line matched.
+        Err.Clear()
         WriteFileList(currentaprvlfile, lstApprovals, False)
+        If Err.Number <> 0 Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            MsgBox("Unable to save approvals: " & Err.Description)
+            Exit Sub
+        End If
         LoadApprovalFile(ECOApprovalToSave)
         System.Windows.Forms.Application.DoEvents()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -237,6 +249,7 @@ Partial Friend Class frmECO
         Dim lngCount As Integer
         Dim tempDisp As Integer
         Dim TempSource As String
+        Dim IsNewECO As Boolean
 
 
         ' Upgrade preferences are offered only for the company name tested here, and only when
@@ -298,13 +311,20 @@ Partial Friend Class frmECO
 
         ' The existence test must run before the file is written below. Otherwise a first save
         ' would be logged as EDIT instead of NEW.
-        If System.IO.File.Exists(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO") = False Then
+        IsNewECO = (System.IO.File.Exists(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO") = False)
+
+        Err.Clear()
+        WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+        If Err.Number <> 0 Then
+            MsgBox("Unable to save " & CmpnyECOname & ": " & Err.Description)
+            Exit Sub
+        End If
+
+        If IsNewECO Then
             Logevent("NEW", CmpnyECOname, lblOldPart.Text)
         Else
             Logevent("EDIT", CmpnyECOname, lblOldPart.Text)
         End If
-
-        WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
 
         Call RefreshCategoryPN(lblOldPart.Text)
 
