@@ -374,8 +374,10 @@ Partial Friend Class frmECO
         'On Error Resume Next
         If Not Me.txtImpDate.Text = Me.lblImpDate.Text Then
             Me.lblImpDate.Text = Me.txtImpDate.Text
-            MakeECOsaveList()
-            WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+            If Me.cmdSaveECO.Visible = False Then 'not editing
+                MakeECOsaveList()
+                WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+            End If
         End If
         txtImpDate.Visible = False
         Me.lblImpDate.Visible = True
@@ -394,8 +396,10 @@ Partial Friend Class frmECO
         If KeyAscii = 13 Then
             If Not Me.txtImpRef.Text = Me.lblImpRef.Text Then
                 Me.lblImpRef.Text = Me.txtImpRef.Text
-                MakeECOsaveList()
-                WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+                If Me.cmdSaveECO.Visible = False Then 'not editing
+                    MakeECOsaveList()
+                    WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+                End If
             End If
             txtImpRef.Visible = False
             Me.lblImpRef.Visible = True
@@ -421,8 +425,10 @@ Partial Friend Class frmECO
         'On Error Resume Next
         If Not Me.txtImpRef.Text = Me.lblImpRef.Text Then
             Me.lblImpRef.Text = Me.txtImpRef.Text
-            MakeECOsaveList()
-            WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+            If Me.cmdSaveECO.Visible = False Then 'not editing
+                MakeECOsaveList()
+                WriteFileList(DBPath & "ECO\" & ConverRootToDocPN(GetPNRoot(lblOldPart.Text)) & ".ECO", lstAllECO, False)
+            End If
         End If
         txtImpRef.Visible = False
         Me.lblImpRef.Visible = True
