@@ -50,9 +50,9 @@ Partial Friend Class frmECO
             PDM1.LaunchUserHelp()
         Else
             If Not PDM1.ECOeditMode Then Exit Sub
-            ' The comparison runs before Trim, so text of only spaces still counts as entered and
-            ' turns the label green.
-            If Trim(Me.txtNewDesc.Text <> "") Then
+            ' The text is trimmed before the comparison, so text of only spaces counts as empty and
+            ' turns the label red.
+            If Trim(Me.txtNewDesc.Text) <> "" Then
                 Me.Label18.ForeColor = System.Drawing.ColorTranslator.FromOle(&H8000&)
             Else
                 Me.Label18.ForeColor = System.Drawing.ColorTranslator.FromOle(&HFF&)
@@ -351,9 +351,11 @@ Partial Friend Class frmECO
         doclevel = DBPath & "boms\" & PDM1.ConverToDocPN(origrev) & ".BOM"
         If File.Exists(applevel) Then
             PDM1.CpyFileOverwrite(applevel, doclevel, False)
-            ' The "+update" BOM is deleted only when both files exist after the copy, so a failed
+            Dim copied As Boolean = False
+            copied = File.ReadAllBytes(doclevel).SequenceEqual(File.ReadAllBytes(applevel))
+            ' The "+update" BOM is deleted only when the document BOM matches it after the copy, so a failed
             ' copy keeps the pending update.
-            If File.Exists(doclevel) And File.Exists(applevel) Then  ' If the copy succeeds then kill the old file
+            If copied And File.Exists(doclevel) And File.Exists(applevel) Then  ' If the copy succeeds then kill the old file
                 File.Delete(applevel)
             End If
             ' Reloads after promotion so ListBOM, and the external export when EXTDATA is set,
