@@ -290,9 +290,12 @@ EditReportEnd:
         Else
             e.Graphics.DrawRectangle(mypen, e.Bounds)
         End If
+        brush.Dispose()
+        mypen.Dispose()
         tcolor = System.Drawing.Color.Navy
         brush = New System.Drawing.SolidBrush(tcolor)
         e.Graphics.DrawString(sender.items(e.Index), e.Font, brush, e.Bounds.X, e.Bounds.Y)
+        brush.Dispose()
     End Sub
 
     Private Sub cmbStat_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbStat.DropDown
@@ -366,9 +369,12 @@ EditReportEnd:
         Else
             e.Graphics.DrawRectangle(mypen, e.Bounds)
         End If
+        brush.Dispose()
+        mypen.Dispose()
         tcolor = System.Drawing.Color.Navy
         brush = New System.Drawing.SolidBrush(tcolor)
         e.Graphics.DrawString(sender.items(e.Index), e.Font, brush, e.Bounds.X, e.Bounds.Y)
+        brush.Dispose()
     End Sub
 
     Private Sub cmbDispStat_DropDownClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbDispStat.DropDownClosed
