@@ -184,7 +184,7 @@ Partial Friend Class frmECO
     End Sub
 
 
-    Private Sub SaveApproval()
+    Private Function SaveApproval() As Boolean
         On Error Resume Next
 
         Dim TmpStr As String
@@ -198,7 +198,7 @@ Partial Friend Class frmECO
         If Err.Number <> 0 Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             MsgBox("Unable to save approvals: " & Err.Description)
-            Exit Sub
+            Exit Function
         End If
         System.Windows.Forms.Application.DoEvents()
         TmpStr = lblNewPart.Text
@@ -208,8 +208,8 @@ Partial Friend Class frmECO
         lblNewPart.Text = TmpStr
         System.Windows.Forms.Application.DoEvents()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-
-    End Sub
+        SaveApproval = True
+    End Function
 
 
     Private Sub RemoveApproval(ByRef ECOApprovalToSave As String, ByRef ApproveCode As String)

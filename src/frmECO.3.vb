@@ -12,7 +12,8 @@ Partial Friend Class frmECO
 	''' the response dialog.
 	''' </summary>
 	Public Sub ApproveButtonAction(ByRef ApproveCode As String, ByRef bcolor As Integer, ByVal e As System.Windows.Forms.MouseEventArgs, ByVal butimg As String)
-		' A failing step is skipped and the next one still runs.
+		' A failing step is skipped and the next one still runs, except that an authorised
+		' sign-off stops when its approval cannot be saved.
 		On Error Resume Next
 
 
@@ -165,7 +166,7 @@ Partial Friend Class frmECO
 				frmECOresp.Close()
 			End If
 			' Saved on every branch of an authorised sign-off, before the close check.
-			SaveApproval()
+			If Not SaveApproval() Then Exit Sub
 
 
 			' The order is closing only if no new revision document is still checked out.

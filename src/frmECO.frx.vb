@@ -218,7 +218,7 @@ Partial Friend Class frmECO
 
             'found W
             AddtoApprovals(UserName & ", WORK DONE, " & Today & " " & TimeOfDay)
-            SaveApproval()
+            If Not SaveApproval() Then Exit Sub
             ' A fully approved order closes as soon as work is signed done, and the closer is the
             ' current user.
             If ECOApproved = True Then
