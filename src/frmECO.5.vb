@@ -24,6 +24,8 @@ Partial Friend Class frmECO
         Dim filen As String
         Dim newPN As String
         Dim oldPN As String
+        Dim expQty As New System.Collections.Generic.List(Of String)
+        Dim expRefs As New System.Collections.Generic.List(Of String)
 
         ' Any failing step is skipped and the rest of the undo still runs, so a missing file or a
         ' failed write never stops the later removals.
@@ -92,8 +94,8 @@ Partial Friend Class frmECO
                     ' replace line if PN matches the one to be removed
                     If oldPN = GetBOMLinePN(frmNull.lstFile.Items.Item(x).ToString) Then
                         frmNull.lstSearch.Items.Add(lookinPN)
-                        ' tQty and tRefs keep the values from the last BOM edited. The export
-                        ' below adds newPN with those values to every BOM listed in lstExpBOM.
+                        ' tQty and tRefs are kept per BOM alongside lstExpBOM, so the export
+                        ' below adds newPN with each BOM's own values.
                         tQty = GetBOMLineQty(frmNull.lstFile.Items.Item(x).ToString)
                         tRefs = GetBOMLineRefs(frmNull.lstFile.Items.Item(x).ToString)
                         ' Rebuilds the line as PN, quantity and refs separated by TB, with newPN
@@ -103,7 +105,7 @@ Partial Friend Class frmECO
                         Call Logevent("EDIT", "BOM", lookinPN)
                         ' Only kept when external data export is on. The list drives the BOM
                         ' export below.
-                        If EXTDATA Then lstExpBOM.Items.Add(lookinPN)
+                        If EXTDATA Then lstExpBOM.Items.Add(lookinPN) : expQty.Add(tQty) : expRefs.Add(tRefs)
                         ' Only the first matching line in each BOM is replaced, and each BOM is
                         ' written and logged once.
                         Exit For
@@ -130,7 +132,7 @@ Partial Friend Class frmECO
                             frmNull.lstFile.Items.Item(x) = newPN & TB & tQty & TB & tRefs
                             Call WriteBOMFileList(tstr, frmNull.lstFile, False)
                             Call Logevent("EDIT", "BOM", tstr)
-                            If EXTDATA Then lstExpBOM.Items.Add(tstr)
+                            If EXTDATA Then lstExpBOM.Items.Add(tstr) : expQty.Add(tQty) : expRefs.Add(tRefs)
                             Exit For
                         End If
                     Next
@@ -151,7 +153,7 @@ Partial Friend Class frmECO
 
                     For i = 0 To lstExpBOM.Items.Count - 1
                         Call ExportBomPartDel(lstExpBOM.Items.Item(i).ToString, oldPN)
-                        Call ExportBomPartAdd(lstExpBOM.Items.Item(i).ToString, newPN, tQty, tRefs)
+                        Call ExportBomPartAdd(lstExpBOM.Items.Item(i).ToString, newPN, expQty(i), expRefs(i))
                     Next
                 End If
 
@@ -197,6 +199,7 @@ rstrt2:
 
                 ' load category file
                 Call LoadfiletoList(DBPath & "CONFIG\Categories\" & GetLineArg(lstSorted.Items(x).ToString, 1) & ".TXT", lstFile)
+                startfound = False
                 For ky = 0 To lstFile.Items.Count - 1
                     If ConverToDocPN(newPN) = GetLineArg(lstFile.Items(ky).ToString, 1) Then
                         startfound = True 'this indicates that this category already has this pn in the list.
@@ -590,6 +593,12 @@ rstrt14:
         'remove approval file already created---------------------------------------------------------------------
         If keepECOrecord And File.Exists(currentaprvlfile) Then
             'keep logged record of undo
+            If RevC = 0 Then
+                RevC = 1
+                Do While File.Exists(DBPath & "ECO\APRVLS\" & ConverToDocPN(oldPN) & "~Un-Implemented-" & Trim(Str(RevC)) & ".APR")
+                    RevC += 1
+                Loop
+            End If
             FileCopy(currentaprvlfile, DBPath & "ECO\APRVLS\" & ConverToDocPN(oldPN) & "~Un-Implemented-" & Trim(Str(RevC)) & ".APR")
             Application.DoEvents()
 
