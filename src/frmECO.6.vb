@@ -489,10 +489,10 @@ Partial Friend Class frmECO
         Dim X As Single = eventArgs.X
         Dim Y As Single = eventArgs.Y
         On Error Resume Next
-        chkNoAction.CheckState = 0
         If Not ECOeditMode Then
             Check3D2.CheckState = CType(checkarray(2), CheckState)
         Else
+            chkNoAction.CheckState = 0
             chgmade = True : mnuSave.Text = "Save and &Exit"
             If ECOeditMode Then
                 If Check3D1.CheckState + Check3D2.CheckState + Check3D3.CheckState + Check3D4.CheckState + Check3D5.CheckState + chkNoAction.CheckState = 0 Then
