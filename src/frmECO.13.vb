@@ -180,7 +180,7 @@ Partial Friend Class frmECO
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 			System.Windows.Forms.Application.DoEvents()
 			
-			For Each p In frmDocs.TreeView.Nodes
+			For Each p In AllTreeNodes(frmDocs.TreeView.Nodes)
 				leftText = GetLeftOf(p.Text, ",")
 				If leftText = lblOldPart.Text Then
 					p = p.Parent
@@ -280,7 +280,7 @@ Partial Friend Class frmECO
 		
 		If SaveECO() = False Then Exit Sub
 		
-		For Each p In frmDocs.TreeView.Nodes
+		For Each p In AllTreeNodes(frmDocs.TreeView.Nodes)
 			s = GetLeftOf(p.Text, ",")
 			If s = lblOldPart.Text Then
 				p = p.Parent

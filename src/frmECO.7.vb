@@ -274,11 +274,12 @@ reload_open_ECO:
                 Me.lblClose.Text = ""
                 Me.lblCloseDate.Text = ""
                 If SaveECO() = False Then
+                    e.Cancel = True
                     Exit Sub
                 End If
                 ' Collapsing and re-expanding the parent of the old part's node redraws that
                 ' parent, and only if it was already expanded.
-                For Each nds In frmDocs.TreeView.Nodes
+                For Each nds In AllTreeNodes(frmDocs.TreeView.Nodes)
                     Dim oldnodetext As String
                     oldnodetext = GetLeftOf(nds.Text, ",")
                     If oldnodetext = Me.lblOldPart.Text Then
@@ -303,4 +304,12 @@ reload_open_ECO:
         End If
 
     End Sub
+    Private Function AllTreeNodes(ByVal nodes As TreeNodeCollection) As System.Collections.Generic.List(Of TreeNode)
+        Dim result As New System.Collections.Generic.List(Of TreeNode)
+        For Each child As TreeNode In nodes
+            result.Add(child)
+            result.AddRange(AllTreeNodes(child.Nodes))
+        Next
+        Return result
+    End Function
 End Class
