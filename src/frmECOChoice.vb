@@ -53,7 +53,7 @@ Friend Class frmECOChoice
                     CheckPassword = True
                     Exit Function
                 Else
-                    cmdExit.Enabled = False
+                    cmdExit.Enabled = True
                     MsgBox("Approver not authorized to write ECOs.")
                     txtName.Text = ""
                     txtPassword.Text = ""
