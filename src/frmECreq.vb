@@ -485,9 +485,8 @@ stopfom:
         txtResDept.Text = GetLineArg(tline, 13)
         txtResDate.Text = GetLineArg(tline, 9)
         txtResTime.Text = GetLineArg(tline, 10)
-        ' Setting txtRes fires txtRes_TextChanged when the text changes. That handler fills any
-        ' still-empty resolver name, department, date and time with the current user and the
-        ' current time.
+        ' Setting txtRes fires txtRes_TextChanged when the text changes. That handler fills
+        ' still-empty resolver fields only while txtRes has focus, so a load leaves them as stored.
         txtRes.Text = AntiBufferText(GetLineArg(tline, 11))
         ' Only an exact "Y" in field 14 ticks the ECO box.
         If GetLineArg(tline, 14) = "Y" Then chkECO.Checked = True
@@ -814,19 +813,22 @@ stopfom:
 
     Private Sub txtRes_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtRes.TextChanged
         On Error Resume Next
-        ' Any change shows Submit and Notify for permitted users. The first change also fills
-        ' empty resolver fields with the current user, today and the current time.
+        ' Any change shows Submit and Notify for permitted users. A change made while txtRes has
+        ' focus, outside the all-requests report, also fills empty resolver fields with the
+        ' current user, today and the current time.
         If IsUserAllowed(16) Or IsUserAllowed(4096) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             ' The caption names the requester, who receives the notice.
             cmdNotify.Text = "Notify '" & txtUser.Text & "' and Submit"
         End If
-        If txtResBy.Text = "" Then txtResBy.Text = UserFullName
-        If txtResBy.Text = "" Then txtResBy.Text = UserName
-        If txtResDept.Text = "" Then txtResDept.Text = UserDept
-        If txtResDate.Text = "" Then txtResDate.Text = Today
-        If txtResTime.Text = "" Then txtResTime.Text = TimeOfDay
+        If txtRes.Focused And Not searchinprogress Then
+            If txtResBy.Text = "" Then txtResBy.Text = UserFullName
+            If txtResBy.Text = "" Then txtResBy.Text = UserName
+            If txtResDept.Text = "" Then txtResDept.Text = UserDept
+            If txtResDate.Text = "" Then txtResDate.Text = Today
+            If txtResTime.Text = "" Then txtResTime.Text = TimeOfDay
+        End If
     End Sub
 
     Private Sub txtRes_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtRes.KeyUp
