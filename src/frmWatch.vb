@@ -210,7 +210,7 @@ Friend Class frmWatch
 		' fires each time the form regains focus, so the list and check boxes are rebuilt then
 		' too.
 		For x = 0 To List1.Items.Count - 1
-			If Microsoft.VisualBasic.Left(List1.Items.Item(x).ToString, Len(WatchKey)) = WatchKey Then
+			If Microsoft.VisualBasic.Left(List1.Items.Item(x).ToString, Len(WatchKey) + 1) = WatchKey & ":" Then
 				
 				List1.SelectedIndex = x
 				Exit Sub
@@ -314,7 +314,7 @@ Friend Class frmWatch
         On Error Resume Next
         ' In status mode List1 holds the reply file's lines, not watch entries, so a selection
         ' must not be read as a watch.
-        If Label1.Text = "My Watches:" Then
+        If Label1.Text = "My Watches:" And List1.SelectedIndex >= 0 Then
             WatchKey = List1.Items.Item(List1.SelectedIndex).ToString
             ' Entries are written as "key: description", so the key is the text before the first
             ' colon.
@@ -530,6 +530,7 @@ Friend Class frmWatch
         On Error Resume Next
         ' DoEvents keeps the form responsive and lets Timer1's tick set timeout. Without it this
         ' loop could not end until the reply file appeared.
+        Timer3.Enabled = False
         While timeout = False And System.IO.File.Exists(DBPath & "ImpExp\" & WatchKey & ".TXT") = False
             System.Windows.Forms.Application.DoEvents()
         End While
