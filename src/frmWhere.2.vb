@@ -199,6 +199,9 @@ Partial Friend Class frmWhere
 			linebrush = New System.Drawing.SolidBrush(colour1)
 			' Navy text is drawn at the item's top-left corner, over the status colour fill.
 			e.Graphics.DrawString(sender.items(e.Index), e.Font, linebrush, e.Bounds.X, e.Bounds.Y)
+			itembrush.Dispose()
+			linepen.Dispose()
+			linebrush.Dispose()
 		End If
 
 	End Sub
