@@ -10,10 +10,9 @@ Partial Friend Class frmWhere
     ''' field 1 of each line is matched against the entries of searchlist.
     ''' </summary>
     Sub searchallboms(ByRef grdout As System.Windows.Forms.DataGridView, ByVal searchlist As System.Windows.Forms.ListBox)
-        ' Any failing statement is skipped and execution carries on, so an unreadable file or a
-        ' failing lookup does not stop the search. The closing steps that re-enable the controls
-        ' still run.
-        On Error Resume Next
+        ' A failing statement, such as an unreadable BOM file or a missing boms folder, ends the
+        ' search at SearchError. That handler reports the error and re-enables the controls.
+        On Error GoTo SearchError
         Dim temparr(5) As Object
         Dim r As Integer, i As Integer, TestStr As String
         Dim mypn As String, rootpn As String, dispnum As String, docrootnum As String
@@ -403,6 +402,15 @@ Partial Friend Class frmWhere
             ProgBar.Value = 0
         End If
         ' The controls are restored after both completion and cancel, so a new search can start.
+        cmdSearch.Enabled = True
+        Text1.Enabled = True
+        cmdCancel.Text = "Exit"
+        searchinprogress = False
+        Exit Sub
+SearchError:
+        Cursor.Current = Cursors.Default
+        lblSearch.Text = "Search stopped: " & Err.Description
+        ProgBar.Value = 0
         cmdSearch.Enabled = True
         Text1.Enabled = True
         cmdCancel.Text = "Exit"
