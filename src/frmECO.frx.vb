@@ -505,10 +505,10 @@ Partial Friend Class frmECO
         End If
 
         newcheck = endrev
-        ' An endrev longer than 9 characters ending in "+update" means the BOM was moved early.
+        ' An endrev longer than 7 characters ending in "+update" means the BOM was moved early.
         ' For example, with endrev "12345-01+update", the file looked for is ConverToDocPN(begrev)
         ' & "+update" & ".BOM".
-        If Len(newcheck) > 9 And Strings.Right(newcheck, 7) = "+update" Then 'BOM was transfered during ECO develop so check for that BOM
+        If Len(newcheck) > 7 And Strings.Right(newcheck, 7) = "+update" Then 'BOM was transfered during ECO develop so check for that BOM
             newcheck = ConverToDocPN(begrev) & "+update"
         Else
             newcheck = ConverToDocPN(endrev)

@@ -117,7 +117,7 @@ Partial Module PDM1
 
         ' The "+update" suffix is only removed when the key is long enough to hold more than the
         ' suffix.
-        If Len(tempstr) > 9 And Right(tempstr, 7) = "+update" Then
+        If Len(tempstr) > 7 And Right(tempstr, 7) = "+update" Then
             templine = "+update"
             tempstr = GetLeftOf(tempstr, templine)
         End If
