@@ -108,11 +108,7 @@ Partial Module PDM1
                         For tidx = 0 To frmNull.lstExport.Items.Count - 1
                             tstr2 = frmNull.lstExport.Items(tidx).ToString
                             If ExportSepRev Then
-                                tstr1 = GetLineArg(tstr2, 3)
                                 tstr2 = GetLineArg(tstr2, 2)
-                                If tstr1 <> "" Then
-                                    tstr2 = tstr2 & revsepform & tstr1
-                                End If
                             Else
                                 tstr2 = GetLineArg(tstr2, 2)
                             End If
