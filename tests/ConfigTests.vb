@@ -76,7 +76,8 @@ Public Class ConfigTests
     <Fact>
     Public Sub StatusesCodesDefaultAndAssignmentOptionsAreApplied()
         Has("ConfigStatusesOrg", "|REVIEW" & vbTab & " 255 ", "|SUBCONTRACT|KIT ROHS NOASSNOEDIT|AUTOASSIGN=TRUE|", "|DEFAULTSTATUS=REVIEW" & vbLf,
-            "statuses read: REVIEW= 255 True True REVIEW True True", "statuses reopened: True True True REVIEW True True")
+            "statuses read: REVIEW= 255 True True REVIEW True True", "statuses reopened: True True True REVIEW True True",
+            "assignment options rewritten: REVIEW True")
     End Sub
 
     <Fact>
@@ -89,7 +90,7 @@ Public Class ConfigTests
     Public Sub WorkstationsAreVerifiedRelocatedAuthorizedAndDeleted()
         Has("ConfigWorkstationsVersions", "workstations: ", ",OTHERPC", "verify:  True", "relocated: Lab 2 True", "code accepted:  2 True",
             "auth code: Keycode accepted.", "wrong code: Keycode not accepted.", "copied to clipboard. True True",
-            "Continue with removal of this verified workstation? True ", "delete last: ERROR:  A minimum of one verified workstation must remain")
+            "Continue with removal of this verified workstation? True ", "delete enabled after the list reloads: False", "delete last: ERROR:  A minimum of one verified workstation must remain")
     End Sub
 
     ' Rule: a numbered update is named by the program's whole name: one numbered 799 or lower is
@@ -132,7 +133,8 @@ Public Class ConfigTests
     <Fact>
     Public Sub DatabaseAndTemporaryFilesAreCleaned()
         Has("ConfigMaintenanceLink", "Category 'STRAY' is not in the current category list.  DELETE?", "username 'GHOST' is not listed", "DELETE Notification file? | Finished with database cleanup. False True False" & vbLf,
-            "clean temporary: Cleanup of RENNENIA temporary files complete. 0 True", "special: This utility converts parts", "AB_2000_A,2,R1 True")
+            "clean temporary: Cleanup of RENNENIA temporary files complete. 0 True", "special: This utility converts parts", "AB_2000_A,2,R1 True",
+            "clean without a folder: Database cleanup stopped:", "parts list kept: True")
     End Sub
 
     <Fact>
@@ -445,6 +447,9 @@ Public Class ConfigScenarios
             Say("statuses read:", statlist(Array.IndexOf(statlist, "REVIEW")) & "=" & statcolor(Array.IndexOf(statlist, "REVIEW")), SrcCodeList.Contains("KIT"), CompCodeList.Contains("ROHS"), DefaultStatus, AutoAssign, NoAssNoEdit)
             Tab(f, 8) : Tab(f, 7)
             Say("statuses reopened:", f.lstStat.Items.Contains("REVIEW"), f.lstSrcCode.Items.Contains("KIT"), f.lstComp.Items.Contains("ROHS"), f.txtDefStat.Text, f.chkAutoAssign.Checked, f.optNoAssEdit(0).Checked)
+            File.Delete(DBPath & "CONFIG\ASS.CFG")
+            Tab(f, 8) : Tab(f, 7)
+            Say("assignment options rewritten:", f.txtDefStat.Text, Lines("CONFIG\ASS.CFG").Contains("|DEFAULTSTATUS=REVIEW"))
             Tab(f, 9)
             Dim ref1 = Strings.Left(DBPath, Len(DBPath) - 3) & "REF1" & Chr(92)
             Say("organisation:", Act(Sub()
@@ -497,6 +502,7 @@ Public Class ConfigScenarios
                 Pick(f.lstComps, "OTHERPC")
                 Push(f.cmdCompDelete)
             End Sub, "Yes"), PassLine("WRKSTN2.PSW", "OTHERPC") = "", String.Join(",", f.lstComps.Items.Cast(Of Object)))
+            Say("delete enabled after the list reloads:", f.cmdCompDelete.Enabled)
             Say("delete last:", Act(Sub()
                 Pick(f.lstComps, computername)
                 Push(f.cmdCompDelete)
@@ -610,6 +616,10 @@ Public Class ConfigScenarios
             Next
             ' The import/export link is a licensed feature (EXTDATA) that the trial does not hold.
             Say("link menu enabled:", f.mnuIE.Enabled)
+            ' A missing folder stops the cleanup; it does not go on with the last file of the folder before.
+            Directory.Delete(DBPath & "parts\Custom", True)
+            Say("clean without a folder:", Act(Sub() Press(f.cmdCleanDatabase), "Yes", "Yes", "Yes"))
+            Say("parts list kept:", File.Exists(DBPath & "parts\AB.DAT"))
         End Sub)
     End Sub
 End Class

@@ -126,6 +126,8 @@ Public Class DocsTests
             Dim r = Run(db, "PartAndPrefixRules")
             Assert.Contains("IsPN: AB-1000-A=True,AB-1000=True,ab-1000=False,AB1000=False,AB-1000-=False,AB-10--00=False,A#-1000=False,AB-1000-a=False", r)
             Assert.Contains("listed: True False True False AB-1000 A AB_1000_A AB-1000-A", r)
+            ' LoadRevs gives the asked part's latest key, not the file's last part's, and ends its load
+            Assert.Contains("revs: AB-1000-A True False", r)
             Assert.Contains("revformat: b=B,rev 3=3,=A,-=A,AB=B", r)
             Assert.Contains("newrev: AB-1000-B AB-1000-1 AB-1000-_", r)
             Assert.Contains("parts: False | True False", r)
@@ -365,6 +367,7 @@ Public Class DocsScenarios
         Using d As New Dialogs("No", "Yes")
             Say("IsPN:", String.Join(",", {"AB-1000-A", "AB-1000", "ab-1000", "AB1000", "AB-1000-", "AB-10--00", "A#-1000", "AB-1000-a"}.Select(Function(x) x & "=" & IsPN(x))))
             Say("listed:", IsListedPN("AB-1000-A"), IsListedPN("AB-1000-B"), IsRevdPN("AB-1000-A"), IsRevdPN("AB-1000"), GetPNRoot("AB-1000-A"), GetPNRev("AB-1000-A"), ConverToDocPN("AB-1000-A"), ConverDocToPN("AB_1000_A"))
+            Say("revs:", LoadRevs("AB-1000", New ComboBox, False), LoadRevs("AB-9000", New ComboBox, False) = "", LoadingRevs)
             Say("revformat:", String.Join(",", {"b", "rev 3", "", "-", "AB"}.Select(Function(x) x & "=" & checkrevformat(x))))
             Say("newrev:", AssignNewRev("AB-1000-A", False), AssignNewRev("AB-1000-A", False), AssignNewRev("AB-1000-A", True))
             Forms.frmPDM.mnuParts.PerformClick()

@@ -140,6 +140,8 @@ Public Class EcoTests
             Assert.Contains("AB-2000-B AB-2000-1 AB-2000-4 AB-2000-1 AB-2000-1", r.Output)
             Assert.Contains("Alpha Rev at 'Z'.  Using Numeric Rev '1'", r.Output)
             Assert.Contains("Numeric Rev at '9'.  Restarting at Rev '1'", r.Output)
+            Assert.Contains("close with a refused save: True Sub assembly v2", r.Output)
+            Assert.Contains("Save changes before exit? | Enter 'Description of Change/s'", r.Output)
         End Using
     End Sub
 
@@ -431,6 +433,13 @@ Public Class EcoScenarios
         Using d As New Dialogs("No", "Yes")
             Say(AssignNewRev("AB-2000-A", False), AssignNewRev("AB-2000-A", False), AssignNewRev("AB-2000-3", False), AssignNewRev("AB-2000-Z", False), AssignNewRev("AB-2000-9", False))
             Say("seen:", String.Join(" | ", d.Seen))
+        End Using
+        ' Closing a changed ECO: Yes to saving, and the save refused, keeps the window and its changes.
+        Using d As New Dialogs("No", "Yes", "OK")
+            Dim f = Begin("AB-2000-A", Function(c) c.chkCorrectionPlus1, d)
+            Type(f.txtNewDesc, "Sub assembly v2")
+            f.Close()
+            Say("close with a refused save:", f.Visible, f.txtNewDesc.Text, String.Join(" | ", d.Seen))
         End Using
         End
     End Sub
