@@ -11,9 +11,9 @@ Partial Class frmConfig
         Dim btn As MsgBoxResult
         Dim tn, listname, eco, prevrevline As String
         Dim filestr, incat, writehere, writeat As Integer
-        ' tenth is set again before every GetLineArg call rather than relied on from an earlier
+        ' argind is set again before every GetLineArg call rather than relied on from an earlier
         ' call.
-        Dim tenth As Short
+        Dim argind As Short
         Dim filen, ln, partn, custfile, datasheet, partpath, targetrevln As String
         Dim suppfiles, suppdoc, bomfile, bompart, preveconum, ecopath As String
         Dim ecoapr, ecr, coafile, ln2, assifile, complifile As String
@@ -36,8 +36,8 @@ Partial Class frmConfig
         Next
 1:      For filestr = 0 To lstFile.Items.Count - 1
             listname = Trim(lstFile.Items(filestr).ToString)
-            tenth = 1
-            listname = GetLineArg(listname, tenth)
+            argind = 1
+            listname = GetLineArg(listname, argind)
             If Not System.IO.File.Exists(DBPath + "CONFIG\Categories\" & listname & ".TXT") Then
                 btn = MsgBox("Category '" & listname & "' from current category list does not exist.  DELETE from category list?", MsgBoxStyle.YesNoCancel)
                 If btn = MsgBoxResult.Cancel Then Exit Sub
@@ -71,8 +71,8 @@ Partial Class frmConfig
         LoadfiletoList(DBPath + "parts\rennenia.PRF", lstFile)
 2:      For filestr = 0 To lstFile.Items.Count - 1
             filen = lstFile.Items(filestr).ToString
-            tenth = 1
-            partn = Trim(GetLineArg(filen, tenth))
+            argind = 1
+            partn = Trim(GetLineArg(filen, argind))
             For ix = 1 To Len(partn)
                 ' A prefix may hold only upper-case letters, digits and the backtick. Mid is
                 ' 1-based, so ix runs from 1 to Len.
@@ -110,8 +110,8 @@ Partial Class frmConfig
             ' Strips each prefix entry to its first argument so StringInList compares bare
             ' prefixes. The stripped list is not written back.
             For filestr = 0 To lstFile.Items.Count - 1
-                tenth = 1
-                lstFile.Items(filestr) = GetLineArg(lstFile.Items(filestr).ToString, tenth)
+                argind = 1
+                lstFile.Items(filestr) = GetLineArg(lstFile.Items(filestr).ToString, argind)
             Next
             incat = StringInList(lstFile, listname, True, 0)
             If incat = -1 Then
@@ -127,8 +127,8 @@ Partial Class frmConfig
             LoadfiletoList(filen, lstFile)
 3:          For filestr = 0 To lstFile.Items.Count - 1
                 eco = lstFile.Items(filestr).ToString
-                tenth = 1
-                tn = Trim(GetLineArg(eco, tenth))
+                argind = 1
+                tn = Trim(GetLineArg(eco, argind))
                 listname = UCase(ConverDocToPN(tn))
                 If Not IsPN(listname) Then
                     btn = MsgBox("Master Parts list entry '" & listname & "' is not a valid part number.  DELETE?", MsgBoxStyle.YesNoCancel)
@@ -206,8 +206,8 @@ Partial Class frmConfig
             LoadfiletoList(filen, lstFile)
 4:          For filestr = 0 To lstFile.Items.Count - 1
                 eco = lstFile.Items(filestr).ToString
-                tenth = 1
-                tn = UCase(Trim(GetLineArg(eco, tenth)))
+                argind = 1
+                tn = UCase(Trim(GetLineArg(eco, argind)))
                 bompart = ConverDocToPN(tn)
                 If Not IsListedPN(bompart) Then
                     btn = MsgBox("BOM '" & ConverDocToPN(Trim(GetFileWithoutExtension(getfilefrompath(filen)))) & "' contains item '" & bompart & "' which is not a valid or listed part number.  DELETE?", MsgBoxStyle.YesNoCancel)
@@ -348,8 +348,8 @@ Partial Class frmConfig
                 LoadfiletoList(DBPath + "ECO\OPEN.ECO", lstfile2)
                 For filestr = 0 To lstfile2.Items.Count - 1
                     tn = lstfile2.Items(filestr).ToString
-                    tenth = 1
-                    eco = Trim(GetLineArg(tn, tenth))
+                    argind = 1
+                    eco = Trim(GetLineArg(tn, argind))
                     ' The OPEN.ECO key is the from-revision part number, then "~", then
                     ' revsepform, then the new revision.
                     If eco = prevrevline & "~" & revsepform & GetPNRev(listname) Then Exit For
@@ -377,14 +377,14 @@ Partial Class frmConfig
         LoadfiletoList(DBPath + "ECO\OPEN.ECO", lstFile)
 7:      For filestr = 0 To lstFile.Items.Count - 1
             listname = lstFile.Items(filestr).ToString
-            tenth = 1
+            argind = 1
             ' Argument 1 is "<P/N>~<rest>" and argument 3 is a flag. With "T", the P/N checked is
             ' the text left of "~". Otherwise it is the root of that text joined with the text
             ' right of "~".
-            partn = Trim(GetLineArg(listname, tenth))
+            partn = Trim(GetLineArg(listname, argind))
             listname = lstFile.Items(filestr).ToString
-            tenth = 3
-            targetrevln = Trim(GetLineArg(listname, tenth))
+            argind = 3
+            targetrevln = Trim(GetLineArg(listname, argind))
             If targetrevln = "T" Then
                 tn = "~"
                 eco = GetLeftOf(partn, tn)
