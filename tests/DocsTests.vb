@@ -29,7 +29,7 @@ Public Class DocsTests
         Return db.Run(scenario, "USER=" & user, "PASS=" & pass, "RENNENIA_DOCAPP_LOG=" & db.Root & "docapp.log", "RENNENIA_DOCAPP_NOWINDOW=1").ToString()
     End Function
 
-    ''' <summary>Jobs 1, 2, 4: browse a category and the BOM tree, open a drawing to edit and to view, create a drawing.</summary>
+    ''' <summary>Browse a category and the BOM tree, open a drawing to edit and to view, create a drawing.</summary>
     <Fact>
     Public Sub BrowseOpenAndCreateDocuments()
         Using db = NewDb()
@@ -44,7 +44,7 @@ Public Class DocsTests
         End Using
     End Sub
 
-    ''' <summary>Job 3: check a drawing out, find it listed in frmChkdOut and check it back in there.</summary>
+    ''' <summary>Check a drawing out, find it listed in frmChkdOut and check it back in there.</summary>
     <Fact>
     Public Sub CheckOutListAndCheckBackIn()
         Using db = NewDb("1primary check inout=1")
@@ -58,7 +58,7 @@ Public Class DocsTests
         End Using
     End Sub
 
-    ''' <summary>Jobs 6, 7: create a part number, add its first revision, release it from hold, add supplier information and custom attributes.</summary>
+    ''' <summary>Create a part number, add its first revision, release it from hold, add supplier information and custom attributes.</summary>
     <Fact>
     Public Sub PartCreatedRevisedAndDescribed()
         Using db = NewDb()
@@ -76,7 +76,7 @@ Public Class DocsTests
         End Using
     End Sub
 
-    ''' <summary>Jobs 5, 9, 10: from the selected part open where used, watch it (Get Status answered by the stand-in ERP), assign editors and compliances, open a new ECR and ECO.</summary>
+    ''' <summary>From the selected part open where used, watch it (Get Status answered by the stand-in ERP), assign editors and compliances, open a new ECR and ECO.</summary>
     <Fact>
     Public Sub PartWatchedAssignedAndOpenedElsewhere()
         Using db = NewDb()
@@ -99,7 +99,7 @@ Public Class DocsTests
         End Using
     End Sub
 
-    ''' <summary>Job 8: add, update and delete a prefix in the prefix editor (a prefix with parts is kept on No).</summary>
+    ''' <summary>Add, update and delete a prefix in the prefix editor (a prefix with parts is kept on No).</summary>
     <Fact>
     Public Sub PrefixAddedUpdatedAndDeleted()
         Using db = NewDb()

@@ -33,9 +33,9 @@ Public Class EcoTests
             db.Write("parts\Supply\Docs\AB_2000_A~quote.TXT", "quote")
             db.Write("parts\Custom\AB_2000_A.DAT", "Finish" & TB & "zinc")
             Dim a = db.Run("EcoAuthorOneLevel", "USER=ADMIN", "PASS=secret")
-            ' 1 choose the type and start it for the part
+            ' Choose the type and start it for the part
             Assert.Contains("begun: 1 LEVEL ECO|AB-2000-A|AB-2000-B|1LEVEL,AB-1000-A", a.Output)
-            ' 2 saved: ECO record, OPEN.ECO line, part master, assignments, log
+            ' Saved: ECO record, OPEN.ECO line, part master, assignments, log
             Dim eco = Txt(db, "ECO\AB_2000.ECO")
             Assert.Contains("-BEGREV-AB-2000-A" & NL & "-BEGDSC-Sub assembly" & NL & "-BEGSTA-RELEASED", eco)
             Assert.Contains("-NEWREV-AB-2000-B" & NL & "-NEWDSC-Sub assembly v2" & NL & "-APLDTO-" & NL & "1LEVEL" & NL & "AB-1000-A" & NL & "-DSCRPN-" & NL & "Longer screws" & NL & "-CLSDAT-" & NL & "-APPRVD-", eco)
@@ -43,20 +43,20 @@ Public Class EcoTests
             Assert.Contains("AB_2000_A|Sub assembly||EA|N|ECO pending|ADMIN|MAKE" & NL & "AB_2000_B|Sub assembly v2|", Txt(db, "parts\AB.DAT"))
             Assert.Contains("ADMIN", Txt(db, "CONFIG\Assignments\AB_2000_B.DAT"))
             Assert.Contains("ADMIN|NEW|ECO|AB-2000-A|", Txt(db, "CONFIG\logs\log.DAT"))
-            ' 5 custom data, supply data and the BOM (edited in frmMakeEdit) moved to the new revision
+            ' Custom data, supply data and the BOM (edited in frmMakeEdit) moved to the new revision
             Assert.Equal("AB_3000_A|6|R2", Txt(db, "boms\AB_2000_B.BOM").Trim(CChar(NL)))
             Assert.Contains("S-1", Txt(db, "parts\Supply\AB_2000_B.DAT"))
             Assert.Contains("zinc", Txt(db, "parts\Custom\AB_2000_B.DAT"))
-            ' 4 work done marked by the author's first click
+            ' Work done marked by the author's first click
             Assert.StartsWith("W ADMIN" & NL & "*****" & NL & "ADMIN, WORK DONE", Txt(db, "ECO\APRVLS\AB_2000_B.APR"))
 
             Dim b = db.Run("EcoApproverSignsOff", "USER=DES", "PASS=pw")
-            ' 3 the main window's notification opens the list of open ECOs; a row opens the ECO as saved
+            ' The main window's notification opens the list of open ECOs; a row opens the ECO as saved
             Assert.Contains("listed: Open ECOs|AB-2000-B|1 LEVEL|ADMIN", b.Output)
             Assert.Contains("opened: view|AB-2000-A|AB-2000-B|Sub assembly v2|Longer screws|Design", b.Output)
-            ' 4 the signer's approval is written; with work done it closes the ECO
+            ' The signer's approval is written; with work done it closes the ECO
             Assert.StartsWith("M DES|~W" & NL & "W ADMIN" & NL & "*****" & NL & "DES, Design, Approve", Txt(db, "ECO\APRVLS\AB_2000_B.APR"))
-            ' 6 closed: where-used BOM on the new revision, statuses kept, OPEN.ECO line gone
+            ' Closed: where-used BOM on the new revision, statuses kept, OPEN.ECO line gone
             Assert.Contains("This action closes out ECO for 'AB-2000'", b.Output)
             Assert.Equal("AB_2000_B|2|R1", Txt(db, "boms\AB_1000_A.BOM").Trim(CChar(NL)))
             Assert.Contains("AB_2000_A|Sub assembly||EA|N|RELEASED|", Txt(db, "parts\AB.DAT"))
@@ -65,19 +65,19 @@ Public Class EcoTests
             Assert.Matches("-CLSDAT-\d.*\n-APPRVD-ADMIN\n\*{5}", Txt(db, "ECO\AB_2000.ECO"))
 
             Dim c = db.Run("EcoHistory", "USER=ADMIN", "PASS=secret", "RENNENIA_PRINT_DIR=" & db.Root & "print")
-            ' 3 step back to the closed ECO and forward again
+            ' Step back to the closed ECO and forward again
             Assert.Contains("latest: AB-2000-B|AB-2000-C|prev True", c.Output)
             Assert.Contains("previous: AB-2000-A|AB-2000-B|open False|next True", c.Output)
             Assert.Contains("next: AB-2000-B|AB-2000-C", c.Output)
             Assert.Contains("work done on next:", c.Output)
             Assert.DoesNotContain("No signoffs", c.Output)
-            ' 8 report to printer and to screen, BOM difference of the closed ECO
+            ' Report to printer and to screen, BOM difference of the closed ECO
             Dim printed = IO.Directory.GetFiles(db.Root & "print")
             Assert.Single(printed)
             Assert.Contains("Longer screws", IO.File.ReadAllText(printed(0)))
             Assert.Contains("screen report: True", c.Output)
             Assert.Contains("redline: True", c.Output)
-            ' 9 implementation date and reference of the closed ECO, the open one kept as it was
+            ' Implementation date and reference of the closed ECO, the open one kept as it was
             Dim hist = Txt(db, "ECO\AB_2000.ECO")
             Assert.Matches("(?s)-IMPDAT-03/01/2027\n-IMPREF-REF-9\n.*-NEWREV-AB-2000-B\n.*\*{5}\n-BEGREV-AB-2000-B\n.*-NEWREV-AB-2000-C\n", hist)
         End Using
@@ -88,13 +88,13 @@ Public Class EcoTests
         Using db = EcoDb()
             db.Write("DWG\AB_2000_A.TXT", "drawing of the sub assembly")
             Dim r = db.Run("EcoUndoAndUnimplement", "USER=ADMIN", "PASS=secret")
-            ' 7 undo: frmUndoECO ticks every step; the new revision, its BOM, record and lines are gone
+            ' Undo: frmUndoECO ticks every step; the new revision, its BOM, record and lines are gone
             Assert.Contains("undo steps: 1,2,3,4,5,6,7,8", r.Output)
             ' the drawing is copied to the new revision by Transfer, and deleted by the undo and the un-implement
             Assert.Matches("(?s)drawing transferred: True.*drawing kept: False.*drawing transferred: True.*drawing kept: False", r.Output)
             Assert.Contains("undone: " & String.Join("|", False, False, False, False, True), r.Output)
             Assert.Contains("ADMIN|UNDO|ECO|AB-2000-B|", Txt(db, "CONFIG\logs\log.DAT"))
-            ' 7 un-implemented: the part goes again, the record stays, marked and closed
+            ' Un-implemented: the part goes again, the record stays, marked and closed
             Dim eco = Txt(db, "ECO\AB_2000.ECO")
             Assert.Matches("-NEWREV-AB-2000-B~Un-Implemented-1\n-NEWDSC-\n(.*\n)*-CLSDAT-\d.*\n-APPRVD-ADMIN\n\*{5}", eco)
             Assert.DoesNotContain("AB_2000_B", Txt(db, "parts\AB.DAT"))
@@ -108,10 +108,10 @@ Public Class EcoTests
         Using db = EcoDb()
             db.Write("CONFIG\ECOS.CFG", "ECO Approval 1=Design", "Approval 1 req=2", "Second Auth req=1")
             Dim r = db.Run("EcoAllLevel", "USER=ADMIN", "PASS=secret")
-            ' 1 the second author must be another user with the right to write ECOs
+            ' The second author must be another user with the right to write ECOs
             Assert.Contains("Approver can't be same person as author of ECO.", r.Output)
             Assert.Contains("begun: ALL LEVEL ECO|AB-3000-A|AB-3000-B|ADMIN/DES", r.Output)
-            ' 2 frmApldTo offers the where-used tree; frmNewDesc asks for each parent's new revision
+            ' frmApldTo offers the where-used tree; frmNewDesc asks for each parent's new revision
             Assert.Contains("apply to: AB-1000-A,  AB-2000-A,    AB-3000-A", r.Output)
             Assert.Contains("new desc: AB-1000, rev B|AB-2000, rev B", r.Output)
             ' the choice window, disabled while the ECO window opens, is gone; closing the ECO enables the main window

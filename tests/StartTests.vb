@@ -14,7 +14,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ' Job 1: a first start sets up a new organisation's database (Check3) that its administrator
+    ' A first start sets up a new organisation's database (Check3) that its administrator
     ' logs in to; a start on another home whose stored database is empty reconnects to it (Check1).
     <Fact>
     Public Sub FirstStartSetsUpADatabaseTheLoginAccepts()
@@ -35,7 +35,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ' Job 2: the database chooser lists the stored databases and opens the chosen one.
+    ' The database chooser lists the stored databases and opens the chosen one.
     <Fact>
     Public Sub DatabaseChosenAtStartIsOpened()
         Using db As New TestDb, other As New TestDb
@@ -48,7 +48,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ' Job 3: a wrong password is refused; a workstation not listed is added unverified (Check2)
+    ' A wrong password is refused; a workstation not listed is added unverified (Check2)
     ' and the program ends; an unverified one is refused.
     <Fact>
     Public Sub LoginRefusesWrongPasswordAndUnverifiedWorkstation()
@@ -73,7 +73,7 @@ Public Class StartTests
     Private Shared ReadOnly FakeTime As String = "LD_PRELOAD=" & Directory.GetDirectories("/usr/lib").Select(
         Function(d) d & "/faketime/libfaketime.so.1").First(Function(f) File.Exists(f))
 
-    ' Job 4: within the trial period Continue opens the main window; 40 days later the trial has
+    ' Within the trial period Continue opens the main window; 40 days later the trial has
     ' ended and the program ends without it, also when the stored trial code without its "T" is
     ' entered as an authorization code.
     <Fact>
@@ -98,7 +98,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ' Job 5: the login window's menus: registration info (refused without the rights), text
+    ' The login window's menus: registration info (refused without the rights), text
     ' viewer, change of the user's own password.
     <Fact>
     Public Sub LoginMenusShowRegistrationSetViewerAndChangePassword()
@@ -117,7 +117,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ' Job 6: the main window lists the user's notifications, again on its timer after a new one
+    ' The main window lists the user's notifications, again on its timer after a new one
     ' is sent, and opens the program's windows (All ECRs asks for a part first).
     <Fact>
     Public Sub MainWindowShowsNotificationsAndOpensWindows()
@@ -133,7 +133,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    ' Job 7: helper windows give their callers what they expect.
+    ' Helper windows give their callers what they expect.
     <Fact>
     Public Sub HelperWindowsAnswerTheirCallers()
         Using db As New TestDb

@@ -22,7 +22,7 @@ Public Class WhereTests
         Return String.Join(vbLf, Directory.GetFiles(db.Root & "print").Select(Function(x) File.ReadAllText(x))).Replace(vbCr, "")
     End Function
 
-    ''' <summary>Jobs 1, 5, 6: where used in all BOMs, printed and copied, then drilled into and a row deleted.</summary>
+    ''' <summary>Where used in all BOMs, printed and copied, then drilled into and a row deleted.</summary>
     <Fact>
     Public Sub PartInTwoBomsIsFoundInBothPrintedCopiedAndDrilledInto()
         Using db = NewDb()
@@ -41,7 +41,7 @@ Public Class WhereTests
         End Using
     End Sub
 
-    ''' <summary>Jobs 2, 6, 7: where used in the category trees (Qty of each level, printed) (jobs only under a licence that holds them), and a cancelled search.</summary>
+    ''' <summary>Where used in the category trees (Qty of each level, printed) (jobs only under a licence that holds them), and a cancelled search.</summary>
     <Fact>
     Public Sub TreesJobsAndCancel()
         Using db = NewDb()
@@ -55,7 +55,7 @@ Public Class WhereTests
         End Using
     End Sub
 
-    ''' <summary>Jobs 3, 4: a status search, and a text search with "&amp;" in descriptions.</summary>
+    ''' <summary>A status search, and a text search with "&amp;" in descriptions.</summary>
     <Fact>
     Public Sub StatusAndTextSearches()
         Using db = NewDb()
