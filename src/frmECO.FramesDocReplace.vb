@@ -351,10 +351,9 @@ Partial Friend Class frmECO
         doclevel = DBPath & "boms\" & PDM1.ConverToDocPN(origrev) & ".BOM"
         If File.Exists(applevel) Then
             PDM1.CpyFileOverwrite(applevel, doclevel, False)
-            Dim copied As Boolean = False
-            copied = File.ReadAllBytes(doclevel).SequenceEqual(File.ReadAllBytes(applevel))
-            ' The "+update" BOM is deleted only when the document BOM matches it after the copy, so a failed
-            ' copy keeps the pending update.
+            Dim copied As Boolean = File.ReadAllBytes(doclevel).SequenceEqual(File.ReadAllBytes(applevel))
+            ' The "+update" BOM is deleted only when the document BOM matches it after the copy, so
+            ' a failed copy keeps the pending update.
             If copied And File.Exists(doclevel) And File.Exists(applevel) Then  ' If the copy succeeds then kill the old file
                 File.Delete(applevel)
             End If
