@@ -107,11 +107,7 @@ Partial Module PDM1
                         'check for circular BOM
                         For tidx = 0 To frmNull.lstExport.Items.Count - 1
                             tstr2 = frmNull.lstExport.Items(tidx).ToString
-                            If ExportSepRev Then
-                                tstr2 = GetLineArg(tstr2, 2)
-                            Else
-                                tstr2 = GetLineArg(tstr2, 2)
-                            End If
+                            tstr2 = GetLineArg(tstr2, 2)
                             If IsPN(tstr2) Then
                                 frmNull.lstTemp4.Items.Add(tstr2)
                             End If
