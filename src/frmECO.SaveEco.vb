@@ -328,8 +328,8 @@ NextV1bis:
 						LstRv2 = frmNull.lstSearch.Items(i).ToString
                         CatIndents = PDM1.GetIndents(LstRv2)
 						' Only an entry with fewer indents than the last level is a parent.
-						' Lowering ind to it makes the climb take one ancestor per level and pass
-						' over siblings and deeper entries.
+						' Lowering ind to it makes the climb take one ancestor per level; the first
+						' sibling or deeper entry ends the climb (Else below).
 						If CatIndents < ind Then
 							ind = CatIndents
 							pnBegrev = PDM1.GetBegrevFromStr(frmNull.lstSearch.Items(i).ToString)
