@@ -19,7 +19,7 @@ Module CustCfg
 
         ' VB's And does not short-circuit, so IsUserAllowed(16) is evaluated even when the
         ' database already has a name.
-        If PDM1.DBName = "" And PDM1.IsUserAllowed(16) = True Then
+        If PDM1.DBName = "" And PDM1.IsUserAllowed(ADMINISTER) = True Then
             MsgBox("This upgraded version of PDMLynx requires that databases be named.  The current database at: " & PDM1.DBPath & " does not have a name.")
             ' Repeats until a non-blank name is entered, because the name is trimmed before it is
             ' checked. Answering No ends the whole process through End.

@@ -385,7 +385,7 @@ Module PDM1
         LoadfiletoList((DBPath & CategoryPath & incat & ".TXT"), frmNull.lstCatPNs)
         'first check if this list has lines with "prefix" in it
         'if it does, and user is allowed view only access, then jump to the first occurrence of that line and display only the first part of that.
-        If IsUserAllowed(32768) = True Then     'if user access allowed......
+        If IsUserAllowed(LIMITED_ACCESS) = True Then     'if user access allowed......
             For i = 0 To frmNull.lstCatPNs.Items.Count - 1           'step throught this categories' pns
                 tline = frmNull.lstCatPNs.Items(i).ToString
                 'first check if this is a comment line being passed to the next category, by the # in field 3

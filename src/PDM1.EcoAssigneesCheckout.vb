@@ -212,7 +212,7 @@ ECOWorkDoneExit:
         Try
             If IsUserAllowed(ENG_MGR) = True Then Return True
             If IsUserAllowed(ADMINISTER) = True Then Return True
-            If IsUserAllowed(2) = True And NoAssNoEdit = False And frmNull.lstAss.Items.Count = 0 Then Return True
+            If IsUserAllowed(EDIT_DOCS) = True And NoAssNoEdit = False And frmNull.lstAss.Items.Count = 0 Then Return True
             For lctr = 0 To frmNull.lstAss.Items.Count - 1
                 If frmNull.lstAss.Items.Item(lctr).ToString = UserName Then
                     Return True

@@ -21,7 +21,7 @@ Partial Friend Class frmConfig
         ' This is the default result, so every Exit Function below reports missing setup.
         checkmincfgs = False
         If Not System.IO.File.Exists(DBPath & "CONFIG\PN.CFG") Then
-            If IsUserAllowed(16) Then
+            If IsUserAllowed(ADMINISTER) Then
                 configmsg = "Create configuration for part numbers..."
                 configID = 5
                 Exit Function
@@ -35,7 +35,7 @@ Partial Friend Class frmConfig
         ' The category step needs both a .TXT file in the Categories folder and CAT.CFG. An empty
         ' result from fdir, or a missing CAT.CFG, leads to configID 1.
         If fdir(DBPath & "CONFIG\Categories\*.TXT") = "" Or Not System.IO.File.Exists(DBPath & "CONFIG\CAT.CFG") Then
-            If IsUserAllowed(16) Then
+            If IsUserAllowed(ADMINISTER) Then
                 configmsg = "Create at least one product category..."
                 configID = 1
                 Exit Function
@@ -45,7 +45,7 @@ Partial Friend Class frmConfig
             End If
         End If
         If Not System.IO.File.Exists(DBPath & "CONFIG\DOCS.CFG") Then
-            If IsUserAllowed(16) Then
+            If IsUserAllowed(ADMINISTER) Then
                 configmsg = "Create configuration for documents..."
                 configID = 4
                 Exit Function
@@ -55,7 +55,7 @@ Partial Friend Class frmConfig
             End If
         End If
         If Not System.IO.File.Exists(DBPath & "CONFIG\ORG.CFG") Then
-            If IsUserAllowed(16) Then
+            If IsUserAllowed(ADMINISTER) Then
                 configmsg = "Create configuration for organization..."
                 configID = 8
                 Exit Function
@@ -65,7 +65,7 @@ Partial Friend Class frmConfig
             End If
         End If
         If Not System.IO.File.Exists(DBPath & "CONFIG\ECOS.CFG") Then
-            If IsUserAllowed(16) Then
+            If IsUserAllowed(ADMINISTER) Then
                 ' CmpnyECOname supplies the change-order name shown in both messages of this step.
                 configmsg = "Create configuration for " & CmpnyECOname & "s..."
                 configID = 11
@@ -311,7 +311,7 @@ Partial Friend Class frmConfig
                                                         Check1.Item(16).CheckState = System.Windows.Forms.CheckState.Unchecked
                                                         ' Only a user passing IsUserAllowed(16) may set box
                                                         ' 14. For anyone else the box is reverted.
-                                                        If IsUserAllowed(16) = True Then
+                                                        If IsUserAllowed(ADMINISTER) = True Then
                                                             cmdUserApply.Enabled = True
                                                         Else
                                                             cmdUserApply.Enabled = False

@@ -28,7 +28,7 @@ Partial Friend Class frmConfig
 
         ' Users without right 16 get only the log, change-order, user and category setup, and
         ' return before any scaling or defaults run.
-        If Not IsUserAllowed(16) Then
+        If Not IsUserAllowed(ADMINISTER) Then
             ' Removes pages from the highest index down, so each RemoveAt still hits the page it
             ' was meant for. Going upward would shift later pages left after every removal. Of
             ' fifteen pages, only the original pages 0, 1 and 2 are left. With fewer than fifteen

@@ -100,7 +100,7 @@ Partial Friend Class frmECO
                 canedit = True
             End If
         End If
-        If IsUserAllowed(4096) Or IsUserAllowed(16) Or canedit Then
+        If IsUserAllowed(ENG_MGR) Or IsUserAllowed(ADMINISTER) Or canedit Then
             If ECOType = 1 And topeco(RootECO) Then
                 mnuUndo.Enabled = True
             ElseIf ECOType = 2 And GetLineArg(lblOrigin.Text, 1) <> "2LEVEL" Then

@@ -25,14 +25,14 @@ Partial Friend Class frmECO
 
 		curallowedecoauth = False
 
-		If IsUserAllowed(16) Then
+		If IsUserAllowed(ADMINISTER) Then
 			curallowedecoauth = True
 		End If
 
 
 		Dim curallowedecoauthnodvw As Boolean
 		curallowedecoauthnodvw = False
-		If IsUserAllowed(4096) Then
+		If IsUserAllowed(ENG_MGR) Then
 			curallowedecoauthnodvw = True
 		End If
 
@@ -40,27 +40,27 @@ Partial Friend Class frmECO
 		CurrentAprCode = ApproveCode
 		If ApproveCode = "M" Then
 			CurrentAprGrp = optAprvl1.Text()
-			If IsUserAllowed(256) Then
+			If IsUserAllowed(ECO1_SIGNOFF) Then
 				curalloweddistading = True
 			End If
 		ElseIf ApproveCode = "F" Then
 			CurrentAprGrp = optAprvl2.Text()
-			If IsUserAllowed(512) Then
+			If IsUserAllowed(ECO2_SIGNOFF) Then
 				curalloweddistading = True
 			End If
 		ElseIf ApproveCode = "P" Then
 			CurrentAprGrp = optAprvl3.Text()
-			If IsUserAllowed(1024) Then
+			If IsUserAllowed(ECO3_SIGNOFF) Then
 				curalloweddistading = True
 			End If
 		ElseIf ApproveCode = "Q" Then
 			CurrentAprGrp = optAprvl4.Text()
-			If IsUserAllowed(2048) Then
+			If IsUserAllowed(ECO4_SIGNOFF) Then
 				curalloweddistading = True
 			End If
 		ElseIf ApproveCode = "T" Then
 			CurrentAprGrp = optAprvl5.Text()
-			If IsUserAllowed(4096) Then
+			If IsUserAllowed(ENG_MGR) Then
 				curalloweddistading = True
 			End If
 		Else
@@ -120,7 +120,7 @@ Partial Friend Class frmECO
 		End If
 
 		If Not ECOOpen Then
-			If IsUserAllowed(2) And temp1 Then
+			If IsUserAllowed(EDIT_DOCS) And temp1 Then
 				frmECOresp.Show()
 			Else
 				If bcolor = &H8000 Then

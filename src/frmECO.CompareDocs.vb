@@ -82,7 +82,7 @@ Partial Friend Class frmECO
         On Error Resume Next
         ' The signoff is refused when the order is closed, or when the user is not in lblOpenBy
         ' and has neither permission 4096 nor permission 16.
-        If Not ECOOpen = True Or (InStr(Me.lblOpenBy.Text, UserName) = 0 And Not IsUserAllowed(4096) And Not IsUserAllowed(16)) Then
+        If Not ECOOpen = True Or (InStr(Me.lblOpenBy.Text, UserName) = 0 And Not IsUserAllowed(ENG_MGR) And Not IsUserAllowed(ADMINISTER)) Then
             Me.chkDone.Checked = DoneStat
             If DoneStat = True Then
                 Dim loopTo As Integer = Me.lstApprovals.Items.Count - 1

@@ -261,7 +261,7 @@ Partial Friend Class frmECO
         If txtImpRef.Visible Then Call txtImpRef_Leave(txtImpRef, New System.EventArgs())
         ' Allowed with right 4096 or 16, or when UserName occurs anywhere in the opener text.
         ' InStr is a substring test.
-        If IsUserAllowed(4096) Or IsUserAllowed(16) Or InStr(lblOpenBy.Text, UserName) <> 0 Then
+        If IsUserAllowed(ENG_MGR) Or IsUserAllowed(ADMINISTER) Or InStr(lblOpenBy.Text, UserName) <> 0 Then
             lblImpDate.Visible = False
             txtImpDate.Text = lblImpDate.Text
             txtImpDate.Visible = True
@@ -281,7 +281,7 @@ Partial Friend Class frmECO
         On Error Resume Next
         ' Commits any open date edit first, so only one implementation field is edited at a time.
         If txtImpDate.Visible Then Call txtImpDate_Leave(txtImpDate, New System.EventArgs())
-        If IsUserAllowed(4096) Or IsUserAllowed(16) Or InStr(lblOpenBy.Text, UserName) <> 0 Then
+        If IsUserAllowed(ENG_MGR) Or IsUserAllowed(ADMINISTER) Or InStr(lblOpenBy.Text, UserName) <> 0 Then
             lblImpRef.Visible = False
             txtImpRef.Text = lblImpRef.Text
             txtImpRef.Visible = True

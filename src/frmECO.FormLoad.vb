@@ -205,7 +205,7 @@ Partial Friend Class frmECO
             End If
             ' Either name matching the user, permission 4096 or 16, or an assignment lets the user
             ' past this check. Editing still needs ECOeditMode to be set already.
-            If (tmpstr = (UserName)) Or (tmpstr2 = (UserName)) Or (IsUserAllowed(4096)) Or (IsUserAllowed(16)) Or (IsAssignee()) Then
+            If (tmpstr = (UserName)) Or (tmpstr2 = (UserName)) Or (IsUserAllowed(ENG_MGR)) Or (IsUserAllowed(ADMINISTER)) Or (IsAssignee()) Then
                 If Not ECOeditMode Then
                     'read only ECO
 

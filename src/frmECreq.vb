@@ -391,7 +391,7 @@ Friend Class frmECreq
                     MsgBox("Can't find ECR record.")
                     GoTo stopfom
                 End If
-                If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+                If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
                     txtRes.ReadOnly = False
                     txtResBy.ReadOnly = False
                     txtResDate.ReadOnly = False
@@ -816,7 +816,7 @@ stopfom:
         ' Any change shows Submit and Notify for permitted users. A change made while txtRes has
         ' focus, outside the all-requests report, also fills empty resolver fields with the
         ' current user, today and the current time.
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             ' The caption names the requester, who receives the notice.
@@ -844,7 +844,7 @@ stopfom:
 
     Private Sub txtResBy_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtResBy.TextChanged
         On Error Resume Next
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             cmdNotify.Text = "Notify '" & txtUser.Text & "' and Submit"
@@ -865,7 +865,7 @@ stopfom:
 
     Private Sub txtResDate_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtResDate.TextChanged
         On Error Resume Next
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             cmdNotify.Text = "Notify '" & txtUser.Text & "' and Submit"
@@ -885,7 +885,7 @@ stopfom:
 
     Private Sub txtResDept_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtResDept.TextChanged
         On Error Resume Next
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             cmdNotify.Text = "Notify '" & txtUser.Text & "' and Submit"
@@ -894,7 +894,7 @@ stopfom:
 
     Private Sub txtResTime_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtResTime.TextChanged
         On Error Resume Next
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             cmdNotify.Text = "Notify '" & txtUser.Text & "' and Submit"
@@ -948,7 +948,7 @@ stopfom:
         loadrequest(teststring)
         ' Passing either permission check unlocks the resolution fields and the ECO box. The
         ' request text opens only to its requester, matched by full name or by user name.
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             txtResBy.ReadOnly = False
             txtResDept.ReadOnly = False
             txtResDate.ReadOnly = False
@@ -1011,7 +1011,7 @@ stopfom:
 
     Private Sub chkECO_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkECO.CheckedChanged
         On Error Resume Next
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             cmdSubmit.Visible = True
             cmdNotify.Visible = True
             cmdNotify.Text = "Notify '" & txtUser.Text & "' and Submit"

@@ -29,7 +29,7 @@ Friend Class frmLogin
                 UserFullName = GetLineArg(UserCredentials, 4)
                 UserDept = GetLineArg(UserCredentials, 5)
                 UserEmail = GetLineArg(UserCredentials, 6)
-                If chkdebug = True And IsUserAllowed(16) Then debugmode = True
+                If chkdebug = True And IsUserAllowed(ADMINISTER) Then debugmode = True
                 Exit Sub
             End If
             Application.DoEvents()
@@ -223,7 +223,7 @@ Friend Class frmLogin
         CheckComputer()
         If txtUser.Text = "" Then Exit Sub
 
-        If IsUserAllowed(16) Or IsUserAllowed(4096) Then
+        If IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
             FileCopy(DBPath & "CONFIG\REG.CFG", LocalDataPath & "register.txt")
             HLPdoc = "notepad.exe " & LocalDataPath & "register.txt"
             Shell(HLPdoc, AppWinStyle.NormalFocus)
