@@ -17,7 +17,7 @@ Module CustCfg
     Public Sub PostLoginUpdates()
         On Error Resume Next
 
-        ' VB's And does not short-circuit, so IsUserAllowed(16) is evaluated even when the
+        ' VB's And does not short-circuit, so IsUserAllowed(ADMINISTER) is evaluated even when the
         ' database already has a name.
         If PDM1.DBName = "" And PDM1.IsUserAllowed(ADMINISTER) = True Then
             MsgBox("This upgraded version of PDMLynx requires that databases be named.  The current database at: " & PDM1.DBPath & " does not have a name.")

@@ -204,7 +204,7 @@ ECOWorkDoneExit:
     End Function
 
     ''' <summary>
-    ''' Same as IsAssignee, except the empty-list rule also requires IsUserAllowed(2).
+    ''' Same as IsAssignee, except the empty-list rule also requires IsUserAllowed(EDIT_DOCS).
     ''' </summary>
     Public Function IsEditingAssignee() As Boolean
         Dim lctr As Integer

@@ -131,7 +131,7 @@ Partial Module PDM1
         End If
         Call SortComboRevs(tctl)
         ' "New rev" is offered only for a new entry with revs enabled on a non-released part, and
-        ' only to users holding 8, ADMINISTER or ENG_MGR.
+        ' only to users holding EDIT_PARTS, ADMINISTER or ENG_MGR.
         If tnew And IncludeRev And IsNonRelPN(LoadRevs) Then
             If IsUserAllowed(EDIT_PARTS) Or IsUserAllowed(ADMINISTER) Or IsUserAllowed(ENG_MGR) Then
                 tctl.Items.Add("New rev")

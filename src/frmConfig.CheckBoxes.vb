@@ -12,7 +12,7 @@ Partial Friend Class frmConfig
 
     ''' <summary>
     ''' Checks the required setup files in a fixed order and stops at the first one missing, so with
-    ''' several missing, configID names the first. A user passing IsUserAllowed(16) gets configmsg
+    ''' several missing, configID names the first. A user passing IsUserAllowed(ADMINISTER) gets configmsg
     ''' and configID for that file and a False result. Anyone else sees a message and the
     ''' application ends. True is returned, with configmsg cleared, only when all five checks pass.
     ''' </summary>
@@ -309,7 +309,7 @@ Partial Friend Class frmConfig
                                                     ' administrator privileges
                                                     If Index = 14 Then
                                                         Check1.Item(16).CheckState = System.Windows.Forms.CheckState.Unchecked
-                                                        ' Only a user passing IsUserAllowed(16) may set box
+                                                        ' Only a user passing IsUserAllowed(ADMINISTER) may set box
                                                         ' 14. For anyone else the box is reverted.
                                                         If IsUserAllowed(ADMINISTER) = True Then
                                                             cmdUserApply.Enabled = True
