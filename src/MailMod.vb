@@ -65,15 +65,16 @@ Module MailMod
         SmtpMail.Host = PDM1.EmailServer
         SmtpMail.UseDefaultCredentials = False
             ' localhost signs in with the Windows account. PDMLynxhost uses a fixed host on port
-            ' 587 with SSL. Any other server uses the configured port (0 keeps the client
-            ' default), the SSL flag, and the user and password, plus the domain when one is set.
+            ' 587 with SSL, and the password in the user's registry value HostedMailPass. Any other
+            ' server uses the configured port (0 keeps the client default), the SSL flag, and the
+            ' user and password, plus the domain when one is set.
             If PDM1.EmailServer = "localhost" Then
                 SmtpMail.UseDefaultCredentials = True
             ElseIf PDM1.EmailServer = "PDMLynxhost" Then
                 SmtpMail.Host = "smtp.bizmail.yahoo.com"
                 SmtpMail.Port = 587
                 SmtpMail.EnableSsl = True
-                SmtpMail.Credentials = New System.Net.NetworkCredential("alerts@mailer.example", "SMTP_PASSWORD_PLACEHOLDER")
+                SmtpMail.Credentials = New System.Net.NetworkCredential("alerts@mailer.example", RegGetValue("HKEY_CURRENT_USER\SOFTWARE\Belvofen\rennenia", "HostedMailPass"))
 
             Else
                 If PDM1.EmailPort <> 0 Then

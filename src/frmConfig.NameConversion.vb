@@ -114,8 +114,9 @@ Partial Friend Class frmConfig
             'then write new line back into list and write file back out
             For L = 0 To frmNull.lstFile.Items.Count - 1
                 P = frmNull.lstFile.Items.Item(L).ToString
-                ' The part number is the text before the first TB. A line with no TB makes InStr
-                ' return 0, and Left is then given -1.
+                ' The part number is the text before the first TB. A line with no TB holds no part
+                ' number and is kept as it is.
+                If InStr(P, TB) = 0 Then Continue For
                 PN = Microsoft.VisualBasic.Left(P, InStr(P, TB) - 1)
                 ' This keeps what follows the first TB. With a one-character TB, "AB" & TB & "CDE"
                 ' has length 6 and TB at 3, so Right takes 3 characters, "CDE".

@@ -294,6 +294,9 @@ Friend Class frmLogin
                 Exit Sub
 			End If
 
+            ' The new password is for the account whose password was checked, even if the name
+            ' was edited since.
+            txtUser.Text = GetLineArg(frmNull.lstPass.Items.Item(PassIndex).ToString, 1)
             For i = 0 To frmNull.lstPass.Items.Count - 1
                 If UCase(Trim(txtUser.Text)) = UCase(Microsoft.VisualBasic.Left(frmNull.lstPass.Items.Item(i).ToString, InStr(frmNull.lstPass.Items.Item(i).ToString, TB) - 1)) Then
                     Me.PassIndex = i
@@ -340,6 +343,7 @@ Friend Class frmLogin
 	Private Sub frmLogin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		On Error Resume Next
 
+        oldwidth = Me.Width : oldheight = Me.Height
         GlobalAssign()
         SetMeUp()
 

@@ -295,9 +295,10 @@ nextbom:
                                     n = GetIndents(pnx)          'if the part number matches look over the list to see if it has a bustart symbol above it
                                     line = pnx
                                     ii = r
-                                    ' The walk ends above the first row or once a row with no
-                                    ' indentation has been read; BOMLeng keeps that last
-                                    ' indentation afterwards.
+                                    ' The walk starts at the matched row's indentation and ends
+                                    ' above the first row or once a row with no indentation has
+                                    ' been read.
+                                    BOMLeng = n
                                     While BOMLeng > 0
                                         ii = ii - 1
                                         If ii < 0 Then Exit While

@@ -133,7 +133,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub DatabaseAndTemporaryFilesAreCleaned()
         Has("ConfigMaintenanceLink", "Category 'STRAY' is not in the current category list.  DELETE?", "username 'GHOST' is not listed", "DELETE Notification file? | Finished with database cleanup. False True False" & vbLf,
-            "clean temporary: Cleanup of RENNENIA temporary files complete. 0 True", "special: This utility converts parts", "AB_2000_A,2,R1 True",
+            "clean temporary: Cleanup of RENNENIA temporary files complete. 0 True", "special: This utility converts parts", "AB_2000_A,2,R1" & vbLf & "NOTE True",
             "clean without a folder: Database cleanup stopped:", "parts list kept: True")
     End Sub
 
@@ -610,6 +610,7 @@ Public Class ConfigScenarios
             Tab(f, 4)
             Say("clean database:", Act(Sub() Press(f.cmdCleanDatabase), "Yes", "Yes"), File.Exists(DBPath & "CONFIG\Categories\STRAY.TXT"), File.Exists(DBPath & "CONFIG\Categories\PRODUCTS.TXT"), File.Exists(DBPath & "CONFIG\notifs\GHOST.DAT"))
             Say("clean temporary:", Act(Sub() Press(f.cmdClnDBtemp)), Directory.GetFileSystemEntries(DBPath & "nvtemp").Length, Directory.Exists(DBPath & "nvtemp"))
+            WriteFileLine(DBPath & "boms\AB_1000_A.BOM", "NOTE", True)
             Say("special:", Act(Sub() f.mnuSpecial.PerformClick(), "Yes"), File.ReadAllText(LocalDataPath & "bomconvert\AB_1000_A.BOM").Replace(TB, ",").Trim(), File.Exists(LocalDataPath & "pnconvert\AB.DAT"))
             For Each d In {"ecoconvert", "complianceconvert", "assignconvert", "bomconvert", "pnconvert"}
                 Directory.Delete(LocalDataPath & d, True)

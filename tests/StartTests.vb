@@ -113,6 +113,7 @@ Public Class StartTests
             Assert.Contains("viewer: " & db.Root & "VIEW.EXE", r.Output)
             Assert.Contains("asks: New password True", r.Output)
             Assert.Contains("stored: ADMIN" & TB & "newpw" & TB, r.Output)
+            Assert.Contains("| BOB" & TB & "bob" & TB, r.Output)
             Assert.Contains("main window open: True", r.Output)
         End Using
     End Sub
@@ -300,10 +301,11 @@ Public Class StartScenarios
             .txtUser.Text = "ADMIN" : .txtPass.Text = "secret"
             .mnuChange.PerformClick()
             Say("asks:", .Label2.Text, .txtConfirm.Visible)
-            .txtPass.Text = "newpw" : .txtConfirm.Text = "newpw"
+            ' The name is changed after the check: the new password is still ADMIN's.
+            .txtUser.Text = "BOB" : .txtPass.Text = "newpw" : .txtConfirm.Text = "newpw"
             .cmdStart.CheckState = CheckState.Checked
             LoadPassfile(DBPath & "CONFIG\PCHECK2.PSW", Forms.frmNull.lstTemp)
-            Say("stored:", Forms.frmNull.lstTemp.Items(0))
+            Say("stored:", Forms.frmNull.lstTemp.Items(0), "|", Forms.frmNull.lstTemp.Items(1))
         End With
     End Sub
 

@@ -47,6 +47,7 @@ Public Class WhereTests
         Using db = NewDb()
             Dim r = db.Run("WhereInTreesAndJobs", "USER=ADMIN", "PASS=secret", "RENNENIA_PRINT_DIR=" & db.Root & "print").ToString()
             Assert.Contains("trees: AB-1000, Rev A;;2;Top assembly /   AB-2000, Rev A;;4;Sub assembly | Search complete.", r)
+            Assert.Contains("in two rows: AB-1000, Rev A;;1;Top assembly /   AB-4000, Rev A;;6;Steel frame / AB-1000, Rev A;;2;Top assembly /   AB-2000, Rev A;;4;Sub assembly", r)
             Dim p = Printed(db)
             Assert.Contains("Report: Where used in all BOMS of all Product Categories", p)
             Assert.Contains("1, AB-1000, Rev A, , 2, Top assembly" & vbLf & "2,   AB-2000, Rev A, , 4, Sub assembly", p)
@@ -126,6 +127,10 @@ Public Class WhereScenarios
             Search(f)
             Say("trees:", Rows(f), "|", f.lblSearch.Text)
             f.mnuPrint.PerformClick()
+            ' AB-3000 under a second BOM of the tree: each row keeps its own chain up to the top.
+            WriteFileLine(DBPath & "boms\AB_1000_A.BOM", "AB_4000_A" & TB & "1" & TB & "R6", True)
+            Search(f)
+            Say("in two rows:", Rows(f))
             ' Jobs are a licensed feature (WORK_MGR) that the trial does not hold.
             Say("jobs shown:", f.Check4.Visible)
             ' Cancel is pressed as soon as the search of all BOMs starts.
